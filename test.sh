@@ -1,0 +1,21 @@
+#!/bin/bash
+# Builds everything in the solution and runs the tests under Mono with a virtual display.
+# Prints the plain closing line "N passed, N failed".
+set -o pipefail
+cd "$(dirname "$0")"
+dotnet build ScaleMonitor.sln -nologo -v q || exit 1
+if [ -z "$DISPLAY" ]; then
+  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  XVFB=$!; export DISPLAY=:99; sleep 1
+fi
+export MONO_IOMAP=all
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+(cd build && timeout 1800 mono "$RUNNER" Tests.dll -noshadow) 2>&1 | tee /tmp/test-output.txt
+rc=$?
+[ -n "$XVFB" ] && kill $XVFB 2>/dev/null
+line=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" /tmp/test-output.txt | tail -1)
+total=$(echo "$line" | sed 's/Total: \([0-9]*\).*/\1/'); errors=$(echo "$line" | sed 's/.*Errors: \([0-9]*\).*/\1/')
+failed=$(echo "$line" | sed 's/.*Failed: \([0-9]*\)/\1/')
+[ -z "$line" ] && { echo "0 passed, 1 failed"; exit 1; }
+echo "$((total - failed)) passed, $((failed + errors)) failed"
+[ "$rc" -eq 0 ] && [ "$failed" -eq 0 ] && [ "$errors" -eq 0 ]
