@@ -1,0 +1,385 @@
+' Stand-in for a weighing scale (a device that cannot be had here). It speaks the scale protocol of
+' 003_CommunicationInterface on loopback only: TCP, UDP and a serial line over a pseudo-terminal.
+' Frames come as [prefix][2-digit 485 address]COMMAND[suffix] and are answered as
+' [receiving prefix][address]ANSWER[receiving suffix]. Start and options: README.md, "Stand-ins".
+Imports System.Globalization
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Runtime.InteropServices
+Imports System.Text
+Imports System.Text.RegularExpressions
+Imports System.Threading
+
+Public Module Program
+    Public ReadOnly Latin1 As Encoding = Encoding.GetEncoding(28591)
+    Private ReadOnly _Stop As New ManualResetEvent(False)
+    Private _Line As ScaleLine
+
+    Private Const Usage As String = "ScaleStandIn [--tcp PORT] [--udp 127.0.0.x:PORT] [--serial LINK] [--address 01,02] " &
+        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--seconds N]" & vbLf &
+        "NAME is one of none, CRLF, CR, LF, STX, ESC."
+
+    Public Function Main(ByVal Args As String()) As Integer
+        Dim TcpPort As Integer = -1, UdpEndPoint As IPEndPoint = Nothing, SerialLink As String = ""
+        Dim Addresses As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600
+        Dim Prefix As String = "", Suffix As String = vbCrLf, RPrefix As String = "", RSuffix As String = vbCrLf
+        Try
+            For I As Integer = 0 To Args.Length - 1
+                Select Case Args(I)
+                    Case "--tcp" : I += 1 : TcpPort = CInt(Args(I))
+                    Case "--udp"
+                        I += 1
+                        UdpEndPoint = New IPEndPoint(IPAddress.Parse(Args(I).Split(":"c)(0)), CInt(Args(I).Split(":"c)(1)))
+                        If Not IPAddress.IsLoopback(UdpEndPoint.Address) Then Throw New ArgumentException("--udp must be a loopback address")
+                    Case "--serial" : I += 1 : SerialLink = Args(I)
+                    Case "--address" : I += 1 : Addresses = Args(I)
+                    Case "--prefix" : I += 1 : Prefix = ControlText(Args(I))
+                    Case "--suffix" : I += 1 : Suffix = ControlText(Args(I))
+                    Case "--rprefix" : I += 1 : RPrefix = ControlText(Args(I))
+                    Case "--rsuffix" : I += 1 : RSuffix = ControlText(Args(I))
+                    Case "--push" : I += 1 : PushMs = CInt(Args(I))
+                    Case "--no-alibi" : Alibi = False
+                    Case "--seconds" : I += 1 : Seconds = CInt(Args(I))
+                    Case Else : Throw New ArgumentException("unknown option " & Args(I))
+                End Select
+            Next
+            If TcpPort < 0 And UdpEndPoint Is Nothing And SerialLink = "" Then Throw New ArgumentException("nothing to serve")
+            If Suffix = "" Then Throw New ArgumentException("--suffix cannot be none")
+            _Line = New ScaleLine(Addresses, Alibi, Prefix, Suffix, RPrefix, RSuffix)
+        Catch ex As Exception
+            Console.Error.WriteLine(ex.Message & vbLf & Usage)
+            Return 2
+        End Try
+
+        If TcpPort >= 0 Then ServeTcp(TcpPort)
+        If UdpEndPoint IsNot Nothing Then ServeUdp(UdpEndPoint)
+        If SerialLink <> "" Then ServePty(SerialLink)
+        If PushMs > 0 Then Background(Sub()
+                                          Do Until _Stop.WaitOne(PushMs)
+                                              _Line.Push()
+                                          Loop
+                                      End Sub)
+        AddHandler Console.CancelKeyPress, Sub(sender, e)
+                                               e.Cancel = True
+                                               _Stop.Set()
+                                           End Sub
+        Console.WriteLine("ready, model " & ScaleModel.Model & ", stops in " & Seconds & " s")
+        _Stop.WaitOne(Seconds * 1000)
+        If SerialLink <> "" Then IO.File.Delete(SerialLink)
+        Return 0
+    End Function
+
+    Private Function ControlText(ByVal Name As String) As String
+        Select Case Name.ToUpperInvariant()
+            Case "NONE" : Return ""
+            Case "CRLF" : Return vbCrLf
+            Case "CR" : Return vbCr
+            Case "LF" : Return vbLf
+            Case "STX" : Return Chr(2)
+            Case "ESC" : Return Chr(27)
+        End Select
+        Throw New ArgumentException("unknown control name " & Name)
+    End Function
+
+    Private Sub Background(ByVal Work As ThreadStart)
+        Dim T As New Thread(Work)
+        T.IsBackground = True
+        T.Start()
+    End Sub
+
+#Region "TCP: one connection per client, as many clients as come"
+    Private Sub ServeTcp(ByVal Port As Integer)
+        Dim Listener As New TcpListener(IPAddress.Loopback, Port)
+        Listener.Start()
+        Console.WriteLine("TCP 127.0.0.1:" & Port)
+        Background(Sub()
+                       Do
+                           ServeTcpClient(Listener.AcceptTcpClient())
+                       Loop
+                   End Sub)
+    End Sub
+
+    Private Sub ServeTcpClient(ByVal Client As TcpClient)
+        Dim Stream As NetworkStream = Client.GetStream()
+        Dim Conn As New Connection(_Line, "TCP " & Client.Client.RemoteEndPoint.ToString(), Sub(B) Stream.Write(B, 0, B.Length))
+        Background(Sub()
+                       Dim Buffer(1023) As Byte, N As Integer
+                       Try
+                           Do
+                               N = Stream.Read(Buffer, 0, Buffer.Length)
+                               If N <= 0 Then Exit Do
+                               Conn.Receive(Buffer, N)
+                           Loop
+                       Catch ex As Exception
+                       End Try
+                       _Line.Remove(Conn)
+                       Client.Close()
+                   End Sub)
+    End Sub
+#End Region
+
+#Region "UDP: answers go back to the sender of each datagram"
+    Private Sub ServeUdp(ByVal EndPoint As IPEndPoint)
+        Dim Udp As New UdpClient()
+        ' The program listens on the scale's port number on every address, so both sockets reuse it.
+        Udp.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        Udp.Client.Bind(EndPoint)
+        Console.WriteLine("UDP " & EndPoint.ToString())
+        Background(Sub()
+                       Dim Peers As New Dictionary(Of String, Connection)
+                       Do
+                           Try
+                               Dim From As New IPEndPoint(IPAddress.Any, 0)
+                               Dim Data As Byte() = Udp.Receive(From)
+                               If Not Peers.ContainsKey(From.ToString()) Then Peers(From.ToString()) = UdpPeer(Udp, From)
+                               Peers(From.ToString()).Receive(Data, Data.Length)
+                           Catch ex As SocketException
+                           End Try
+                       Loop
+                   End Sub)
+    End Sub
+
+    Private Function UdpPeer(ByVal Udp As UdpClient, ByVal Peer As IPEndPoint) As Connection
+        Return New Connection(_Line, "UDP " & Peer.ToString(), Sub(B) Udp.Send(B, B.Length, Peer))
+    End Function
+#End Region
+
+#Region "Serial: a pseudo-terminal whose other end is reached through the symbolic link LINK"
+    Private Declare Function posix_openpt Lib "libc" (ByVal Flags As Integer) As Integer
+    Private Declare Function grantpt Lib "libc" (ByVal Fd As Integer) As Integer
+    Private Declare Function unlockpt Lib "libc" (ByVal Fd As Integer) As Integer
+    Private Declare Function ptsname Lib "libc" (ByVal Fd As Integer) As IntPtr
+    Private Declare Ansi Function OpenFile Lib "libc" Alias "open" (ByVal Path As String, ByVal Flags As Integer) As Integer
+    Private Declare Function tcgetattr Lib "libc" (ByVal Fd As Integer, ByVal Attributes As Byte()) As Integer
+    Private Declare Sub cfmakeraw Lib "libc" (ByVal Attributes As Byte())
+    Private Declare Function tcsetattr Lib "libc" (ByVal Fd As Integer, ByVal Action As Integer, ByVal Attributes As Byte()) As Integer
+    Private Declare Function ReadFile Lib "libc" Alias "read" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
+    Private Declare Function WriteFile Lib "libc" Alias "write" (ByVal Fd As Integer, ByVal Buffer As Byte(), ByVal Count As IntPtr) As IntPtr
+    Private Declare Ansi Function symlink Lib "libc" (ByVal Target As String, ByVal Link As String) As Integer
+    Private Const O_RDWR As Integer = 2, O_NOCTTY As Integer = &H100, O_NONBLOCK As Integer = &H800
+
+    Private Sub ServePty(ByVal Link As String)
+        ' Non-blocking, so that what nobody reads is dropped once the line's buffer is full, as on
+        ' a serial line, instead of stopping the stand-in.
+        Dim Master As Integer = posix_openpt(O_RDWR Or O_NOCTTY Or O_NONBLOCK)
+        If Master < 0 OrElse grantpt(Master) <> 0 OrElse unlockpt(Master) <> 0 Then Throw New IO.IOException("no pseudo-terminal")
+        Dim SlavePath As String = Marshal.PtrToStringAnsi(ptsname(Master))
+        ' Holding the other end open keeps this end readable while the program has its port closed;
+        ' raw mode passes every byte through unchanged, as a serial line does.
+        Dim Slave As Integer = OpenFile(SlavePath, O_RDWR Or O_NOCTTY)
+        Dim Attributes(255) As Byte
+        tcgetattr(Slave, Attributes)
+        cfmakeraw(Attributes)
+        tcsetattr(Slave, 0, Attributes)
+        IO.File.Delete(Link)
+        If symlink(SlavePath, Link) <> 0 Then Throw New IO.IOException("cannot create " & Link)
+        Console.WriteLine("serial " & Link & " -> " & SlavePath)
+        Dim Conn As New Connection(_Line, "serial", Sub(B) WriteFile(Master, B, New IntPtr(B.Length)))
+        Background(Sub()
+                       Dim Buffer(1023) As Byte, N As Integer
+                       Do
+                           N = ReadFile(Master, Buffer, New IntPtr(Buffer.Length)).ToInt32()
+                           If N > 0 Then Conn.Receive(Buffer, N) Else Thread.Sleep(10)
+                       Loop
+                   End Sub)
+    End Sub
+#End Region
+End Module
+
+''' <summary>
+''' What the stand-in answers on its line: one scale, or one scale per 485 address.
+''' </summary>
+Public Class ScaleLine
+    Public ReadOnly Prefix, Suffix, ReceivingPrefix, ReceivingSuffix As String
+    Private ReadOnly _Scales As New Dictionary(Of String, ScaleModel)
+    Private ReadOnly _Connections As New List(Of Connection)
+
+    Public Sub New(ByVal Addresses As String, ByVal Alibi As Boolean, ByVal Prefix As String, ByVal Suffix As String, ByVal ReceivingPrefix As String, ByVal ReceivingSuffix As String)
+        Me.Prefix = Prefix : Me.Suffix = Suffix : Me.ReceivingPrefix = ReceivingPrefix : Me.ReceivingSuffix = ReceivingSuffix
+        If Addresses = "" Then
+            _Scales("") = New ScaleModel(0, Alibi)
+        Else
+            For Each A As String In Addresses.Split(","c)
+                If Not Regex.IsMatch(A, "^\d\d$") Then Throw New ArgumentException("a 485 address has two digits: " & A)
+                _Scales(A) = New ScaleModel(_Scales.Count, Alibi)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The answer to one frame (suffix already removed), or Nothing where the scale stays silent:
+    ''' a frame without the prefix, an empty command, or an address that no scale here has.
+    ''' </summary>
+    Public Function Answer(ByVal Frame As String) As String
+        If Prefix <> "" Then
+            If Frame.LastIndexOf(Prefix) < 0 Then Return Nothing
+            Frame = Frame.Substring(Frame.LastIndexOf(Prefix) + Prefix.Length)
+        End If
+        If _Scales.ContainsKey("") Then Return _Scales("").Answer(Frame)
+        If Frame.Length < 2 OrElse Not _Scales.ContainsKey(Frame.Substring(0, 2)) Then Return Nothing
+        Dim Text As String = _Scales(Frame.Substring(0, 2)).Answer(Frame.Substring(2))
+        Return If(Text Is Nothing, Nothing, Frame.Substring(0, 2) & Text)
+    End Function
+
+    Public Sub Add(ByVal Conn As Connection)
+        SyncLock _Connections
+            _Connections.Add(Conn)
+        End SyncLock
+    End Sub
+
+    Public Sub Remove(ByVal Conn As Connection)
+        SyncLock _Connections
+            _Connections.Remove(Conn)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Sends every scale's weight record, unasked, to every connection (for the listen-only mode).
+    ''' </summary>
+    Public Sub Push()
+        SyncLock _Connections
+            For Each Conn As Connection In _Connections
+                For Each A As String In _Scales.Keys
+                    Conn.Send(A & _Scales(A).Record())
+                Next
+            Next
+        End SyncLock
+    End Sub
+End Class
+
+''' <summary>
+''' One connection to the stand-in (a TCP client, a UDP sender, the serial line): cuts what comes in
+''' into frames at the suffix and sends back the answers.
+''' </summary>
+Public Class Connection
+    Private ReadOnly _Line As ScaleLine
+    Private ReadOnly _Name As String
+    Private ReadOnly _Send As Action(Of Byte())
+    Private _Buffer As String = ""
+
+    Public Sub New(ByVal Line As ScaleLine, ByVal Name As String, ByVal Send As Action(Of Byte()))
+        _Line = Line : _Name = Name : _Send = Send
+        Line.Add(Me)
+    End Sub
+
+    Public Sub Receive(ByVal Data As Byte(), ByVal Count As Integer)
+        _Buffer &= Latin1.GetString(Data, 0, Count)
+        Dim I As Integer = _Buffer.IndexOf(_Line.Suffix, StringComparison.Ordinal)
+        Do While I >= 0
+            Dim Frame As String = _Buffer.Substring(0, I)
+            _Buffer = _Buffer.Substring(I + _Line.Suffix.Length)
+            Dim Answer As String = _Line.Answer(Frame)
+            Console.WriteLine(_Name & " <- " & Frame & " -> " & If(Answer, "(no answer)"))
+            If Answer IsNot Nothing Then Send(Answer)
+            I = _Buffer.IndexOf(_Line.Suffix, StringComparison.Ordinal)
+        Loop
+    End Sub
+
+    Public Sub Send(ByVal Text As String)
+        Try
+            _Send(Latin1.GetBytes(_Line.ReceivingPrefix & Text & _Line.ReceivingSuffix))
+        Catch ex As Exception
+            _Line.Remove(Me)
+        End Try
+    End Sub
+End Class
+
+''' <summary>
+''' One scale: a load that comes and goes, zero, tare, display and alibi memory.
+''' </summary>
+Public Class ScaleModel
+    Public Const Model As String = "STANDIN"
+    Public Const Firmware As String = "1.00"
+    Private Shared ReadOnly Loads As Decimal() = {12.5D, 7.345D, 25D}
+    Private ReadOnly _Start As Date = Date.Now
+    Private ReadOnly _Index As Integer
+    Private ReadOnly _Alibi As Boolean
+    Private _Zero, _Tare As Decimal
+    Private _Weighings As Integer
+    Private ReadOnly _AlibiMemory As New Dictionary(Of String, String)
+    Private _DisplayMs As Integer = 2000
+
+    Public Sub New(ByVal Index As Integer, ByVal Alibi As Boolean)
+        _Index = Index : _Alibi = Alibi
+    End Sub
+
+    ''' <summary>
+    ''' The load on the platform, in 12-second cycles from the start: loaded 5 s, unloading 1 s
+    ''' (unstable), empty 5 s, loading 1 s (unstable). Each cycle takes the next load of the list,
+    ''' and each 485 address starts at another one. The reading moves in divisions of 5 g.
+    ''' </summary>
+    Private Function Load(ByRef Stable As Boolean) As Decimal
+        Dim T As Double = (Date.Now - _Start).TotalSeconds
+        Dim Phase As Double = T Mod 12, Part As Double = 0
+        Stable = True
+        Select Case Phase
+            Case Is < 5 : Part = 1
+            Case Is < 6 : Part = 6 - Phase : Stable = False
+            Case Is >= 11 : Part = Phase - 11 : Stable = False
+        End Select
+        Dim Full As Decimal = Loads((CInt(Math.Floor((T + 1) / 12)) + _Index) Mod Loads.Length)
+        Return Math.Round(Full * CDec(Part) / 0.005D) * 0.005D
+    End Function
+
+    ''' <summary>
+    ''' The RALL record, 41 characters: stability ("ST" or "US"), then net, gross and tare, each
+    ''' right-aligned in 10 characters with three decimals and followed by "kg", comma-separated.
+    ''' Example: "ST,    12.000kg,    12.500kg,     0.500kg".
+    ''' </summary>
+    Public Function Record() As String
+        SyncLock Me
+            Dim Stable As Boolean
+            Dim Gross As Decimal = Load(Stable) - _Zero
+            Return If(Stable, "ST", "US") & "," & Field(Gross - _Tare) & "," & Field(Gross) & "," & Field(_Tare)
+        End SyncLock
+    End Function
+
+    Private Shared Function Field(ByVal Value As Decimal) As String
+        Return Value.ToString("0.000", CultureInfo.InvariantCulture).PadLeft(10) & "kg"
+    End Function
+
+    ''' <summary>
+    ''' Errors: ERR01 a malformed argument, ERR02 an unknown command, ERR03 no alibi memory,
+    ''' ERR04 no alibi record with that number.
+    ''' </summary>
+    Public Function Answer(ByVal Command As String) As String
+        SyncLock Me
+            Dim Stable As Boolean
+            Select Case True
+                Case Command = ""
+                    Return Nothing
+                Case Command = "VER"
+                    Return "VER," & Firmware & "," & Model
+                Case Command = "RALL"
+                    Return Record()
+                Case Command = "PCOK"
+                    Return "OK"
+                Case Command = "TARE"
+                    _Tare = Math.Max(Load(Stable) - _Zero, 0D)
+                    Return "OK"
+                Case Command = "ZERO"
+                    _Zero = Load(Stable)
+                    Return "OK"
+                Case Command.StartsWith("DINT00")
+                    If Not Regex.IsMatch(Command.Substring(6), "^[0-9A-Fa-f]{1,7}$") Then Return "ERR01"
+                    _DisplayMs = Convert.ToInt32(Command.Substring(6), 16)
+                    Return "OK"
+                Case Command.StartsWith("DISP00")
+                    Console.WriteLine("display shows """ & Command.Substring(6) & """ for " & _DisplayMs & " ms")
+                    Return "OK"
+                Case Command = "PID"
+                    If Not _Alibi Then Return "ERR03"
+                    _Weighings += 1
+                    Dim Id As String = "00000-" & _Weighings.ToString("000000")
+                    _AlibiMemory(Id) = Record() & "," & Id
+                    Return _AlibiMemory(Id)
+                Case Command.StartsWith("ALRD")
+                    If Not _Alibi Then Return "ERR03"
+                    If Not Regex.IsMatch(Command.Substring(4), "^\d{5}-\d{6}$") Then Return "ERR01"
+                    If Not _AlibiMemory.ContainsKey(Command.Substring(4)) Then Return "ERR04"
+                    Return _AlibiMemory(Command.Substring(4))
+            End Select
+            Return "ERR02"
+        End SyncLock
+    End Function
+End Class
