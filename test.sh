@@ -10,10 +10,10 @@ if [ -z "$DISPLAY" ]; then
 fi
 export MONO_IOMAP=all
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-(cd build && timeout 1800 mono "$RUNNER" Tests.dll -noshadow) 2>&1 | tee /tmp/test-output.txt
+(cd build && timeout 1800 mono "$RUNNER" Tests.dll -noshadow) 2>&1 | tee build/test-output.txt
 rc=$?
 [ -n "$XVFB" ] && kill $XVFB 2>/dev/null
-line=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" /tmp/test-output.txt | tail -1)
+line=$(grep -ao "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" build/test-output.txt | tail -1)
 total=$(echo "$line" | sed 's/Total: \([0-9]*\).*/\1/'); errors=$(echo "$line" | sed 's/.*Errors: \([0-9]*\).*/\1/')
 failed=$(echo "$line" | sed 's/.*Failed: \([0-9]*\)/\1/')
 [ -z "$line" ] && { echo "0 passed, 1 failed"; exit 1; }
