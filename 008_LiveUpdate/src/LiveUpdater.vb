@@ -298,7 +298,7 @@ Public Class LiveUpdater
             Next
 
             'starting the first step by calling the webclient following eventually files download
-            If m_Steps.Count > -1 Then m_Steps(0).DoWorkAsync(Nothing)
+            If m_Steps.Count > 0 Then m_Steps(0).DoWorkAsync(Nothing) Else CheckAsyncEndMode()
 
         End If
 
@@ -369,7 +369,7 @@ Public Class LiveUpdater
 
                 Case ModuleEnums.eActions.UPDATED    'file restore type
                     'declaring current file paths            
-                    Dim CurrentFileRootPath As String = Join(BackupDir, m_Logs.Item(i).FilePath.Remove(0, AppPath.Length - 1))
+                    Dim CurrentFileRootPath As String = Join(BackupDir, m_Logs.Item(i).FilePath.Remove(0, AppPath.Length))
                     CurrentFileRootPath = Join(CurrentFileRootPath, m_Logs.Item(i).FileName)
 
                     CurrentFilePath = Join(m_Logs.Item(i).FilePath, m_Logs.Item(i).FileName)    'getting current file path
@@ -409,7 +409,7 @@ Public Class LiveUpdater
         If FolderList.Length = 0 Then OnNoBackupAvailable() : Exit Sub
         Dim FindVersion As String = "-1"    'declaring find version string
         For i As Integer = 0 To FolderList.Length - 1
-            FolderList(i) = FolderList(i).Substring(FolderList(i).LastIndexOf("\") + 1)    'getting current version subfolder number            
+            FolderList(i) = IO.Path.GetFileName(FolderList(i))    'getting current version subfolder number            
             If CInt(FolderList(i)) > CDbl(FindVersion) Then FindVersion = FolderList(i)    'getting last subfolder number
         Next    'computing last version subfolder number (last installed version)
 
@@ -429,7 +429,7 @@ Public Class LiveUpdater
     ''' </summary>
     ''' <param name="m_CurrDir">Current subdirectory to scan.</param>    
     Private Sub RestoreDir(ByVal m_CurrDir As String)
-        Static m_Version As String = m_CurrDir.Substring(m_CurrDir.LastIndexOf("\") + 1)
+        Static m_Version As String = IO.Path.GetFileName(m_CurrDir)
         Static m_BasePath As String = m_CurrDir
 
         'restore directories (recursively)
@@ -443,7 +443,7 @@ Public Class LiveUpdater
         For i As Integer = 0 To FileList.Length - 1
             'copying files
             Dim CurrentFilePath As String = FileList(i)
-            Dim ctp As Object = CurrentFilePath.Replace(m_BasePath & "\", AppPath)
+            Dim ctp As Object = Join(AppPath, CurrentFilePath.Remove(0, m_BasePath.Length + 1))
             If File.Exists(ctp) Then File.Delete(ctp)
             If Not Directory.Exists(IO.Path.GetDirectoryName(ctp)) Then Directory.CreateDirectory(IO.Path.GetDirectoryName(ctp))
             File.Move(CurrentFilePath, ctp)
@@ -615,6 +615,8 @@ Public Class LiveUpdater
 
     Private Sub OnUpdateStarted(ByVal _StartDate As Date, ByVal _Steps As Integer)
         m_status = ModuleEnums.eStatus.RUNNING
+        Directory.CreateDirectory(Join(AppPath, "Backup"))    'the update's xml in the backup folder marks it as running until it succeeds (see CheckLastUpdateResult)
+        File.Copy(Join(AppPath, String.Format("{0}\{1}", "UpdateFiles", "Temp.xml")), Join(Join(AppPath, "Backup"), "Temp.xml"), True)
         RaiseEvent UpdateStarted(Me, _StartDate, _Steps)
     End Sub
 
@@ -628,6 +630,7 @@ Public Class LiveUpdater
 
     Private Sub OnUpdateFinished(ByVal _Result As Boolean, ByVal _StartDate As Date, ByVal _EndDate As Date, ByVal _Steps As Integer, ByVal _StepsDone As Integer)
         m_status = ModuleEnums.eStatus.FINISHED
+        If _Result Then File.Delete(Join(Join(AppPath, "Backup"), "Temp.xml"))
         RaiseEvent UpdateFinished(Me, _Result, _StartDate, _EndDate, _Steps, _StepsDone)
     End Sub
 
