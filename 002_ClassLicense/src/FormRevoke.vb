@@ -104,15 +104,15 @@ Public Class FormRevoke
             Try
                 ' The revoke stops here when the server host cannot be resolved, before any
                 ' fingerprint is computed or request sent.
-                dns_impronta = System.Net.Dns.GetHostEntry("license.example")
+                dns_impronta = System.Net.Dns.GetHostEntry(Common.LicenseServer)
             Catch ex As Exception
-                LastErrorCode += ModuleLicense.eRevokeErrorCodes.RevokeDNSImprontaHostFailure
+                LastErrorCode += ModuleLicense.eRevokeErrorCodes.CANNOT_RESOLVE_HOST
 
                 EndRevoke(False)
                 Exit Sub
             End Try
             If dns_impronta Is Nothing Then
-                LastErrorCode += ModuleLicense.eRevokeErrorCodes.RevokeDNSImprontaHostEmpty
+                LastErrorCode += ModuleLicense.eRevokeErrorCodes.HOST_IS_NULL
 
                 EndRevoke(False)
                 Exit Sub
@@ -122,7 +122,7 @@ Public Class FormRevoke
             Dim Impronta = Base32Encode(GetMask(Nothing, False))
             ProgressbarValueChangeThreadSafeProc(2)
 
-            Dim URL As String = String.Format("http://license.example/LicenseRevoke.aspx?lid={0}&cf={1}&sw={2}&m={3}", LicenseInfo.ID, LicenseInfo.CFCode, LicenseInfo.SW, Impronta)
+            Dim URL As String = String.Format("http://" & Common.LicenseServer & "/LicenseRevoke.aspx?lid={0}&cf={1}&sw={2}&m={3}", LicenseInfo.ID, LicenseInfo.CFCode, LicenseInfo.SW, Impronta)
             Dim Response As String = ModuleCheck.GetHTTPResponse(URL, 10000)
             ' An empty response ends the revoke without adding an error code, so LastErrorCode
             ' keeps its value.
@@ -136,7 +136,7 @@ Public Class FormRevoke
             Dim RevokeDate As Date = Date.MinValue
             Date.TryParse(Response, RevokeDate)
             If RevokeDate = Date.MinValue Then
-                LastErrorCode += ModuleLicense.eRevokeErrorCodes.LicenseResponseNotValid
+                LastErrorCode += ModuleLicense.eRevokeErrorCodes.INVALID_RESPONSE
 
                 EndRevoke(False)
                 Exit Sub
@@ -151,7 +151,7 @@ Public Class FormRevoke
             Thread.Sleep(1000)
             EndRevoke(True)
         Catch ex As Exception
-            LastErrorCode += ModuleLicense.eRevokeErrorCodes.Others
+            LastErrorCode += ModuleLicense.eRevokeErrorCodes.REVOKE_PROCEDURE_ERROR
 
             EndRevoke(False)
         End Try

@@ -1,7 +1,7 @@
 Imports System.Threading
 Imports System.Threading.Thread
 
-Module ModuleCheck
+Public Module ModuleCheck
     Event DemoTimerExpired(ByVal sender As Object, ByVal e As EventArgs)
     Event DuplicateScalesFound(ByVal DuplicateScales As List(Of Common.stFoundScale))
 
@@ -151,6 +151,7 @@ Module ModuleCheck
     Private Sub SetDemoMode()
         'Define a demo license
         Dim bytes() As Byte = BitConverter.GetBytes(9176084246753902488L)
+        ReDim Preserve bytes(Runtime.InteropServices.Marshal.SizeOf(LicenseInfo) - 1)
 
         Dim dataStructurePtr As IntPtr = GetObjPtr(bytes)
         GetStructFromPtr(dataStructurePtr, LicenseInfo)
@@ -467,13 +468,13 @@ Module ModuleCheck
         Dim res As String
         Dim retval As Boolean
         Dim chgtype As Integer = CInt(IIf(m_DoneFirstCheck, 4, 1))
-        res = GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
-                                            LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(ModuleLicense.IsRealmachine), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
+        res = GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
+                                            LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
                                             Date.Now.ToString("s")), 2000)
         If Not ModuleLicense.IsRealmachine() And res Is Nothing Then
             'Try again only if not in real time but in backup time
-            res = GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
-                                                LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(ModuleLicense.IsRealmachine), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
+            res = GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
+                                                LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
                                                 Date.Now.ToString("s")), 5000)
         End If
         Select Case LastErrorCode
@@ -494,9 +495,13 @@ Module ModuleCheck
     End Function
 
     Public Sub CloseLog()
-        GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s=2&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
-                                            Base32Encode(GetMask(Math.Abs(ModuleLicense.IsRealmachine), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
+        ' Where the fingerprint cannot be read (no WMI, no system folder) nothing is logged.
+        Try
+        GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s=2&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
+                                            Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
                                             Date.Now.ToString("s")), 1000)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Public Sub ErrorLog(ByVal e As Threading.ThreadExceptionEventArgs)
@@ -504,9 +509,12 @@ Module ModuleCheck
     End Sub
 
     Private Sub ErrorLogThreadProc(ByVal e As Threading.ThreadExceptionEventArgs)
-        GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s=3&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
-                                            Base32Encode(GetMask(Math.Abs(ModuleLicense.IsRealmachine), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
+        Try
+        GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s=3&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
+                                            Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
                                             Date.Now.ToString("s")), 1000)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Public Function GetHTTPResponse(ByVal _httpurl As String, ByVal _timeout As Integer) As String

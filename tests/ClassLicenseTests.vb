@@ -1,0 +1,204 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ClassLicense
+Imports Xunit
+
+' The licence forms and ModuleCheck keep their state in modules and run modal loops on the test
+' thread: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class ClassLicenseTests
+
+    Private Const PRODUCT_CODE As UShort = 822
+
+    Public Sub New()
+        LanguageInterface.InitializeLanguages(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "SMConfig", "Language.ini"), 1)
+        Common.AskDemo = True
+        Common.NoWaitCheckLicenseTimeout = False
+        Common.ApplicationTitle = String.Empty
+        ModuleLicense.LicenseInfo = New ModuleLicense.stLicData()
+    End Sub
+
+    ''' <summary>Once a modal loop shows a form of type T, answers it (the test thread's own timer).</summary>
+    Private Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If TypeOf f Is T AndAlso f.Visible Then
+                                         tmr.Stop()
+                                         answer(DirectCast(f, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub NoLicenceShowsStartupAndCloseRefuses()
+        Dim shown As String = Nothing
+        WhenShown(Of FormStartup)(Sub(f)
+                                      shown = Find(Of Label)(f, "lblPrd").Text & "|" & Find(Of Label)(f, "Label1").Text
+                                      Find(Of Button)(f, "btnClose").PerformClick()
+                                  End Sub)
+        Assert.False(ModuleCheck.CheckLicense("WeiMonitor", "1.2.3", PRODUCT_CODE))
+        Assert.StartsWith("WeiMonitor|This copy of the software is not registered.", shown)
+        Assert.False(ModuleCheck.IsDemoMode)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterShowsMachineCodeAndReportsTheServersRefusal()
+        Dim listener As New HttpListener()
+        Dim port As Integer = New Random().Next(20000, 40000)
+        listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
+        listener.Start()
+        Dim request As String = Nothing
+        listener.BeginGetContext(Sub(ar)
+                                     Dim ctx As HttpListenerContext = listener.EndGetContext(ar)
+                                     request = ctx.Request.Url.AbsolutePath & ctx.Request.Url.Query
+                                     Dim body() As Byte = Text.Encoding.ASCII.GetBytes("[ERR:16;token not valid]")
+                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+        Common.LicenseServer = "localhost:" & port
+        Dim results As New List(Of String)
+        Try
+            WhenShown(Of FormStartup)(Sub(f)
+                                          WhenShown(Of FormRegistra)(Sub(r)
+                                                                         Dim cells As List(Of Ucasella) = r.Controls.OfType(Of Ucasella)().ToList()
+                                                                         Dim activate As Button = Find(Of Button)(r, "btnActivate")
+                                                                         cells(0).Text = "ABCD"
+                                                                         activate.PerformClick()
+                                                                         results.Add(Find(Of Label)(r, "lblResult").Text)
+                                                                         For Each c As Ucasella In cells
+                                                                             c.Text = "AB12"
+                                                                         Next
+                                                                         activate.PerformClick()
+                                                                         results.Add(Find(Of Label)(r, "lblResult").Text)
+                                                                         Find(Of Button)(r, "btnCancel").PerformClick()
+                                                                     End Sub)
+                                          Find(Of Button)(f, "btnRegister").PerformClick()
+                                      End Sub)
+            Assert.False(ModuleCheck.CheckLicense("WeiMonitor", "1.2.3", PRODUCT_CODE))
+        Finally
+            listener.Close()
+            Common.LicenseServer = "localhost"
+        End Try
+        Assert.Equal("Il codice di registrazione deve essere di 20 caratteri.", results(0))
+        Assert.Equal("Attivazione non riuscita." & vbNewLine & "Codice errore: 16", results(1))
+        Assert.StartsWith("/LicenseActivation.aspx?d=", request)
+        Assert.Contains("&k=", request)
+        Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "License.lic")))
+    End Sub
+
+    <Fact>
+    Public Sub TryDemoStartsDemoModeThatExpiresAfterItsTime()
+        Common.NoWaitCheckLicenseTimeout = True
+        WhenShown(Of FormStartup)(Sub(f) Find(Of Button)(f, "btnTry").PerformClick())
+        Assert.True(ModuleCheck.CheckLicense("WeiMonitor", "1.2.3", PRODUCT_CODE))
+        Assert.True(ModuleCheck.IsDemoMode)
+        Assert.Equal(1, CInt(ModuleLicense.LicenseInfo.Scales))
+        Assert.Equal(0UI, ModuleLicense.LicenseInfo.ExpireDate)
+
+        Dim demoTimer As Timer = DirectCast(GetType(ModuleCheck).GetField("m_tmr", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Timer)
+        Assert.Equal(CInt(ModuleLicense.DEMO_TIME), demoTimer.Interval)
+        Dim expired As Boolean = False
+        Dim handler As ModuleCheck.DemoTimerExpiredEventHandler = Sub(s, e) expired = True
+        AddHandler ModuleCheck.DemoTimerExpired, handler
+        ' The expiry shows a message box and ends its thread's message loop: it runs on its own thread.
+        Dim t As New Threading.Thread(Sub()
+                                          WhenShown(Of Form)(Sub(box) box.Close())
+                                          GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(demoTimer, {EventArgs.Empty})
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(30000))
+        RemoveHandler ModuleCheck.DemoTimerExpired, handler
+        Assert.True(expired)
+        Assert.True(ModuleCheck.DemoExpired)
+    End Sub
+
+    <Fact>
+    Public Sub LicenceStringsThatDoNotDecodeAreRefused()
+        Assert.False(ModuleCheck.CheckLicenseString("", PRODUCT_CODE))
+        Assert.False(ModuleCheck.CheckLicenseString("garbled licence", PRODUCT_CODE))
+        Dim encoded As String = Base32Encode(Convert.ToBase64String(New Byte(31) {}))
+        Assert.False(ModuleCheck.CheckLicenseString(encoded & vbCrLf & encoded, PRODUCT_CODE))
+        Assert.False(ModuleCheck.CheckLicenseString(Base32Encode(REVOKED_LICENSE_STRING & "ABC"), PRODUCT_CODE))
+    End Sub
+
+    <Fact>
+    Public Sub FingerprintMaskIsBuiltAndReadBack()
+        Dim virtualMask As String = ModuleLicense.GetMask(0, "10.0.0.1", "00:11:22:33:44:55", "ABCD1234", "DOM\PC1")
+        Assert.Equal("0167772161-001122334455-ABCD1234DOM\PC1", virtualMask)
+        Assert.Equal({"0", "167772161", "001122334455", "ABCD1234", "DOM\PC1"}, ModuleLicense.GetDataFromMask(virtualMask))
+        Assert.Equal("10-001122334455-ABCD1234PC1", ModuleLicense.GetMask(1, "10.0.0.1", "001122334455", "ABCD1234", "PC1"))
+        Assert.Equal(New String(4) {}, ModuleLicense.GetDataFromMask("no dashes"))
+        Assert.Equal("10.0.0.1", ModuleLicense.GetIPFromInt32(ModuleLicense.GetInt32FromIP("10.0.0.1")))
+        Assert.Equal(0UI, ModuleLicense.GetInt32FromIP("10.0.0.255"))
+    End Sub
+
+    <Fact>
+    Public Sub MachineCodeEncodingRoundTrips()
+        Dim mask As String = "10-001122334455-ABCD1234PC1"
+        Dim code As String = Base32Encode(mask)
+        Assert.Matches("^[0-9A-HJ-NPR-TV-Z]+$", code)
+        Assert.Equal(CInt(Math.Ceiling(mask.Length * 8 / 5)), code.Length)
+        Assert.Equal(mask, Base32Decode(code))
+        Assert.Equal(String.Empty, Base32Decode("I0"))
+        Dim shown As String = FormatString(code, 4)
+        Assert.Equal(code.Substring(0, 4) & "-" & code.Substring(4, 4), shown.Substring(0, 9))
+        Assert.Equal(code, CleanString(shown, "-"c))
+        Assert.Equal("ABCD-EF", FormatString("ABCDEF", 4))
+    End Sub
+
+    <Fact>
+    Public Sub LicenceDatesAreReadFromIntegers()
+        Assert.Equal(#12/15/2026#, ModuleLicense.GetDateFromInt(20261215))
+        Assert.Equal(20261215, ModuleLicense.GetIntFromDate(#12/15/2026#))
+        Assert.Equal(Date.MinValue, ModuleLicense.GetDateFromInt(0))
+        Assert.Equal(Date.MinValue, ModuleLicense.GetDateFromInt(20261340))
+    End Sub
+
+    <Fact>
+    Public Sub AboutBoxShowsProductAndHidesRevokeInDemo()
+        Dim saved As ModuleLicense.stLicData = ModuleLicense.LicenseInfo
+        Try
+            ModuleLicense.Application_ProductVersion = "1.2.3"
+            Common.ApplicationTitle = "Scale Monitor"
+            ModuleLicense.LicenseInfo = New ModuleLicense.stLicData With {.ID = ModuleLicense.DEMO_LICID}
+            Using f As New FormAboutBox()
+                f.Show()
+                Assert.StartsWith("Scale Monitor" & vbCrLf & "v. 1.2.3" & vbCrLf, Find(Of Label)(f, "LabelProductName").Text)
+                Assert.Equal("License Info", Find(Of Button)(f, "btnInfoLic").Text)
+                Assert.False(Find(Of Button)(f, "btnRevoca").Visible)
+            End Using
+            ModuleLicense.LicenseInfo = New ModuleLicense.stLicData With {.ID = 17}
+            Using f As New FormAboutBox()
+                f.Show()
+                Assert.True(Find(Of Button)(f, "btnRevoca").Visible)
+            End Using
+        Finally
+            ModuleLicense.LicenseInfo = saved
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExpiryWarningAndRevokeFormsLoadTranslated()
+        Using f As New FormExpireWarning With {.DaysLeft = 12}
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal("La licenza scadrà tra 12 giorni.", Find(Of Label)(f, "lblText").Text)
+        End Using
+        Using f As New FormRevoke()
+            f.Show()
+            Assert.StartsWith("La licenza verrà rimossa", Find(Of Label)(f, "Label1").Text)
+        End Using
+    End Sub
+End Class
