@@ -16,17 +16,16 @@ Public Class ClassLicenseTests
     Public Sub New()
         LanguageInterface.InitializeLanguages(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "SMConfig", "Language.ini"), 1)
         Common.AskDemo = True
-        Common.NoWaitCheckLicenseTimeout = False
         Common.ApplicationTitle = String.Empty
         ModuleLicense.LicenseInfo = New ModuleLicense.stLicData()
     End Sub
 
-    ''' <summary>Once a modal loop shows a form of type T, answers it (the test thread's own timer).</summary>
-    Private Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+    ''' <summary>Once a modal loop shows a form of type T (and it is ready), answers it (the test thread's own timer).</summary>
+    Private Shared Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal ready As Func(Of T, Boolean) = Nothing)
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
-                                     If TypeOf f Is T AndAlso f.Visible Then
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso (ready Is Nothing OrElse ready(DirectCast(f, T))) Then
                                          tmr.Stop()
                                          answer(DirectCast(f, T))
                                          Exit For
@@ -99,9 +98,15 @@ Public Class ClassLicenseTests
 
     <Fact>
     Public Sub TryDemoStartsDemoModeThatExpiresAfterItsTime()
-        Common.NoWaitCheckLicenseTimeout = True
-        WhenShown(Of FormStartup)(Sub(f) Find(Of Button)(f, "btnTry").PerformClick())
+        Dim shownAt As Date, enabledAtStart As Boolean = True
+        WhenShown(Of FormStartup)(Sub(f)
+                                      shownAt = Now
+                                      enabledAtStart = Find(Of Button)(f, "btnTry").Enabled
+                                      WhenShown(Of FormStartup)(Sub(g) Find(Of Button)(g, "btnTry").PerformClick(), Function(g) Find(Of Button)(g, "btnTry").Enabled)
+                                  End Sub)
         Assert.True(ModuleCheck.CheckLicense("WeiMonitor", "1.2.3", PRODUCT_CODE))
+        Assert.False(enabledAtStart)
+        Assert.InRange((Now - shownAt).TotalSeconds, 9, 20)
         Assert.True(ModuleCheck.IsDemoMode)
         Assert.Equal(1, CInt(ModuleLicense.LicenseInfo.Scales))
         Assert.Equal(0UI, ModuleLicense.LicenseInfo.ExpireDate)

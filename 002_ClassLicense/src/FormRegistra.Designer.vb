@@ -78,22 +78,22 @@ Partial Class FormRegistra
         '
         Me.lblContact.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblContact.Font = New System.Drawing.Font("Calibri", 11.0!)
-        Me.lblContact.Location = New System.Drawing.Point(12, 178)
+        Me.lblContact.Location = New System.Drawing.Point(12, 172)
         Me.lblContact.Name = "lblContact"
-        Me.lblContact.Size = New System.Drawing.Size(392, 18)
+        Me.lblContact.Size = New System.Drawing.Size(392, 36)
         '
         'lblResult
         '
         Me.lblResult.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblResult.Font = New System.Drawing.Font("Calibri", 11.0!)
-        Me.lblResult.Location = New System.Drawing.Point(12, 198)
+        Me.lblResult.Location = New System.Drawing.Point(12, 210)
         Me.lblResult.Name = "lblResult"
         Me.lblResult.Size = New System.Drawing.Size(392, 38)
         '
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Location = New System.Drawing.Point(6, 238)
+        Me.Panel1.Location = New System.Drawing.Point(6, 250)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(404, 4)
         '
@@ -101,7 +101,7 @@ Partial Class FormRegistra
         '
         Me.btnActivate.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnActivate.Font = New System.Drawing.Font("Calibri", 11.0!)
-        Me.btnActivate.Location = New System.Drawing.Point(8, 246)
+        Me.btnActivate.Location = New System.Drawing.Point(8, 258)
         Me.btnActivate.Name = "btnActivate"
         Me.btnActivate.Size = New System.Drawing.Size(87, 27)
         Me.btnActivate.TabIndex = 6
@@ -113,7 +113,7 @@ Partial Class FormRegistra
         '
         Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnCancel.Font = New System.Drawing.Font("Calibri", 11.0!)
-        Me.btnCancel.Location = New System.Drawing.Point(321, 246)
+        Me.btnCancel.Location = New System.Drawing.Point(321, 258)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(87, 27)
         Me.btnCancel.TabIndex = 7
@@ -127,7 +127,7 @@ Partial Class FormRegistra
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(416, 279)
+        Me.ClientSize = New System.Drawing.Size(416, 291)
         Me.Controls.Add(Me.lblInfo)
         Me.Controls.Add(Me.lblMachine)
         Me.Controls.Add(Me.txtMachineCode)

@@ -16,7 +16,7 @@ Public Class FormRegistra
             Me.Controls.Add(c)
         Next
         ModuleLanguage.Languages.SelectedLanguage.CercaControlli(Me)
-        lblContact.Text = String.Format(ModuleLanguage.Languages.GetValue("LIC012", "Codice di registrazione: tel. {0}, e-mail {1}"), Common.PhoneNumber, Common.EMailAddress)
+        lblContact.Text = String.Format(ModuleLanguage.Languages.GetValue("LIC012", "Per ricevere il codice: tel. {0}, e-mail {1}"), Common.PhoneNumber, Common.EMailAddress)
         txtMachineCode.Text = GetMachineCode()
     End Sub
 
