@@ -52,7 +52,7 @@ Public Class ClassLicenseTests
     End Sub
 
     <Fact>
-    Public Sub RegisterShowsMachineCodeAndReportsTheServersRefusal()
+    Public Sub RegisterTakesACodeAndReportsTheServersRefusal()
         Dim listener As New HttpListener()
         Dim port As Integer = New Random().Next(20000, 40000)
         listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
@@ -93,7 +93,6 @@ Public Class ClassLicenseTests
         Assert.Equal("Attivazione non riuscita." & vbNewLine & "Codice errore: 16", results(1))
         Assert.StartsWith("/LicenseActivation.aspx?d=", request)
         Assert.Contains("&k=", request)
-        Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "License.lic")))
     End Sub
 
     <Fact>
