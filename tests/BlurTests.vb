@@ -30,4 +30,10 @@ Public Class BlurTests
         Dim edge As Integer = result.GetPixel(15, 15).R
         Assert.InRange(edge, 40, 215)
     End Sub
+
+    <Fact>
+    Public Sub GaussianBlursWithoutChangingColours()
+        Dim result As Bitmap = ClassBlur.BlurImage(Grey(100), 2, ClassBlur.eImageFilters.GAUSSIAN)
+        Assert.InRange(CInt(result.GetPixel(15, 15).R), 99, 101)
+    End Sub
 End Class

@@ -14,6 +14,7 @@ public class ClassBlur
             NoFilter = 0,
             Darker=1,
             Lighter=2,
+            GAUSSIAN=4, // the blur alone, with no colour change
         }
 
         struct stPixel

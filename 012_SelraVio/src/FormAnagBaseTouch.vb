@@ -266,6 +266,9 @@ Public Class FormAnagBaseTouch
         DialogResult = DialogResult.Cancel
         Close()
     End Sub
+    Private Sub FormAnagBaseTouch_CloseButtonPressed(ByVal sender As Form, ByRef _CancelExit As Boolean) Handles Me.CloseButtonPressed
+        ButtonEsci_Click(sender, EventArgs.Empty)
+    End Sub
 
 
     Private Sub frmAnagBase_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -690,6 +690,113 @@ Public Class FormKeyboard
 
 #End Region
 
+#Region "Drawing"
+
+    ''' <summary>
+    ''' Width of a key in slots of w_rect_min: the wide keys of the first and last rows take more
+    ''' than one slot, and the space bar four.
+    ''' </summary>
+    Private Function KeySlots(ByVal str As String) As Decimal
+        Select Case str
+            Case "@[SHIFT]", "@[DEL]", "@[ESC]", "@[NUM]"
+                Return 1.5D
+            Case "@[ENTER]"
+                Return 2D
+            Case "@[SPACE]"
+                Return 4D
+            Case Else
+                Return 1D
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Rebuilds char_array for the current mode and rect_array beside it, row by row in the lower
+    ''' half of the form, each row centred, and draws every key.
+    ''' </summary>
+    Private Sub PaintAll(ByRef g As Graphics)
+        char_array = GetCharsArray()
+        ReDim rect_array(m_righe - 1)
+        For i As Integer = 0 To m_righe - 1
+            ReDim rect_array(i)(char_array(i).Length - 1)
+            Dim slots As Decimal = 0
+            For Each s As String In char_array(i)
+                slots += KeySlots(s)
+            Next
+            Dim rowWidth As Integer = CInt(slots * w_rect_min + (slots - 1) * OffsetX)
+            Dim x As Integer = CInt((Me.Width - rowWidth) / 2)
+            Dim y As Integer = CInt(StartY + i * (h_rect_min + OffsetY))
+            For j As Integer = 0 To char_array(i).Length - 1
+                Dim keySlot As Decimal = KeySlots(char_array(i)(j))
+                Dim w As Integer = CInt(keySlot * w_rect_min + (keySlot - 1) * OffsetX)
+                rect_array(i)(j) = New Rectangle(x, y, w, h_rect_min)
+                x += w + OffsetX
+            Next
+        Next
+        g.SmoothingMode = SmoothingMode.AntiAlias
+        g.TextRenderingHint = TextRenderingHint.AntiAlias
+        For i As Integer = 0 To m_righe - 1
+            For j As Integer = 0 To rect_array(i).Length - 1
+                DrawButton(g, i, j)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Rectangle with corners rounded by ArcPixels.
+    ''' </summary>
+    Private Function GetButtonPath(ByVal rect As Rectangle) As GraphicsPath
+        Dim myPath As New GraphicsPath
+        Dim d As Integer = Math.Min(m_ArcPixels, Math.Min(rect.Width, rect.Height))
+        If d <= 0 Then
+            myPath.AddRectangle(rect)
+            Return myPath
+        End If
+        myPath.AddArc(rect.X, rect.Y, d, d, 180, 90)
+        myPath.AddArc(rect.Right - d, rect.Y, d, d, 270, 90)
+        myPath.AddArc(rect.Right - d, rect.Bottom - d, d, d, 0, 90)
+        myPath.AddArc(rect.X, rect.Bottom - d, d, d, 90, 90)
+        myPath.CloseFigure()
+        Return myPath
+    End Function
+
+    ''' <summary>
+    ''' The same rounded shape moved down and right by one grid gap, for the drop shadow.
+    ''' </summary>
+    Private Function GetShadowPath(ByVal rect As Rectangle) As GraphicsPath
+        rect.Offset(OffsetX, OffsetY)
+        Return GetButtonPath(rect)
+    End Function
+
+    ''' <summary>
+    ''' Symbols of the special keys: Esc and 12# as text, arrows for Shift, Delete and Enter,
+    ''' a bracket for the space bar.
+    ''' </summary>
+    Private Sub DrawButtonImage(ByRef g As Graphics, ByRef rect As Rectangle, ByVal img As eButtonImages)
+        Dim cx As Single = rect.X + rect.Width / 2.0F
+        Dim cy As Single = rect.Y + rect.Height / 2.0F
+        Dim u As Single = Math.Min(rect.Width, rect.Height) / 6.0F
+        Using myPen As New Pen(If(img = eButtonImages.ENTER, Color.White, Color.Black), Math.Max(2.0F, u / 2))
+            Select Case img
+                Case eButtonImages.ESC
+                    DrawButtonString(g, rect, ESC_STRING, w_rect_min, h_rect_min)
+                Case eButtonImages.NUM
+                    DrawButtonString(g, rect, NUMSYM_STRING, w_rect_min, h_rect_min)
+                Case eButtonImages.SHIFT
+                    g.DrawPolygon(myPen, New PointF() {New PointF(cx, cy - 2 * u), New PointF(cx + 2 * u, cy), New PointF(cx + u, cy), New PointF(cx + u, cy + 2 * u), New PointF(cx - u, cy + 2 * u), New PointF(cx - u, cy), New PointF(cx - 2 * u, cy)})
+                Case eButtonImages.DEL
+                    g.DrawLine(myPen, cx - 2 * u, cy, cx + 2 * u, cy)
+                    g.DrawLines(myPen, New PointF() {New PointF(cx - u, cy - u), New PointF(cx - 2 * u, cy), New PointF(cx - u, cy + u)})
+                Case eButtonImages.SPACE
+                    g.DrawLines(myPen, New PointF() {New PointF(cx - 3 * u, cy), New PointF(cx - 3 * u, cy + u), New PointF(cx + 3 * u, cy + u), New PointF(cx + 3 * u, cy)})
+                Case eButtonImages.ENTER
+                    g.DrawLines(myPen, New PointF() {New PointF(cx + 2 * u, cy - 2 * u), New PointF(cx + 2 * u, cy + u), New PointF(cx - 2 * u, cy + u)})
+                    g.DrawLines(myPen, New PointF() {New PointF(cx - u, cy), New PointF(cx - 2 * u, cy + u), New PointF(cx - u, cy + 2 * u)})
+            End Select
+        End Using
+    End Sub
+
+#End Region
+
     Public Sub DrawTextBox(ByRef g As Graphics)
         Me.DrawTextBoxRectangle(g)
 

@@ -295,6 +295,8 @@ Partial Public Class SYComboBox
     End Sub
 
     Private Sub MyCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_combo.SelectedIndexChanged
+        ' In touch mode this control draws the selected text itself.
+        Me.Invalidate()
     End Sub
 
     Private Sub MyCombo_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_combo.SelectedValueChanged
@@ -349,6 +351,34 @@ Partial Public Class SYComboBox
         g.DrawLine(Pen1, New PointF(m_rect.Width, 0), New PointF(m_rect.Width, m_rect.Height))
         Pen1.Dispose()
         Pen1 = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The drop-down button: a grey gradient with a left border and the down arrow centred.
+    ''' </summary>
+    Private Sub DrawButton(ByVal rect As Rectangle, ByVal g As Graphics)
+        DrawButtonFace(rect, g, Color.FromArgb(255, 242, 242, 242), Color.FromArgb(255, 207, 207, 207))
+    End Sub
+
+    ''' <summary>
+    ''' The same button in the hover colours.
+    ''' </summary>
+    Private Sub DrawButtonHilighted(ByVal rect As Rectangle, ByVal g As Graphics)
+        DrawButtonFace(rect, g, Color.FromArgb(255, 234, 246, 253), Color.FromArgb(255, 167, 217, 245))
+    End Sub
+
+    Private Sub DrawButtonFace(ByVal rect As Rectangle, ByVal g As Graphics, ByVal colorFrom As Color, ByVal colorTo As Color)
+        Using brush As New LinearGradientBrush(rect, colorFrom, colorTo, LinearGradientMode.Vertical)
+            g.FillRectangle(brush, rect)
+        End Using
+        Using pen As New Pen(Color.FromArgb(255, 171, 173, 179), 1)
+            g.DrawLine(pen, rect.X, rect.Y, rect.X, rect.Bottom)
+        End Using
+        Dim img As Image = My.Resources.down
+        If img IsNot Nothing Then
+            Dim size As Integer = Math.Min(Math.Min(img.Width, img.Height), rect.Height - 4)
+            g.DrawImage(img, rect.X + CInt((rect.Width - size) / 2), rect.Y + CInt((rect.Height - size) / 2), size, size)
+        End If
     End Sub
 #End Region
 

@@ -567,6 +567,76 @@ Public Class SYNumberPicker
         Return m_timerPress IsNot Nothing
     End Function
 
+    ''' <summary>
+    ''' Lays out the number on the left and the + and - buttons stacked in the right third, inside
+    ''' the border, and refits the fonts. Runs only after a size or border change.
+    ''' </summary>
+    Private Sub InitObjs()
+        If Not b_recalculate Then Exit Sub
+        m_RectAll = New Rectangle(0, 0, Width, Height)
+        Dim inner As Rectangle = m_RectAll
+        inner.Inflate(-m_BorderWidth, -m_BorderWidth)
+        Dim btnWidth As Integer = CInt(inner.Width / 3)
+        m_RectNum = New Rectangle(inner.X + m_internalBorderWidth, inner.Y + m_internalBorderWidth, inner.Width - btnWidth - m_internalBorderWidth * 2, inner.Height - m_internalBorderWidth * 2)
+        m_RectBtnPlus = New Rectangle(inner.Right - btnWidth, inner.Y, btnWidth, CInt(inner.Height / 2))
+        m_RectBtnMinus = New Rectangle(m_RectBtnPlus.X, m_RectBtnPlus.Bottom, btnWidth, inner.Bottom - m_RectBtnPlus.Bottom)
+        RecalculateFonts()
+        b_recalculate = False
+    End Sub
+
+    ''' <summary>
+    ''' A path round at every corner (ALL), or at the top right (RIGHT_TOP) or bottom right
+    ''' (RIGHT_BOTTOM) corner only, with m_ArcPixels as radius.
+    ''' </summary>
+    Private Function GetItemPath(ByVal rect As Rectangle, ByVal pos As eItemPos) As Drawing2D.GraphicsPath
+        Dim path As New Drawing2D.GraphicsPath
+        Dim d As Integer = Math.Min(m_ArcPixels * 2, Math.Min(rect.Width, rect.Height))
+        If d <= 0 Then
+            path.AddRectangle(rect)
+            Return path
+        End If
+        If pos = eItemPos.ALL Then path.AddArc(rect.X, rect.Y, d, d, 180, 90) Else path.AddLine(rect.X, rect.Y, rect.X + 1, rect.Y)
+        If pos <> eItemPos.RIGHT_BOTTOM Then path.AddArc(rect.Right - d, rect.Y, d, d, 270, 90) Else path.AddLine(rect.Right - 1, rect.Y, rect.Right, rect.Y)
+        If pos <> eItemPos.RIGHT_TOP Then path.AddArc(rect.Right - d, rect.Bottom - d, d, d, 0, 90) Else path.AddLine(rect.Right, rect.Bottom - 1, rect.Right, rect.Bottom)
+        If pos = eItemPos.ALL Then path.AddArc(rect.X, rect.Bottom - d, d, d, 90, 90) Else path.AddLine(rect.X + 1, rect.Bottom, rect.X, rect.Bottom)
+        path.CloseFigure()
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' A press on + or - steps the value once at once, then repeats while the button is held.
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        MyBase.OnMouseDown(e)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        m_mouse_status = eMouseStatus.DOWN
+        m_mouse_Position = e.Location
+        CheckSelected()
+        If m_SelectedBtn <> Nothing Then
+            If m_SelectedBtn = m_RectBtnPlus Then Value += 1 Else Value -= 1
+            StartTimerPress()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Moving off the button while it is held stops the repeat until the pointer comes back.
+    ''' </summary>
+    Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+        MyBase.OnMouseMove(e)
+        If m_mouse_status = eMouseStatus.DOWN Then
+            m_mouse_Position = e.Location
+            CheckSelected()
+        End If
+    End Sub
+
+    Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+        MyBase.OnMouseUp(e)
+        m_mouse_status = eMouseStatus.UP
+        StopTimerPress()
+        m_SelectedBtn = Nothing
+        Invalidate()
+    End Sub
+
     Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
         ' imposto il flag
         b_recalculate = True

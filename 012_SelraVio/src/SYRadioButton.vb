@@ -110,6 +110,22 @@ Public Class SYRadioButton
     End If
   End Sub
 
+  Public Sub New()
+    InitializeComponent()
+    Me.RefreshColors()
+  End Sub
+
+  ''' <summary>
+  ''' The circle is as tall as the font (13 px at least), at the left edge and centred vertically.
+  ''' It is wider than the base glyph by _AddedPadding, which moves the base glyph and text right
+  ''' so that the circle covers the glyph.
+  ''' </summary>
+  Private Sub GetCheckRect()
+    Dim size As Integer = Math.Max(13, Me.Font.Height)
+    _AddedPadding = size - 13
+    _CheckRectangle = New Rectangle(m_Padding.Left, CInt((Me.Height - size) / 2), size - 1, size - 1)
+  End Sub
+
   Private Sub ResizeWork()
     Me.GetCheckRect()
     ' The stored value is never changed here, so repeated resizes do not add _AddedPadding more

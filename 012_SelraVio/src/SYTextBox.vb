@@ -118,6 +118,10 @@ Public Class SYTextBox
     Text = 1
     IntegerNumbers = 2
     DecimalNumbers = 3
+    ' Names that other parts' designers use for plain text.
+    IsString = Text
+    Standard = Text
+    Generic = Text
   End Enum
 
 

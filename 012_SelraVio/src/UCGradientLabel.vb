@@ -131,6 +131,48 @@ Public Class UCGradientLabel
         End Set
     End Property
 #End Region
+    ''' <summary>
+    ''' Font and ForeColor start from the base values, so that painting has a font and a colour
+    ''' before either is set.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        m_font = MyBase.Font
+        m_ForeColor = MyBase.ForeColor
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
+    End Sub
+
+    ''' <summary>
+    ''' Draws the vertical gradient from ColorFrom to ColorTo over the background, the text inside
+    ''' the padding at TextAlign, and the border when BorderStyle is not None and BorderWidth is
+    ''' above 0.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim g As Graphics = e.Graphics
+        m_rect = Me.ClientRectangle
+        m_text_rect = New RectangleF(m_rect.X + Padding.Left, m_rect.Y + Padding.Top, m_rect.Width - Padding.Horizontal, m_rect.Height - Padding.Vertical)
+        If m_rect.Width > 0 AndAlso m_rect.Height > 0 Then
+            Using brush As New Drawing2D.LinearGradientBrush(m_rect, m_ColorFrom, m_ColorTo, Drawing2D.LinearGradientMode.Vertical)
+                g.FillRectangle(brush, m_rect)
+            End Using
+        End If
+        g.TextRenderingHint = TextRenderingHint.AntiAlias
+        Using sf As New StringFormat(), brush As New SolidBrush(m_ForeColor)
+            ' ContentAlignment is one bit a cell: 1, 2, 4 on the top row, 16, 32, 64 in the middle row,
+            ' 256, 512, 1024 on the bottom row.
+            Dim a As Integer = TextAlign
+            sf.Alignment = If((a And &H111) <> 0, StringAlignment.Near, If((a And &H222) <> 0, StringAlignment.Center, StringAlignment.Far))
+            sf.LineAlignment = If(a < &H10, StringAlignment.Near, If(a < &H100, StringAlignment.Center, StringAlignment.Far))
+            g.DrawString(Me.Text, m_font, brush, m_text_rect, sf)
+        End Using
+        If m_BorderStyle <> Windows.Forms.BorderStyle.None AndAlso m_BorderWidth > 0 Then
+            Using pen As New Pen(m_BorderColor, m_BorderWidth)
+                pen.Alignment = Drawing2D.PenAlignment.Inset
+                g.DrawRectangle(pen, 0, 0, m_rect.Width - 1, m_rect.Height - 1)
+            End Using
+        End If
+    End Sub
+
 #Region "Property Caption"
     ''' <summary>
     ''' Alias of Text, so setting it also invalidates.

@@ -546,6 +546,35 @@ Public Class UCScroll
         End If
     End Sub
 
+    ''' <summary>
+    ''' The separator is a band SEPARATOR_WIDTH high along the bottom of the row.
+    ''' </summary>
+    Private Function GetSeparatorPath(ByVal _rec As Rectangle) As GraphicsPath
+        Dim pth As New GraphicsPath()
+        pth.AddRectangle(New Rectangle(_rec.X, _rec.Bottom - SEPARATOR_WIDTH, _rec.Width, SEPARATOR_WIDTH))
+        Return pth
+    End Function
+
+    ''' <summary>
+    ''' Rounded outline of the rectangle, corners of _arc pixels, kept one pixel inside the right
+    ''' and bottom edges so the border pen stays visible.
+    ''' </summary>
+    Private Function GetExternalPath(ByVal _rec As Rectangle, ByVal _arc As Integer) As GraphicsPath
+        Dim pth As New GraphicsPath()
+        Dim r As New Rectangle(_rec.X, _rec.Y, _rec.Width - 1, _rec.Height - 1)
+        Dim d As Integer = Math.Min(_arc, Math.Min(r.Width, r.Height))
+        If d <= 0 Then
+            pth.AddRectangle(r)
+            Return pth
+        End If
+        pth.AddArc(r.X, r.Y, d, d, 180, 90)
+        pth.AddArc(r.Right - d, r.Y, d, d, 270, 90)
+        pth.AddArc(r.Right - d, r.Bottom - d, d, d, 0, 90)
+        pth.AddArc(r.X, r.Bottom - d, d, d, 90, 90)
+        pth.CloseFigure()
+        Return pth
+    End Function
+
     Private Function GetInsideRec(ByVal _rec As Rectangle) As Rectangle
         ' With a 255 x 78 row and a 1 px separator, this gives 251 x 74 at offset (2, 1), which
         ' keeps the bottom clear for the separator.
