@@ -276,6 +276,39 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub KeyboardOpensOnTheTextBoxInTouchMode()
+        Using frm As New Form(), box As New SYTextBox()
+            frm.Controls.Add(box)
+            frm.Show()
+            SelraVio.Common.TouchScreenMode = True
+            Try
+                For Each key As Keys In {Keys.Escape, Keys.Enter}
+                    box.Text = "old"
+                    Dim host As Form = Nothing
+                    Using WhileModal(Function()
+                                         Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
+                                         If kb Is Nothing Then Return False
+                                         kb.Refresh()
+                                         host = box.FindForm()
+                                         box.Text = "new"
+                                         Raise(kb, "OnKeyDown", New KeyEventArgs(key))
+                                         Raise(kb, "OnKeyUp", New KeyEventArgs(key))
+                                         Return True
+                                     End Function)
+                        box.SimulateMouseClick()
+                    End Using
+                    Assert.IsType(Of FormKeyboard)(host)
+                    Assert.Same(frm, box.Parent)
+                    ' Esc gives back the text the box had; Enter keeps what was typed.
+                    Assert.Equal(If(key = Keys.Escape, "old", "new"), box.Text)
+                Next
+            Finally
+                SelraVio.Common.TouchScreenMode = False
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TouchComboPicksFromTheListForm()
         Using frm As New Form(), combo As New SYComboBox() With {.isTouch = True}
             combo.Items.AddRange({"a", "b", "c"})
