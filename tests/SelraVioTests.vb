@@ -330,6 +330,49 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub FlatProgressBarFillsTheShareOfItsValue()
+        Using pb As New FlatProgressBar() With {.Size = New Size(200, 20), .BorderWidth = 0, .ShowValue = False,
+                                                .BackColor = Color.White, .ColorProgress = Color.Blue}
+            pb.Value = 50
+            Using bmp As Bitmap = Paint(pb)
+                Assert.Equal(Color.Blue.ToArgb(), bmp.GetPixel(90, 10).ToArgb())
+                Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(110, 10).ToArgb())
+            End Using
+            ' The value stays inside the range, also when the range shrinks under it.
+            pb.Value = 150
+            Assert.Equal(100D, pb.Value)
+            pb.Value = -5
+            Assert.Equal(0D, pb.Value)
+            pb.Value = 80
+            pb.MaximumValue = 40
+            Assert.Equal(40D, pb.Value)
+            Using bmp As Bitmap = Paint(pb)
+                Assert.Equal(Color.Blue.ToArgb(), bmp.GetPixel(195, 10).ToArgb())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FlatButtonShowsHoverAndPressedColours()
+        Using btn As New FlatButton() With {.Size = New Size(100, 30), .BorderWidth = 0, .BackColor = Color.Red,
+                                            .BackColorHover = Color.Lime, .BackColorClick = Color.Blue}
+            Dim colourAt = Function() As Integer
+                               Using bmp As Bitmap = Paint(btn)
+                                   Return bmp.GetPixel(5, 5).ToArgb()
+                               End Using
+                           End Function
+            Assert.Equal(Color.Red.ToArgb(), colourAt())
+            Raise(btn, "OnMouseEnter", EventArgs.Empty)
+            Assert.Equal(Color.Lime.ToArgb(), colourAt())
+            Raise(btn, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Assert.Equal(Color.Blue.ToArgb(), colourAt())
+            Raise(btn, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Raise(btn, "OnMouseLeave", EventArgs.Empty)
+            Assert.Equal(Color.Red.ToArgb(), colourAt())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EveryFormAndControlConstructsAndPaints()
         Dim label As New UCGradientLabel() With {.Text = "x", .ColorFrom = Color.Red, .ColorTo = Color.Red, .Size = New Size(40, 20)}
         Using bmp As Bitmap = Paint(label)
