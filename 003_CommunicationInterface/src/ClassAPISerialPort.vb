@@ -19,9 +19,9 @@ Public Class ClassAPISerialPort
     Private _ConnectionTimeOut As Integer
 
     ' Defines events
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements InterfacePort.GotTimeout
@@ -111,7 +111,7 @@ Public Class ClassAPISerialPort
         End Set
     End Property
 
-    Public ReadOnly Property CommunicationStatus As ClassScale.CommunicationStatus
+    Public ReadOnly Property CommunicationStatus As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _ConnectionState
         End Get

@@ -8,9 +8,9 @@ Public Class ClassCOMCommunication
     Implements CommunicationInterface.InterfacePort
     Implements InterfaceReader
 
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements CommunicationInterface.InterfacePort.GotDisconnectionError
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements CommunicationInterface.InterfacePort.GotAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements CommunicationInterface.InterfacePort.GotTimeout
@@ -29,7 +29,7 @@ Public Class ClassCOMCommunication
     Dim _ConnectionTimeOut As Integer
 
 
-    Public ReadOnly Property COM_State() As ClassScale.CommunicationStatus
+    Public ReadOnly Property COM_State() As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _ConnectionState
         End Get

@@ -59,7 +59,7 @@ Public Class Class485Communication
         End Set
     End Property
 
-    Public ReadOnly Property CommunicationStatus() As CommunicationInterface.ClassScale.CommunicationStatus
+    Public ReadOnly Property CommunicationStatus() As CommunicationInterface.ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return Me._State
         End Get
@@ -188,11 +188,11 @@ Public Class Class485Communication
     ' Evento e notifica di avvenuta comunicazione
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
     ' Evento e notifica di avvenuta connessione alla interfaccia
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
     ' Evento e notifica di errore durante la connessione alla interfaccia
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     ' Evento e notifica di avvenuta disconnessione alla interfaccia
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
     ' Evento e notifica di errore durante la disconnessione dalla interfaccia
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     ' Evento e notifica di avvenuta ricezione valore nullo dalla interfaccia (Nodo inesistente)

@@ -76,7 +76,7 @@ Public Class ClassTCPCommunication
        End Property
 
 
-	Public ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus
+	Public ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
 		Get
 			Return _ConnectionState
 		End Get

@@ -427,19 +427,19 @@ Public Class ClassUDPCommunication
 #Region "Event Declarations"
     ' events
     'InterfacePort Events
-    Public Event GotConnection As InterfacePort.GotConnectionEventHandler
-    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler
-    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler
+    Public Event GotConnection As InterfacePort.GotConnectionEventHandler Implements InterfacePort.GotConnection
+    Public Event GotDisconnection As InterfacePort.GotDisconnectionEventHandler Implements InterfacePort.GotDisconnection
+    Public Event GotConnectionError As InterfacePort.GotConnectionErrorEventHandler Implements InterfacePort.GotConnectionError
     Public Event GotDisconnectionError As InterfacePort.GotDisconnectionErrorEventHandler Implements InterfacePort.GotDisconnectionError
     Public Event GotAnswer As InterfacePort.GotAnswerEventHandler Implements InterfacePort.GotAnswer
     Public Event GotTimeout As InterfacePort.GotTimeoutEventHandler Implements InterfacePort.GotTimeout
     Public Event GotNoAnswer As InterfacePort.GotNoAnswerEventHandler Implements InterfacePort.GotNoAnswer
 
     'InterfaceReader Events
-    Private Event GotReaderConnection As InterfaceReader.GotConnectionEventHandler
-    Private Event GotReaderDisconnection As InterfaceReader.GotDisconnectionEventHandler
-    Private Event GotReaderData As InterfaceReader.GotDataEventHandler
-    Private Event GotReaderConnectionError As InterfaceReader.GotConnectionErrorEventHandler
+    Private Event GotReaderConnection As InterfaceReader.GotConnectionEventHandler Implements InterfaceReader.GotConnection
+    Private Event GotReaderDisconnection As InterfaceReader.GotDisconnectionEventHandler Implements InterfaceReader.GotDisconnection
+    Private Event GotReaderData As InterfaceReader.GotDataEventHandler Implements InterfaceReader.GotData
+    Private Event GotReaderConnectionError As InterfaceReader.GotConnectionErrorEventHandler Implements InterfaceReader.GotConnectionError
 
 #End Region
 
@@ -543,7 +543,7 @@ Public Class ClassUDPCommunication
     End Property
 
 
-    ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus
+    ReadOnly Property ConnectionState() As ClassScale.CommunicationStatus Implements InterfacePort.CommunicationStatus
         Get
             Return _State
         End Get

@@ -246,7 +246,7 @@ Public Class FormAutomaticSearch
             _Scale.COM_StopBits = Me._SelectedDevice.StopBit
             _Scale.Socket_IPAddress = Me._SelectedDevice.IP
             _Scale.Socket_TCPPort = Me._SelectedDevice.TCPPort
-            _Scale.TimerInterval = 20
+            _Scale.TimerScaleInterval = 20
 
             Me.Close()
         Else

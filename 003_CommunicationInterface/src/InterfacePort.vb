@@ -8,16 +8,17 @@ Public Interface InterfacePort
     Event GotDisconnectionError(ByVal COMCommunicationClass As Object, ByVal ErrorMessage As String)
     Event GotNoAnswer()
 
-    ''' <summary>
-    ''' These delegates are types only. No events of these types are declared here.
-    ''' </summary>
     Delegate Sub GotConnectionErrorEventHandler(ByVal COMCommunicationClass As Object, ByVal ErrorMessage As String)
     Delegate Sub GotConnectionEventHandler(ByVal COMCommunicationClass As Object)
     Delegate Sub GotDisconnectionEventHandler(ByVal COMCommunicationClass As Object)
+    Event GotConnection As GotConnectionEventHandler
+    Event GotDisconnection As GotDisconnectionEventHandler
+    Event GotConnectionError As GotConnectionErrorEventHandler
 
     Property ReadTimeOut() As Integer
     Property WriteTimeOut() As Integer
     Property ConnectionTimeOut() As Integer
+    ReadOnly Property CommunicationStatus() As ClassScale.CommunicationStatus
 
     ''' <summary>
     ''' ErrorMessage is ByRef so failure text can reach the caller.

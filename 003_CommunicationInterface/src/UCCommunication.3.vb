@@ -549,7 +549,7 @@ Partial Public Class UCCommunication
         ' into the same combo box.
         _MyScale.CommandTerminator = SendingSuffix
         _MyScale.ReceivingSuffix = ReceivingSuffix
-        _MyScale.TimerInterval = TimerInterval
+        _MyScale.TimerScaleInterval = TimerInterval
         _MyScale.ConnectionTimeout = ConnectionTimeout
         _MyScale.ExpertMode = ExpertMode
         ' With expert mode off, the parser file, command, command length and command timeout are
