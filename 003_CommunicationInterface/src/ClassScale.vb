@@ -103,6 +103,15 @@ Public Class ClassScale
     Public _ScaleState As CommunicationStatus = CommunicationStatus.Disconnected
     Public Property UserDiconnection As Boolean = False
 
+    ''' <summary>
+    ''' The scale itself, for callers that reach its settings through it.
+    ''' </summary>
+    Public ReadOnly Property Scale As ClassScale
+        Get
+            Return Me
+        End Get
+    End Property
+
     Public ReadOnly Property ScaleState As CommunicationStatus
         Get
             Return _ScaleState

@@ -9,6 +9,7 @@ Public Class UCDeviceItem
     Public Enum eDeviceType
         COM = 0
         Ehternet = 1
+        Tcp = Ehternet
     End Enum
     ''' <summary>
     ''' Carries both serial and network settings; the constructor reads only Description and Type.

@@ -1,0 +1,195 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports CommunicationInterface
+Imports Xunit
+
+' Windows Forms under Mono (one X11 connection) must not be driven from two test threads at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A scale on a TCP port of 127.0.0.1 for the tests: it answers VER with model STANDIN and RALL with
+''' a 41-character record whose net weight is 12 plus the 485 address, ignores frames for addresses it
+''' does not serve, and answers "OK" to anything else.
+''' </summary>
+Friend Class TestScale
+    Implements IDisposable
+
+    Private ReadOnly _Listener As New TcpListener(IPAddress.Loopback, 0)
+    Private ReadOnly _Clients As New List(Of TcpClient)
+    Private ReadOnly _Addresses As String()
+    Public ReadOnly Received As New List(Of String)
+    Public Connections As Integer
+
+    Public Sub New(ParamArray Addresses As String())
+        _Addresses = Addresses
+        _Listener.Start()
+        Dim t As New Threading.Thread(AddressOf Accept) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Public ReadOnly Property Port As Integer
+        Get
+            Return CType(_Listener.LocalEndpoint, IPEndPoint).Port
+        End Get
+    End Property
+
+    Private Sub Accept()
+        Try
+            Do
+                Dim client As TcpClient = _Listener.AcceptTcpClient()
+                SyncLock _Clients
+                    _Clients.Add(client)
+                    Connections += 1
+                End SyncLock
+                Dim t As New Threading.Thread(Sub() Serve(client)) With {.IsBackground = True}
+                t.Start()
+            Loop
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub Serve(ByVal client As TcpClient)
+        Try
+            Dim reader As New IO.StreamReader(client.GetStream())
+            Do
+                Dim frame As String = reader.ReadLine()
+                If frame Is Nothing Then Exit Do
+                Dim address As String = ""
+                If _Addresses.Length > 0 Then
+                    address = frame.Substring(0, 2)
+                    If Not _Addresses.Contains(address) Then Continue Do
+                    frame = frame.Substring(2)
+                End If
+                SyncLock Received
+                    Received.Add(address & frame)
+                End SyncLock
+                Dim answer As String = "OK"
+                If frame = "VER" Then answer = "VER,1.00,STANDIN"
+                If frame = "RALL" Then answer = "ST," & (12 + Val(address)).ToString("0.000").PadLeft(10) & "kg," & "  12.500".PadLeft(10) & "kg,     0.500kg"
+                Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes(address & answer & vbCrLf)
+                client.GetStream().Write(bytes, 0, bytes.Length)
+            Loop
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Listener.Stop()
+        SyncLock _Clients
+            For Each c As TcpClient In _Clients
+                c.Close()
+            Next
+        End SyncLock
+    End Sub
+End Class
+
+Public Class CommunicationTests
+
+    Private Const GoodRecord As String = "ST,    12.000kg,    12.500kg,     0.500kg"
+
+    ''' <summary>
+    ''' Runs the message loop (the scale's timer) until the condition holds or the seconds pass.
+    ''' </summary>
+    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until condition() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return condition()
+    End Function
+
+    Private Shared Function TcpScale(ByVal port As Integer, ByVal collector As ClassScales, Optional ByVal address As String = "") As ClassScale
+        Return New ClassScale With {.CommunicationMode = ClassScale.ComunicationMode.Socket_TCP, .Socket_IPAddress = "127.0.0.1",
+                                    .Socket_TCPPort = CStr(port), .Address485 = address, .TimerScaleInterval = 20, .Collector = collector}
+    End Function
+
+    <Fact>
+    Public Sub ParserOfTheModelParsesAGoodAnswer()
+        Dim parser As ClassParser = ClassParser.Load("VER,1.00,STANDIN")
+        Assert.NotNull(parser)
+        Assert.Equal("1.00", parser.FirmwareVersion)
+        parser.InitializeDisplay()
+        Dim command As ClassParser.ClassCommand = parser.GetCommand("RALL", GoodRecord.Length)
+        Assert.True(command.ValidateAnswer(GoodRecord))
+        Dim structureError As Boolean = True
+        command.ParseAnswer(GoodRecord, structureError, parser.ScaleType)
+        Assert.False(structureError)
+        Assert.Equal("    12.000", command.GetParameter("Net").Value)
+        Assert.Equal("kg", command.GetParameter("Tare_UM").Value)
+        Assert.Equal("    12.000kg", command.DisplayValue)
+    End Sub
+
+    <Fact>
+    Public Sub MalformedAnswersAreRefused()
+        Dim parser As ClassParser = ClassParser.Load("VER,1.00,STANDIN")
+        Assert.Null(parser.GetCommand("RALL", GoodRecord.Length - 1))
+        Assert.False(parser.GetCommand("RALL", GoodRecord.Length).ValidateAnswer(GoodRecord.Replace(",", ";")))
+        Assert.Null(ClassParser.Load("VER,1.00,NOSUCHMODEL"))
+        Assert.Null(ClassParser.Load("VER"))
+    End Sub
+
+    <Fact>
+    Public Sub ScaleOverTcpLoadsItsParserPollsAndAnswersCommands()
+        Dim collector As New ClassScales
+        Dim data As New List(Of String())
+        Dim timeouts As Integer = 0
+        AddHandler collector.GotScaleData, Sub(item, name, value, values, parser) data.Add({name, value, If(values.Length > 3, values(3), "")})
+        AddHandler collector.GotTimeout, Sub(item, command) timeouts += 1
+        Dim scale As ClassScale
+        Using server As New TestScale()
+            scale = TcpScale(server.Port, collector)
+            scale.Go()
+            Assert.Equal(ClassScale.CommunicationStatus.Connected, scale.COMState)
+            Assert.True(WaitFor(Function() data.Exists(Function(d) d(0) = "RALL"), 10))
+            Assert.Equal("STANDIN", scale.Model)
+            Assert.Equal("    12.000", data.Find(Function(d) d(0) = "RALL")(2))
+            Assert.Equal(ClassScale.CommunicationStatus.OnLine, scale.ScaleState)
+
+            scale.EnqueueCommand(New ClassEnqueueableCommand("TARE", True, 1000))
+            Assert.True(WaitFor(Function() data.Exists(Function(d) d(1) = "OK"), 5))
+            Assert.Contains("TARE", server.Received)
+        End Using
+        Assert.True(WaitFor(Function() timeouts > 0, 10))
+        Assert.NotEqual(ClassScale.CommunicationStatus.OnLine, scale.ScaleState)
+        scale.Disconnect("")
+        Assert.Equal(ClassScale.CommunicationStatus.Disconnected, scale.ScaleState)
+    End Sub
+
+    <Fact>
+    Public Sub Two485AddressesShareOneLine()
+        Dim collector As New ClassScales
+        Dim nets As New Dictionary(Of ClassScale, String)
+        AddHandler collector.GotScaleData, Sub(item, name, value, values, parser)
+                                               If name = "RALL" Then nets(item) = values(3)
+                                           End Sub
+        Using server As New TestScale("01", "02")
+            Dim first As ClassScale = TcpScale(server.Port, collector, "01")
+            Dim second As ClassScale = TcpScale(server.Port, collector, "02")
+            first.Go()
+            second.Go()
+            Assert.True(WaitFor(Function() nets.Count = 2, 10))
+            Assert.Equal("    13.000", nets(first))
+            Assert.Equal("    14.000", nets(second))
+            Assert.Equal(1, server.Connections)
+            first.Disconnect()
+            second.Disconnect()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScaleSettingsAreSavedAndReadBack()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString(), "Bil1.xml")
+        Dim config As New ClassDeSerConfiguration With {.Description = "Bil1", .CommunicationMode = ClassScale.ComunicationMode.UseUDP,
+                                                         .Socket_TCPPort = "5602", .ReceivingSuffix = "2", .Address485 = "07"}
+        config.SerializeConfig(path)
+        Dim scale As ClassScale = New ClassDeSerConfiguration().DeSerializeConfig(path, Nothing)
+        Assert.Equal(ClassScale.ComunicationMode.Socket_UDP, scale.CommunicationMode)
+        Assert.Equal(ChrW(2), scale.ReceivingSuffix)
+        Assert.Equal(vbCrLf, scale.CommandTerminator)
+        Assert.Equal("07", scale.Address485)
+        Assert.Equal("Bil1", ClassScale.GetDescription(path))
+        Assert.Null(New ClassDeSerConfiguration().DeSerializeConfig(path & ".missing", Nothing))
+    End Sub
+End Class
