@@ -4,8 +4,6 @@ Imports System.Windows.Forms
 Imports CommunicationInterface
 Imports Xunit
 
-' Windows Forms under Mono (one X11 connection) must not be driven from two test threads at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' A scale on a TCP port of 127.0.0.1 for the tests: it answers VER with model STANDIN and RALL with
