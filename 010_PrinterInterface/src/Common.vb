@@ -9,11 +9,13 @@ Public Module Common
     Public Enum enSource As Byte
         File = 1
         DB = 2
+        BRITEREL__SYNIC_DATABASE = DB
     End Enum
     Public Enum enUsedLabels As Integer
         Serial = 1
         Text = 2
         Windows = 4
+        Extended_labels = Serial Or Text Or Windows
     End Enum
 
     ''' <summary>
