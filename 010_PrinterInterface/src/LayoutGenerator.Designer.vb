@@ -130,7 +130,7 @@ Partial Class LayoutGenerator
         Me.pnlEditor.Controls.Add(Me.UQrCode1)
         Me.pnlEditor.Dock = System.Windows.Forms.DockStyle.Right
         Me.pnlEditor.Name = "pnlEditor"
-        Me.pnlEditor.Size = New System.Drawing.Size(180, 568)
+        Me.pnlEditor.Size = New System.Drawing.Size(220, 568)
         '
         'UText1 ... UQrCode1: shown one at a time, for the selected element
         '

@@ -467,7 +467,8 @@ Partial Public Class frmEditEtichette
     Private Sub CaricaLista()
         ListSource = GetLabelsList()
         ' The content column holds the raw label bytes and is not shown in the list.
-        ListColumns("ETI_CONTENUTO").Visible = False
+        ' Mono's DataGridView makes no column for a Byte() field, so there may be none to hide.
+        If ListColumns("ETI_CONTENUTO") IsNot Nothing Then ListColumns("ETI_CONTENUTO").Visible = False
         If LanguageInterface.ModuleLanguage.Languages IsNot Nothing Then
             If LanguageInterface.ModuleLanguage.Languages.SelectedLanguage IsNot Nothing Then
                 ListColumns("ETI_NOME").HeaderText = LanguageInterface.ModuleLanguage.Languages.SelectedLanguage.GetValue("PRI095", "Nome")
