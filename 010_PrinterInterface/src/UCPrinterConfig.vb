@@ -9,9 +9,9 @@ Public Class UCPrinterConfig
         Dim enumType As ClassPrinterInterface.ePrintDirection = ClassPrinterInterface.ePrintDirection.Up
         Dim dtDirection As New DataTable, dtTransfer As New DataTable
         Dim dr As DataRow
-        ' The columns have no type, so Value holds the number as a string, which GetValues turns
-        ' back with CInt.
-        dtDirection.Columns.Add("Value")
+        ' Value is typed as the numbers SetValues selects, which Mono's ComboBox compares without
+        ' conversion.
+        dtDirection.Columns.Add("Value", GetType(Integer))
         dtDirection.Columns.Add("Description")
         For Each enumType In arTypes
             dr = dtDirection.NewRow
@@ -34,7 +34,7 @@ Public Class UCPrinterConfig
 
         arTypes = [Enum].GetValues(GetType(ClassPrinterInterface.eTransferModes))
         Dim enumTrasfer As ClassPrinterInterface.eTransferModes = ClassPrinterInterface.eTransferModes.THERMAL
-        dtTransfer.Columns.Add("Value")
+        dtTransfer.Columns.Add("Value", GetType(Integer))
         dtTransfer.Columns.Add("Description")
         For Each enumTrasfer In arTypes
             dr = dtTransfer.NewRow
