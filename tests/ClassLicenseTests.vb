@@ -7,7 +7,6 @@ Imports Xunit
 
 ' The licence forms and ModuleCheck keep their state in modules and run modal loops on the test
 ' thread: tests run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class ClassLicenseTests
 

@@ -5,7 +5,6 @@ Imports PrinterInterface
 Imports Xunit
 
 ' The label source, the connection string and the language are process-wide settings of the program's modules.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class PrinterTests
 
