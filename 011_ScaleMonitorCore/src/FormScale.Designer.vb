@@ -559,14 +559,6 @@ Partial Class FormScale
         Me.Grafico.ScrollMinY2 = 0.0R
         Me.Grafico.Size = New System.Drawing.Size(628, 299)
         Me.Grafico.TabIndex = 0
-        Me.Grafico.TXT_Copy = "Copy"
-        Me.Grafico.TXT_Default = "Set Default"
-        Me.Grafico.TXT_Page_Setup = "Page Setup"
-        Me.Grafico.TXT_Print = "Print"
-        Me.Grafico.TXT_Save = "Save as"
-        Me.Grafico.TXT_Show_Values = "Show Values"
-        Me.Grafico.TXT_Undo = "Undo All"
-        Me.Grafico.TXT_Unzoom = "Unzoom"
         Me.Grafico.ZoomButtons = System.Windows.Forms.MouseButtons.None
         '
         'TabEmulazione

@@ -119,7 +119,7 @@ Public Class FormScale
             End If
         End If
         'Mod D 2.10.4 E
-        If Common.AppMode = Common.eMode.Pesate Then
+        If Common.AppMode = Common.eAppMode.WeiMonitor Then
             ' In weighing mode Import is always hidden, whatever the listen-only setting says.
             ToolStripButtonImport.Visible = False
         End If
@@ -331,7 +331,7 @@ Public Class FormScale
         Try
             If _Activity Is Nothing Then _Activity = New ClassActivity
             'Si svuota solo alla partenza se è da bilancia.
-            If _Activity.CurrentState = ClassActivity.eStateCommand.Undefined AndAlso UCList IsNot Nothing Then
+            If _Activity.CurrentState = ClassActivity.ActivityState.Stopped AndAlso UCList IsNot Nothing Then
                 UCList.Clear()
 
                 CreaGrafico()
@@ -1010,6 +1010,18 @@ Public Class FormScale
     ''' This is the sample counter used as the X value. It is reset by CreaGrafico and by Clear.
     ''' </summary>
     Private i As Integer = 0
+    ''' <summary>
+    ''' ZedGraph 5.2 builds the graph's context menu on each right click; its items, known by their Tag,
+    ''' get the texts the form gives them.
+    ''' </summary>
+    Private Sub Grafico_ContextMenuBuilder(ByVal sender As ZedGraph.ZedGraphControl, ByVal menuStrip As ContextMenuStrip, ByVal mousePt As Point, ByVal objState As ZedGraph.ZedGraphControl.ContextMenuObjectState) Handles Grafico.ContextMenuBuilder
+        Dim texts As New Dictionary(Of String, String) From {{"copy", "Copy"}, {"set_default", "Set Default"}, {"page_setup", "Page Setup"}, {"print", "Print"},
+                                                             {"save_as", "Save as"}, {"show_val", "Show Values"}, {"undo_all", "Undo All"}, {"unzoom", "Unzoom"}}
+        For Each item As ToolStripItem In menuStrip.Items
+            If TypeOf item.Tag Is String AndAlso texts.ContainsKey(CStr(item.Tag)) Then item.Text = texts(CStr(item.Tag))
+        Next
+    End Sub
+
     Private Sub CreaGrafico()
         Dim myPane As GraphPane = Grafico.GraphPane
         myPane.CurveList.Clear()

@@ -62,10 +62,8 @@ Public Module ModuleMain
         ' Inizializzazione DataManager
         InitializeConnectionString(Setting.ConnectionStringDb)
 
-        With PrinterInterface.Common
-            .Source = PrinterInterface.Common.enSource.BRITEREL__SYNIC_DATABASE
-            .AvailableLabelTypes = PrinterInterface.Common.enUsedLabels.Extended_labels
-        End With
+        PrinterInterface.Common.Source = PrinterInterface.Common.enSource.BRITEREL__SYNIC_DATABASE
+        PrinterInterface.Common.AvailableLabelTypes = PrinterInterface.Common.enUsedLabels.Extended_labels
 
         ' Inizializzazione Macro
         SetupMacros()
@@ -244,7 +242,7 @@ Public Module ModuleMain
         ' NeverUpdate never gets here because CheckUpdate is not called for it. Any other value
         ' shows nothing, and the form is always disposed.
         Select Case UpdateType
-            Case Common.eUpdateType.AskToUpdate
+            Case Common.eUpdateType.AskUpdate
                 Select Case MsgBox(String.Format(ModuleLanguage.Languages.GetValue("0508", "Si desidera aggiornare il programma alla versione") & " {0} ?", e.LastAvailableVersion.Description), MsgBoxStyle.Information Or MsgBoxStyle.YesNo, Common.NomeProgramma)
                     Case MsgBoxResult.Yes
                         f.ShowDialog()

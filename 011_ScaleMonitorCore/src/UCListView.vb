@@ -346,7 +346,7 @@ Partial Public Class UCListView
 
     Private Sub ListViewData_Scrolling(ByVal ScrollOrientation As xListView.ScrollType, ByVal ScrollValue As Integer) Handles ListViewData.Scrolled
         'questo metodo si ha solo per lo scroll orizzontale
-        If ScrollOrientation = ScrollType.SB_HORZ Then
+        If ScrollOrientation = ScrollType.Horizontal Then
             If ListViewData.ScrollBarVisible Then
                 ' While ListViewData reports a visible scroll bar, the header strip is padded by
                 ' one vertical scroll bar width so it can scroll as far as the rows.

@@ -24,6 +24,7 @@ Namespace CustomControls
         Private _ElementWidth As Integer = 10
         Private _ItalicFactor As Single = 0
         Private _Value As String = ""
+        Private _BorderStyle As BorderStyle = BorderStyle.None
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
@@ -101,6 +102,15 @@ Namespace CustomControls
                 Invalidate()
             End Set
         End Property
+        Public Property BorderStyle() As BorderStyle
+            Get
+                Return _BorderStyle
+            End Get
+            Set(ByVal value As BorderStyle)
+                _BorderStyle = value
+                Invalidate()
+            End Set
+        End Property
         Public Property Value() As String
             Get
                 Return _Value
@@ -146,6 +156,11 @@ Namespace CustomControls
                 Dim box As New RectangleF(i * cellW + _ElementPadding.Left, _ElementPadding.Top, cellW - _ElementPadding.Horizontal - _ElementWidth, h)
                 DrawDigit(g, box, digits(i))
             Next
+            If _BorderStyle = BorderStyle.FixedSingle Then
+                ControlPaint.DrawBorder(g, ClientRectangle, ForeColor, ButtonBorderStyle.Solid)
+            ElseIf _BorderStyle = BorderStyle.Fixed3D Then
+                ControlPaint.DrawBorder3D(g, ClientRectangle, Border3DStyle.Sunken)
+            End If
         End Sub
 
         Private Sub DrawDigit(ByVal g As Graphics, ByVal box As RectangleF, ByVal mask As Integer)
