@@ -28,7 +28,7 @@ Module ModuleMain
     End If
     ' When the licence check fails, Main returns without starting the core.
     If CheckLicense(Windows.Forms.Application.ProductName, Windows.Forms.Application.ProductVersion, 822) Then
-      ScaleMonitorCore.Common.AppMode = ScaleMonitorCore.Common.eAppMode.STANDARD
+      ScaleMonitorCore.Common.AppMode = ScaleMonitorCore.Common.eAppMode.WeiMonitor
       ScaleMonitorCore.ModuleMain.Main()
     End If
   End Sub

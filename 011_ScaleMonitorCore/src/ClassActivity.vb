@@ -115,7 +115,7 @@ Public Class ClassActivity
 
     Private _PID As Boolean
 
-    Private _Colonne As List(Of Colonna)
+    Private _Colonne As New List(Of Colonna)
 
     Private _ValoreGrafico As Integer = -1
 

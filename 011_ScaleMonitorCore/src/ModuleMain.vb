@@ -51,6 +51,7 @@ Public Module ModuleMain
         ' fails and is only logged.
         If Not Directory.Exists(AppPath & "\Configuration\SMConfig") Then Directory.CreateDirectory(AppPath & "\Configuration\SMConfig")
         If Not Directory.Exists(AppPath & "\Configuration\Labels") Then Directory.CreateDirectory(AppPath & "\Configuration\Labels")
+        If Not Directory.Exists(AppPath & "\Configuration\SMConfig\Activities") Then Directory.CreateDirectory(AppPath & "\Configuration\SMConfig\Activities")
 
         ' CHECK UPDATE
         UpdateType = Setting.TipoAggiornamento
