@@ -75,6 +75,7 @@ Public Class ClassSettings
     Private _Prodotto As String = Application.ProductName
     Private _MaxScalesNumber As Integer = 0
     Private _ConnectionStringDb As String = String.Empty
+    Private _LiveUpdateServer As String = "http://support.scalevendor.example"
     Private _SoundWeight As Boolean = False
     Private _Phone As String = String.Empty
     Private _Email As String = String.Empty
@@ -139,6 +140,14 @@ Public Class ClassSettings
         End Get
         Set(ByVal value As String)
             _Prodotto = value
+        End Set
+    End Property
+    Public Property LiveUpdateServer() As String
+        Get
+            Return _LiveUpdateServer
+        End Get
+        Set(ByVal value As String)
+            _LiveUpdateServer = value
         End Set
     End Property
     Public Property ConnectionStringDb() As String
@@ -354,7 +363,11 @@ Public Module Common
     Public ReadOnly AppPath As String = Path.GetDirectoryName(Application.ExecutablePath)
     Public ReadOnly LanguageFileName As String = AppPath & "\Configuration\SMConfig\Language.ini"
     Public ReadOnly SettingsFileName As String = AppPath & "\Configuration\SMConfig\Settings.xml"
-    Public ReadOnly LiveUpdateServer As String = "http://support.scalevendor.example"
+    Public ReadOnly Property LiveUpdateServer As String
+        Get
+            Return ClassSettings.DeserializeConfig(SettingsFileName).LiveUpdateServer
+        End Get
+    End Property
     Public ReadOnly PathScript As String = AppPath & "\Configuration\SMConfig\Script.vbs"
     Public NomeProgramma As String = String.Empty
     Public AllowMonitoringMode As Boolean = False
