@@ -114,7 +114,7 @@ Partial Public Class FormWizard
             Me.Text = NomeProgramma & " - " & Languages.GetValue("0300", "Configurazione Guidata")
 
             'Visualizzazione Dati
-            ddlTipoFileSalvataggio.SelectedIndex = 1 'TXT
+            ddlTipoFileSalvataggio.SelectedIndex = 0 'TXT
 
             CaricaEtichette()
             CaricaStampanti()
@@ -148,7 +148,7 @@ Partial Public Class FormWizard
             .DrawLine(Pens.Silver, mb, Me.btnBack.Top - mb, Me.Width - mb * 2, Me.btnBack.Top - mb)
         End With
     End Sub
-    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
 
         Select Case m_stato
             Case eInstallazione.Lingua
@@ -192,7 +192,7 @@ Partial Public Class FormWizard
         End Select
         CaricaPannello()
     End Sub
-    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
 
         Select Case m_stato
             ' In the full wizard, Back on the first step does nothing except redraw the panel.
@@ -250,7 +250,7 @@ Partial Public Class FormWizard
         End If
     End Sub
 
-    Private Sub ddlLingua_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ddlLingua_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ddlLingua.SelectedIndexChanged
         Languages.SetSelectedLanguage(CInt(ddlLingua.SelectedValue))
         Languages.SelectedLanguage.CercaControlli(Me)
         Me.Text = NomeProgramma & " - " & Languages.GetValue("0300", "Configurazione Guidata")
@@ -276,7 +276,7 @@ Partial Public Class FormWizard
     '-----------------------------------------------------------------------------------------------
     '########################### GESTIONE PULSANTI E EVENTI BILANCIA  ############################
     '-----------------------------------------------------------------------------------------------
-    Private Sub btnRicercaManuale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRicercaManuale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRicercaManuale.Click
         ' Manual search starts with Next disabled until a connection test finds a scale.
         btnNext.Enabled = False
         Label14.Text = String.Empty
@@ -284,7 +284,7 @@ Partial Public Class FormWizard
         GroupBox1.Enabled = True
         rdbCOM.Checked = True
     End Sub
-    Private Sub rdbTCPIP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdbTCPIP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbTCPIP.CheckedChanged
         If rdbTCPIP.Checked Then
             UsaTCP = True
             lblIP.Enabled = True
@@ -299,7 +299,7 @@ Partial Public Class FormWizard
             txtPorta.Enabled = False
         End If
     End Sub
-    Private Sub rdbCOM_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdbCOM_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbCOM.CheckedChanged
         If rdbCOM.Checked Then
             UsaCom = True
             Label1.Enabled = True
@@ -326,10 +326,10 @@ Partial Public Class FormWizard
             ddlCOMParita.Enabled = False
         End If
     End Sub
-    Private Sub chk485_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chk485_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk485.CheckedChanged
         txt485.Enabled = chk485.Checked
     End Sub
-    Private Sub txt485_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt485_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt485.KeyPress
         'riconosce solo i numeri
         If Not (e.KeyChar = ChrW(Keys.Back)) Then
             If Not Char.IsNumber(e.KeyChar) Then
@@ -343,7 +343,7 @@ Partial Public Class FormWizard
     '#################################### RICERCA BILANCIA #######################################
     '########################### GESTIONE PULSANTI E EVENTI COMANDI ##############################
     '-----------------------------------------------------------------------------------------------
-    Private Sub btnRicercaAutomatica_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRicercaAutomatica_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRicercaAutomatica.Click
         ' The parent form stays hidden while the search dialog is open and is shown again at the
         ' end.
         btnNext.Enabled = False
@@ -455,7 +455,7 @@ Partial Public Class FormWizard
         End Using
         Me.TopLevelControl.Visible = True
     End Sub
-    Private Sub btnTestConnessione_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTestConnessione_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTestConnessione.Click
 
         Dim _port As CommunicationInterface.InterfacePort = Nothing
         If rdbCOM.Checked Then
@@ -569,7 +569,7 @@ Stop_Search:
         ' Runs on every path except the missing IP/port exit, including the no-scale path.
         _port.Disconnect("")
     End Sub
-    Private Sub btnAdvance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAdvance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdvance.Click
         Using fc As New FormConfiguration
 
 
@@ -595,7 +595,7 @@ Stop_Search:
         _TipoBilancia = ""
         AssegnaNomeBilancia(sender)
     End Sub
-    Private Sub rdbFunzionamentoPC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbFunzionamentoPC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbFunzionamentoPC.CheckedChanged
         If rdbFunzionamentoPC.Checked Then
             pnlFunzionamentoDaPc.Enabled = True
             ' Enabling PC-driven operation defaults to key triggering.
@@ -604,7 +604,7 @@ Stop_Search:
             pnlFunzionamentoDaPc.Enabled = False
         End If
     End Sub
-    Private Sub rdbFunzionamentoBilancia_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbFunzionamentoBilancia_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbFunzionamentoBilancia.CheckedChanged
         lblDaBilancia.Enabled = rdbFunzionamentoBilancia.Checked
         lblSeparatore.Enabled = rdbFunzionamentoBilancia.Checked
         ddlSeparatore.Enabled = rdbFunzionamentoBilancia.Checked
@@ -627,10 +627,10 @@ Stop_Search:
             GroupBox5.Enabled = False
         End If
     End Sub
-    Private Sub chkUseMultilineTerminator_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkUseMultilineTerminator_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMultilineTerminator.CheckedChanged
         txtMultilineTerminator.Enabled = chkMultilineTerminator.Checked
     End Sub
-    Private Sub rdbTastiPC_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdbTastiPC_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbTastiPC.CheckedChanged
         If rdbTastiPC.Checked Then
             GroupBox4.Enabled = True
         Else
@@ -641,7 +641,7 @@ Stop_Search:
         If ddlTastiRichiesta.SelectedIndex < 0 Then ddlTastiRichiesta.SelectedIndex = 0
         If ddlTastiRichiesta2.SelectedIndex < 0 Then ddlTastiRichiesta2.SelectedIndex = 0
     End Sub
-    Private Sub rdbTempoRichiesta_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTempoRichiesta_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTempoPC.CheckedChanged
         If rdbTempoPC.Checked Then
             GroupBox5.Enabled = True
             ' Selecting time-based triggering defaults to the seconds interval.
@@ -655,7 +655,7 @@ Stop_Search:
     ''' An invalid time clears the field instead of cancelling validation, so focus can still leave
     ''' the box.
     ''' </summary>
-    Private Sub TempoGiornaliero_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub TempoGiornaliero_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtInizioTempo.Validating, txtFineTempo.Validating
         Dim Ora As MaskedTextBox = CType(sender, MaskedTextBox)
         If Not OrarioValido(Ora.Text) Then
             Ora.Text = ""
@@ -669,7 +669,7 @@ Stop_Search:
             Return False
         End If
     End Function
-    Private Sub chkGiornalieroTempo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkGiornalieroTempo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGiornalieroTempo.CheckedChanged
         If chkGiornalieroTempo.Checked Then
             Label11.Enabled = True
             Label12.Enabled = True
@@ -688,7 +688,7 @@ Stop_Search:
     '#################################### SALVATAGGIO ############################################
     '###################### GESTIONE PULSANTI E EVENTI COMANDI SALVATAGGIO #######################
     '-----------------------------------------------------------------------------------------------
-    Private Sub chkSalvataggioFile_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSalvataggioFile_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSalvataggioFile.CheckedChanged
         If chkSalvataggioFile.Checked Then
             GroupBox3.Enabled = True
             rdbSalvataggioFileAutomatico.Checked = True
@@ -699,7 +699,7 @@ Stop_Search:
             lblPathFile.Text = ""
         End If
     End Sub
-    Private Sub rdbSalvataggioFileAutomatico_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbSalvataggioFileAutomatico_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbSalvataggioFileAutomatico.CheckedChanged
         If rdbSalvataggioFileAutomatico.Checked Then
             Label9.Enabled = True
             chkSalvataggioFileSeparati.Enabled = True

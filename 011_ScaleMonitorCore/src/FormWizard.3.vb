@@ -29,7 +29,7 @@ Partial Public Class FormWizard
     ''' lowercased: "C:\Data\pesate.txt" with "CSV..." becomes "C:\Data\pesate.csv". Item texts need
     ''' at least three characters.
     ''' </summary>
-    Private Sub ddlTipoFileSalvataggio_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ddlTipoFileSalvataggio_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ddlTipoFileSalvataggio.SelectedIndexChanged
 
         ' devo cambiare il percorso del file
         If m_PathSalvataggioFile <> "" Then
@@ -53,7 +53,7 @@ Partial Public Class FormWizard
     ''' Manual mode asks for a file, automatic mode for a folder; cancelling either dialog keeps the
     ''' previous path.
     ''' </summary>
-    Private Sub btnSelezionaPathSalvataggio_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSelezionaPathSalvataggio_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelezionaPathSalvataggio.Click
 
         ' se è selezionato il tipo di salvataggio manuale
         If rdbSalvataggioFileSelezionato.Checked Then
@@ -98,7 +98,7 @@ Partial Public Class FormWizard
     ''' Creates the Data folder before storing it, so the stored path exists; this runs on both
     ''' checking and unchecking.
     ''' </summary>
-    Private Sub chkSalvataggioFileSeparati_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkSalvataggioFileSeparati_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkSalvataggioFileSeparati.CheckedChanged
 
         ' se non è mai stata creata la directory data la crea
         If Not IO.Directory.Exists(Common.AppPath & "\Data") Then
@@ -110,14 +110,14 @@ Partial Public Class FormWizard
 
     End Sub
 
-    Private Sub chkStampa_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkStampa_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkStampa.CheckedChanged
 
         ' Print options are editable only while printing is enabled.
         gbStampa.Enabled = chkStampa.Checked
 
     End Sub
 
-    Private Sub chkStampaFile_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkStampaFile_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkStampaFile.CheckedChanged
 
         gbStampaFile.Enabled = chkStampaFile.Checked
 
