@@ -215,13 +215,19 @@ Public Class PrinterEditorTests
 
             Answer(newLabel, AddressOf ChooseSerial, AddressOf ClickOk)
             Find(Of ToolStrip)(editor, "ToolStrip1").Items("ToolStripButton2").PerformClick()
+            ' The arrow key moves the new text on the preview, and its panel shows where to.
+            Dim preview As Control = Find(Of Control)(editor, "ULabelPreview1")
+            Dim x As Decimal = Find(Of NumericUpDown)(editor, "nudX").Value
+            preview.GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                preview, New Object() {Message.Create(preview.Handle, &H100, IntPtr.Zero, IntPtr.Zero), Keys.Right})
+            Assert.Equal(x + 1, Find(Of NumericUpDown)(editor, "nudX").Value)
             Answer(save, Sub(f) f.Close())
             name.Text = "Pesata"
             save()
             Assert.Equal({"Pesata"}, Common.GetLabelNames())
             Dim saved As ClassEtichetta = Common.GetLabelFromName("Pesata")
             Assert.Equal(TSC, saved.Model)
-            Assert.Single(saved.LabelTextList)
+            Assert.Equal(CInt(x) + 1, saved.LabelTextList.Single().X)
 
             Answer(newLabel, AddressOf ChooseSerial, AddressOf ClickOk)
             name.Text = "Pesata "

@@ -213,6 +213,7 @@ Partial Class frmEditEtichette
         '
         Me.ULabelPreview1.BackColor = System.Drawing.Color.White
         Me.ULabelPreview1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.ULabelPreview1.ContextMenuStrip = Me.MenuEtichetta
         Me.ULabelPreview1.LabelHeight = 0
         Me.ULabelPreview1.LabelWidth = 0
         Me.ULabelPreview1.Location = New System.Drawing.Point(3, 3)

@@ -310,6 +310,11 @@ Partial Public Class frmEditEtichette
         EliminaCANCToolStripMenuItem.Enabled = Not (_ElementoSelezionato Is Nothing)
     End Sub
 
+    Private Sub ULabelPreview1_EndMoving(ByVal sender As Object, ByVal e As System.EventArgs) Handles ULabelPreview1.EndMoving
+        ' The element panel shows the position the preview has just written.
+        CaricaDatiElemento(_ElementoSelezionato)
+    End Sub
+
     Private Sub SelezionaElementoConMouse(ByVal sender As ULabelPreview, ByVal e As Object) Handles ULabelPreview1.SelezionatoElemento
         CaricaDatiElemento(e)
     End Sub
