@@ -9,11 +9,18 @@ Partial Public Module Common
             Return sResult
         End Get
     End Property
-    Public ReadOnly Property ServerPath() As String
+    ''' <summary>
+    ''' Address of the parser server. It names this machine (the parser server stand-in's default
+    ''' address); a real installation sets the parser server's address here.
+    ''' </summary>
+    Private _ServerPath As String = "http://127.0.0.1:8090"
+    Public Property ServerPath() As String
         Get
-            Dim sResult As String = "http://support.vendor.example"
-            Return sResult
+            Return _ServerPath
         End Get
+        Set(ByVal value As String)
+            _ServerPath = value
+        End Set
     End Property
     Public ReadOnly Property LocalParserDirectory() As String
         Get

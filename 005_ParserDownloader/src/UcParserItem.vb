@@ -50,7 +50,7 @@ Public Class UcParserItem
     Private Sub RefreshValues()
         lblFilename.Text = _parserFile.Filename
         ' Uses 1000-byte kilobytes: 123456 bytes shows "123.46 kb".
-        lblSize.Text = Decimal.Round(_parserFile.Size_byte / 1000, 2) & " kb"
+        lblSize.Text = Decimal.Round(_parserFile.Size_byte / 1000D, 2) & " kb"
         lblPubblicationDate.Text = _parserFile.PubblicationDate.ToShortDateString()
         ManageImage()
     End Sub

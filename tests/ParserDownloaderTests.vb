@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Linq
+Imports System.Threading
+Imports ParserDownloader
+Imports Xunit
+
+''' <summary>
+''' Runs the parser server stand-in (stubs/ParserServer) on loopback over a folder of its own.
+''' </summary>
+Public Class ParserServerFixture
+    Implements IDisposable
+
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Public ReadOnly Url As String = String.Format("http://127.0.0.1:{0}", LiveUpdateTests.FreePort())
+    Private ReadOnly Server As Process
+
+    Public Sub New()
+        Directory.CreateDirectory(Root)
+        File.WriteAllText(Path.Combine(Root, "ALPHA.xml"), New String("a"c, 600))
+        File.WriteAllText(Path.Combine(Root, "BETA.xml"), "<Parser />")
+        Dim Info As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" {2}", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ParserServer.exe"), Root, Url.Split(":"c)(2)))
+        Info.UseShellExecute = False
+        Info.RedirectStandardOutput = True
+        Server = Process.Start(Info)
+        Server.StandardOutput.ReadLine()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Kill()
+        Directory.Delete(Root, True)
+    End Sub
+End Class
+
+Public Class ParserDownloaderTests
+    Implements IClassFixture(Of ParserServerFixture), IDisposable
+
+    Private ReadOnly Server As ParserServerFixture
+
+    Public Sub New(ByVal fixture As ParserServerFixture)
+        Server = fixture
+        ServerPath = Server.Url
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(LocalParserDirectory) Then Directory.Delete(LocalParserDirectory, True)
+    End Sub
+
+    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim Limit As Date = Date.Now.AddSeconds(30)
+        Do While Not done() AndAlso Date.Now < Limit
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Shared Function Local(ByVal name As String) As String
+        Dim FilePath As String = LocalParserDirectory & "\" & name
+        Return If(File.Exists(FilePath), File.ReadAllText(FilePath), Nothing)
+    End Function
+
+    <Fact>
+    Public Sub FormMainListsTheServerParsersAndDownloadsAll()
+        Using Form As New FormMain
+            Form.Show()
+            Dim Items As Control() = Form.Controls.Find("pnlParsers", False)(0).Controls.Cast(Of Control).ToArray()
+            Assert.Equal({"ALPHA.xml", "BETA.xml"}, Items.Select(Function(i) i.Controls("lblFilename").Text))
+            Assert.Equal("0.6 kb", Items(0).Controls("lblSize").Text)
+            Assert.Equal(Date.Today.ToShortDateString(), Items(1).Controls("lblPubblicationDate").Text)
+
+            CType(Form.Controls("btnDownloadAll"), Button).PerformClick()
+            WaitFor(Function() Items.All(Function(i) Not CType(i, UcParserItem).Downloading))
+        End Using
+        Assert.Equal(New String("a"c, 600), Local("ALPHA.xml"))
+        Assert.Equal("<Parser />", Local("BETA.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub StartDownloadWritesTheFileIntoTheParserFolder()
+        Dim ParserFile As sParserFile = GetParserFileOnServer()(0)
+        Using Item As New UcParserItem(ParserFile)
+            Item.StartDownload()
+            Assert.True(Item.Downloading)
+            WaitFor(Function() Not Item.Downloading)
+        End Using
+        Assert.Equal(New String("a"c, 600), Local("ALPHA.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub ServerUpOrDown()
+        Assert.True(CheckServerConnection())
+        ServerPath = String.Format("http://127.0.0.1:{0}", LiveUpdateTests.FreePort())
+        Assert.False(CheckServerConnection())
+        Assert.Empty(GetParserFileOnServer())
+    End Sub
+
+    <Fact>
+    Public Sub PageLinesBecomeAbsoluteAddressesWithSizeAndDate()
+        ServerPath = "http://127.0.0.1:1"
+        Dim Files As List(Of sParserFile) = ManageHttpResponsePage("Parsers/A.xml" & vbTab & "1234" & vbTab & "2025-03-04" & vbCrLf & vbCrLf &
+                                                                   "http://127.0.0.1:2/x/B.xml" & vbTab & "5" & vbTab & "2024-12-31")
+        Assert.Equal({"http://127.0.0.1:1/Parsers/A.xml", "http://127.0.0.1:2/x/B.xml"}, Files.Select(Function(f) f.Filepath))
+        Assert.Equal({"A.xml", "B.xml"}, Files.Select(Function(f) f.Filename))
+        Assert.Equal({1234, 5}, Files.Select(Function(f) f.Size_byte))
+        Assert.Equal({New Date(2025, 3, 4), New Date(2024, 12, 31)}, Files.Select(Function(f) f.PubblicationDate))
+        Assert.ThrowsAny(Of Exception)(Function() ManageHttpResponsePage("Parsers/A.xml" & vbTab & "1234"))
+    End Sub
+
+End Class
