@@ -192,4 +192,30 @@ Public Class CommunicationTests
         Assert.Equal("Bil1", ClassScale.GetDescription(path))
         Assert.Null(New ClassDeSerConfiguration().DeSerializeConfig(path & ".missing", Nothing))
     End Sub
+    <Fact>
+    Public Sub SocketServerPassesClientCommandsToTheScale()
+        Dim free As New TcpListener(IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, IPEndPoint).Port
+        free.Stop()
+        Using server As New TestScale()
+            Dim scale As ClassScale = TcpScale(server.Port, Nothing)
+            scale.ListenerUseListener = True
+            scale.ListenerTCPPort = port
+            scale.Go()
+            Using client As New TcpClient("127.0.0.1", port)
+                Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("ZERO" & vbCrLf)
+                client.GetStream().Write(bytes, 0, bytes.Length)
+                Dim answer As String = ""
+                Assert.True(WaitFor(Function()
+                                        If client.Available > 0 Then answer &= New IO.StreamReader(client.GetStream()).ReadLine()
+                                        Return answer <> ""
+                                    End Function, 10))
+                Assert.Equal("OK", answer)
+            End Using
+            scale.StopListen()
+            Assert.Throws(Of SocketException)(Sub() Call New TcpClient("127.0.0.1", port).Close())
+            scale.Disconnect()
+        End Using
+    End Sub
 End Class

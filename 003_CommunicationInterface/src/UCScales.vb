@@ -1940,6 +1940,7 @@ Public Class UCScales
     End Sub
 
     Private Sub OnGotNewScale(ByRef _Scale As ClassScale, ByVal _ConfigurationFileName As String) Handles Scales.GotNewScale
+        _Scale = New ClassDeSerConfiguration().DeSerializeConfig(_ConfigurationFileName, _Scale)
         RaiseEvent GotNewScale(_Scale, _ConfigurationFileName)
     End Sub
 
