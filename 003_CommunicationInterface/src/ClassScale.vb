@@ -466,18 +466,22 @@ Public Class ClassScale
     End Sub
 
     Private Sub _Listener_GotCommand(ByVal Client As Socket, ByVal Command As String) Handles _Listener.GotCommand
-        _ClientQueue.AddClient(Client, Command, ClassClientQueue.State.IsWaiting)
+        SyncLock _ClientQueue
+            _ClientQueue.AddClient(Client, Command, ClassClientQueue.State.IsWaiting)
+        End SyncLock
         EnqueueCommand(New ClassEnqueueableCommand(Command, True, CommandTimeout()))
     End Sub
 
     Private Sub SendToClients(ByVal Command As String, ByVal Answer As String)
         If _Listener Is Nothing OrElse _ClientQueue.ClientQueue Is Nothing Then Exit Sub
-        For Each _Client As ClassClientInQueue In _ClientQueue.ClientQueue.ToArray
-            If _Client.State = ClassClientInQueue.ClientState.IsWaiting AndAlso _Client.Command = Command Then
-                _Listener.SendAnswer(_Client.Client, Answer)
-                _ClientQueue.ClientQueue.Remove(_Client)
-            End If
-        Next
+        SyncLock _ClientQueue
+            For Each _Client As ClassClientInQueue In _ClientQueue.ClientQueue.ToArray
+                If _Client.State = ClassClientInQueue.ClientState.IsWaiting AndAlso _Client.Command = Command Then
+                    _Listener.SendAnswer(_Client.Client, Answer)
+                    _ClientQueue.ClientQueue.Remove(_Client)
+                End If
+            Next
+        End SyncLock
     End Sub
 
     Private Sub _Listener_OnLine() Handles _Listener.OnLine

@@ -2,9 +2,10 @@ Imports System.Net
 Imports System.Net.Sockets
 
 ''' <summary>
-''' Finds Ethernet-to-serial device servers by the announcements they send to UDP port
-''' DISCOVERY_PORT: for TimeoutSeconds every announcing address is reported once through
-''' FindDevice, typed by the name in its text (Digi or SethDin). The search itself sends nothing.
+''' Finds Ethernet-to-serial device servers: StartSearch sends one "DISCOVER" datagram to UDP port
+''' DISCOVERY_PORT of the search address and, for TimeoutSeconds, reports each device that answers
+''' once through FindDevice, typed by the name in its answer (Digi or SethDin). The search address is
+''' the setting EthSearchDevice.Address of the program's .config file, the local broadcast when unset.
 ''' </summary>
 Public Class EthSearchDevice
 
@@ -35,10 +36,15 @@ Public Class EthSearchDevice
     ''' </summary>
     Public Sub StartSearch(ByVal DeviceType As eDeviceType)
         Dim _Found As New List(Of String)
+        Dim _Address As String = System.Configuration.ConfigurationManager.AppSettings("EthSearchDevice.Address")
+        If String.IsNullOrEmpty(_Address) Then _Address = IPAddress.Broadcast.ToString
         _Stop = False
         RaiseEvent SearchStarted()
         Try
-            Using _Udp As New UdpClient(DISCOVERY_PORT)
+            Using _Udp As New UdpClient(0)
+                _Udp.EnableBroadcast = True
+                Dim _Query As Byte() = System.Text.Encoding.ASCII.GetBytes("DISCOVER")
+                _Udp.Send(_Query, _Query.Length, New IPEndPoint(IPAddress.Parse(_Address), DISCOVERY_PORT))
                 Dim _End As Date = Now.AddSeconds(TimeoutSeconds)
                 Do While Not _Stop AndAlso Now < _End
                     If _Udp.Available > 0 Then
