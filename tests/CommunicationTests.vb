@@ -21,6 +21,11 @@ Friend Class TestScale
     Public ReadOnly Received As New List(Of String)
     Public Connections As Integer
 
+    ''' <summary>
+    ''' When set, every client also gets a record unasked every 100 ms.
+    ''' </summary>
+    Public Push As Boolean
+
     Public Sub New(ParamArray Addresses As String())
         _Addresses = Addresses
         _Listener.Start()
@@ -51,6 +56,16 @@ Friend Class TestScale
 
     Private Sub Serve(ByVal client As TcpClient)
         Try
+            If Push Then
+                Dim pusher As New Threading.Thread(Sub()
+                                                       Dim record As Byte() = Text.Encoding.ASCII.GetBytes("ST,    20.000kg,    20.000kg,     0.000kg" & vbCrLf)
+                                                       Do While client.Connected
+                                                           client.GetStream().Write(record, 0, record.Length)
+                                                           Threading.Thread.Sleep(100)
+                                                       Loop
+                                                   End Sub) With {.IsBackground = True}
+                pusher.Start()
+            End If
             Dim reader As New IO.StreamReader(client.GetStream())
             Do
                 Dim frame As String = reader.ReadLine()
@@ -215,6 +230,25 @@ Public Class CommunicationTests
             End Using
             scale.StopListen()
             Assert.Throws(Of SocketException)(Sub() Call New TcpClient("127.0.0.1", port).Close())
+            scale.Disconnect()
+        End Using
+    End Sub
+    <Fact>
+    Public Sub ListenOnlyScaleParsesWhatItIsSentAndKeepsTheLineAlive()
+        Dim collector As New ClassScales
+        Dim nets As New List(Of String)
+        AddHandler collector.GotScaleData, Sub(item, name, value, values, parser)
+                                               If name = "RALL" Then nets.Add(values(3))
+                                           End Sub
+        Using server As New TestScale() With {.Push = True}
+            Dim scale As ClassScale = TcpScale(server.Port, collector)
+            scale.OnlyListen = True
+            scale.UseKeepAliveCommand = True
+            scale.Go()
+            Assert.True(WaitFor(Function() nets.Count >= 3, 10))
+            Assert.Equal("    20.000", nets(0))
+            Assert.True(WaitFor(Function() server.Received.FindAll(Function(r) r = "VER").Count >= 2, 10))
+            Assert.DoesNotContain("RALL", server.Received)
             scale.Disconnect()
         End Using
     End Sub

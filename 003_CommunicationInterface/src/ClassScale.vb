@@ -189,7 +189,7 @@ Public Class ClassScale
 
         If ExpertMode Then
             SetParser(ClassParser.LoadExpertMode(ParserXMLFile))
-        ElseIf Not OnlyListen Then
+        Else
             EnqueueCommand(New ClassEnqueueableCommand("VER", True, CommandTimeout()))
         End If
 
@@ -382,7 +382,9 @@ Public Class ClassScale
 
         Dim _Sent As String = String.Empty
         If _Waiting IsNot Nothing Then _Sent = _Waiting.Command
-        If _Sent = "VER" AndAlso Answer.StartsWith("VER,") AndAlso Not ExpertMode Then SetParser(ClassParser.Load(Answer))
+        ' A scale that only talks may answer VER after its own data, so an answer to VER is taken
+        ' whenever it comes while the parser is missing.
+        If Not ExpertMode AndAlso Answer.StartsWith("VER,") AndAlso (_Sent = "VER" OrElse Parser Is Nothing) Then SetParser(ClassParser.Load(Answer))
 
         Dim _CommandName As String = String.Empty
         Dim _Values As New List(Of String)
