@@ -299,7 +299,6 @@ Public Class ClassScale
 
     Private Sub Send(ByVal Command As ClassEnqueueableCommand)
         Log("> " & Command.Command)
-        _Buffer = String.Empty
         _Received = False
         _SentAt = Environment.TickCount
         ' A scale on a shared 485 line always waits, so the line is handed on only by its answer or
