@@ -189,7 +189,7 @@ Public Class ClassScale
 
         If ExpertMode Then
             SetParser(ClassParser.LoadExpertMode(ParserXMLFile))
-        ElseIf Not OnlyListen Then
+        Else
             EnqueueCommand(New ClassEnqueueableCommand("VER", True, CommandTimeout()))
         End If
 
@@ -299,7 +299,6 @@ Public Class ClassScale
 
     Private Sub Send(ByVal Command As ClassEnqueueableCommand)
         Log("> " & Command.Command)
-        _Buffer = String.Empty
         _Received = False
         _SentAt = Environment.TickCount
         ' A scale on a shared 485 line always waits, so the line is handed on only by its answer or
@@ -382,7 +381,9 @@ Public Class ClassScale
 
         Dim _Sent As String = String.Empty
         If _Waiting IsNot Nothing Then _Sent = _Waiting.Command
-        If _Sent = "VER" AndAlso Answer.StartsWith("VER,") AndAlso Not ExpertMode Then SetParser(ClassParser.Load(Answer))
+        ' A scale that only talks may answer VER after its own data, so an answer to VER is taken
+        ' whenever it comes while the parser is missing.
+        If Not ExpertMode AndAlso Answer.StartsWith("VER,") AndAlso (_Sent = "VER" OrElse Parser Is Nothing) Then SetParser(ClassParser.Load(Answer))
 
         Dim _CommandName As String = String.Empty
         Dim _Values As New List(Of String)
@@ -466,18 +467,22 @@ Public Class ClassScale
     End Sub
 
     Private Sub _Listener_GotCommand(ByVal Client As Socket, ByVal Command As String) Handles _Listener.GotCommand
-        _ClientQueue.AddClient(Client, Command, ClassClientQueue.State.IsWaiting)
+        SyncLock _ClientQueue
+            _ClientQueue.AddClient(Client, Command, ClassClientQueue.State.IsWaiting)
+        End SyncLock
         EnqueueCommand(New ClassEnqueueableCommand(Command, True, CommandTimeout()))
     End Sub
 
     Private Sub SendToClients(ByVal Command As String, ByVal Answer As String)
         If _Listener Is Nothing OrElse _ClientQueue.ClientQueue Is Nothing Then Exit Sub
-        For Each _Client As ClassClientInQueue In _ClientQueue.ClientQueue.ToArray
-            If _Client.State = ClassClientInQueue.ClientState.IsWaiting AndAlso _Client.Command = Command Then
-                _Listener.SendAnswer(_Client.Client, Answer)
-                _ClientQueue.ClientQueue.Remove(_Client)
-            End If
-        Next
+        SyncLock _ClientQueue
+            For Each _Client As ClassClientInQueue In _ClientQueue.ClientQueue.ToArray
+                If _Client.State = ClassClientInQueue.ClientState.IsWaiting AndAlso _Client.Command = Command Then
+                    _Listener.SendAnswer(_Client.Client, Answer)
+                    _ClientQueue.ClientQueue.Remove(_Client)
+                End If
+            Next
+        End SyncLock
     End Sub
 
     Private Sub _Listener_OnLine() Handles _Listener.OnLine
