@@ -64,7 +64,7 @@ Public Class LanguageTests
             Assert.Equal("Start", tagged.Text)
             Assert.Equal("Peso", untagged.Text)
             Assert.Equal("File", top.Text)
-            Assert.Equal("Open", top.DropDownItems(0).Text)
+            Assert.Equal("File", top.ToolTipText)
         End Using
     End Sub
 End Class

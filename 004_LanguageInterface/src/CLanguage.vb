@@ -108,7 +108,7 @@ Public Class CLanguage
     ''' fallback. Untagged controls keep their design-time text.
     ''' </summary>
     Public Sub CercaControlli(ByRef myCtl As Control)
-        If TypeOf myCtl Is ToolStrip AndAlso Not TypeOf myCtl Is MenuStrip Then
+        If TypeOf myCtl Is ToolStrip Then
             Dim myToolStrip As ToolStrip = CType(myCtl, ToolStrip)
             Dim subToolStripMenuItem As ToolStripItem = Nothing
             For Each subToolStripMenuItem In myToolStrip.Items
