@@ -35,7 +35,7 @@ Partial Public Class Form1
     Private _VNCPath As String = EnvironmentFolderPath & "\Assistance\assistance_server.exe"
     Private _INIPath As String = EnvironmentFolderPath & "\Assistance\UltraVNC.ini"
     Private _PreDownloadedTVPath As String = AppPath & "\TeamViewer.exe"
-    Private _mstscPath As String = "C:\Windows\system32\mstsc.exe"
+    Private _mstscPath As String = My.Settings.mstscPath
     Private _TemporaryDownloadedTVPath As String = EnvironmentFolderPath & "\Assistance\TeamViewer.temp"
     Private _DownloadedTVPath As String = EnvironmentFolderPath & "\Assistance\TeamViewer.exe"
     Private ReadOnly Property AppPath As String
@@ -50,16 +50,16 @@ Partial Public Class Form1
     End Property
     Private ReadOnly Property TV_URL As String
         Get
-            Return "http://www.vendor.example/TeamViewer.exe"
+            Return My.Settings.TeamViewerUrl
         End Get
     End Property
     Private _VNCProc As Process = Nothing
     Private Sub Initialize()
-        btnLine1.Tag = New sAssistenceLine("Linea 1", "203.0.113.10", "5500", "192.168.30.227", "ASSISTENZA1", "assistenza1.vendor.example", "jalnotro")
-        btnLine2.Tag = New sAssistenceLine("Linea 2", "203.0.113.10", "5501", "192.168.30.228", "ASSISTENZA2", "assistenza2.vendor.example", "jalnotro")
-        btnLine3.Tag = New sAssistenceLine("Linea 3", "203.0.113.20", "5500", "192.168.16.219", "ASSISTENZA3", "assistenza3.vendor.example", "assistenza3")
-        btnLine4.Tag = New sAssistenceLine("Linea 4", "203.0.113.20", "5501", "192.168.16.220", "ASSISTENZA4", "assistenza4.vendor.example", "assistenza4")
-        btnLine5.Tag = New sAssistenceLine("Linea 5", "203.0.113.10", "5502", "192.168.30.229", "ASSISTENZA5", "assistenza5.vendor.example", "assistenza5")
+        btnLine1.Tag = New sAssistenceLine("Linea 1", My.Settings.Repeater1, "5500", My.Settings.Line1Local, "ASSISTENZA1", My.Settings.Line1Network, "jalnotro")
+        btnLine2.Tag = New sAssistenceLine("Linea 2", My.Settings.Repeater1, "5501", My.Settings.Line2Local, "ASSISTENZA2", My.Settings.Line2Network, "jalnotro")
+        btnLine3.Tag = New sAssistenceLine("Linea 3", My.Settings.Repeater2, "5500", My.Settings.Line3Local, "ASSISTENZA3", My.Settings.Line3Network, "assistenza3")
+        btnLine4.Tag = New sAssistenceLine("Linea 4", My.Settings.Repeater2, "5501", My.Settings.Line4Local, "ASSISTENZA4", My.Settings.Line4Network, "assistenza4")
+        btnLine5.Tag = New sAssistenceLine("Linea 5", My.Settings.Repeater1, "5502", My.Settings.Line5Local, "ASSISTENZA5", My.Settings.Line5Network, "assistenza5")
         cmdRemote1.Tag = btnLine1.Tag
         cmdRemote2.Tag = btnLine2.Tag
         cmdRemote3.Tag = btnLine3.Tag
@@ -226,7 +226,7 @@ Partial Public Class Form1
         Dim connesso As Boolean = False
         Try
             Dim tempClient As New Sockets.TcpClient
-            Dim result = tempClient.BeginConnect("testvnc.vendor.example", port, Nothing, Nothing)
+            Dim result = tempClient.BeginConnect(My.Settings.PortCheckHost, port, Nothing, Nothing)
             For i = 1 To 10
                 If tempClient.Connected Then Exit For
                 Threading.Thread.Sleep(1000)
@@ -256,7 +256,7 @@ Partial Public Class Form1
         Dim req As HttpWebRequest = Nothing
         Dim resp As HttpWebResponse = Nothing
         Try
-            req = WebRequest.Create("http://assistenza.vendor.example/LineStatus.aspx?Nome=" & LineName)
+            req = WebRequest.Create(My.Settings.LineStatusUrl & LineName)
             req.Timeout = 10000
             'IF SERVER IS DOWN
             resp = req.GetResponse
@@ -269,6 +269,7 @@ Partial Public Class Form1
         Catch ex As Exception
         Finally
             If resp IsNot Nothing Then
+                resp.Close()
                 resp = Nothing
             End If
             If req IsNot Nothing Then
@@ -468,6 +469,7 @@ Partial Public Class Form1
             Dim bytesBuffer(511) As Byte
             Do While ReadedBytes < TotalBytes
                 chunk = allStream.Read(bytesBuffer, 0, bytesBuffer.Length)
+                If chunk = 0 Then Throw New IOException("Connection closed before the whole file came")
                 strFile.Write(bytesBuffer, 0, chunk)
                 ReadedBytes += chunk
                 bwTVDownload.ReportProgress(0)

@@ -1,0 +1,1 @@
+Public Class FlatProgressBar : Inherits SelraVio.FlatProgressBar : End Class

@@ -1,0 +1,1 @@
+Public Class SYButton : Inherits SelraVio.SYButton : End Class
