@@ -42,11 +42,18 @@ Public Class AssistanceTests
     Private ReadOnly Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Assistance")
     Private ReadOnly Form As New Form1
 
+    Public Sub New()
+        Directory.CreateDirectory(Folder)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Form.IsDisposed Then Form.Close() : Form.Dispose()
         For Each Program As String In {"assistance_server", "TeamViewer"}
             If File.Exists(Path.Combine(Folder, Program & ".pid")) Then
-                Process.GetProcessById(CInt(File.ReadAllText(Path.Combine(Folder, Program & ".pid")))).Kill()
+                Try
+                    Process.GetProcessById(CInt(File.ReadAllText(Path.Combine(Folder, Program & ".pid")))).Kill()
+                Catch ex As ArgumentException
+                End Try
                 File.Delete(Path.Combine(Folder, Program & ".pid"))
             End If
         Next
@@ -94,8 +101,8 @@ Public Class AssistanceTests
             Assert.Equal({"Linea 1", "Linea 2", "Offline"}, {Member("btnLine1").Text, Member("btnLine2").Text, Member("btnLine3").Text})
         End Using
         ' Server down and its port closed: unknown line, not reachable.
-        Assert.True(WaitFor(Function() Led(1) = Black AndAlso Led(3) = Black, 60))
-        Assert.Equal("Linea 3", Member("btnLine3").Text)
+        Assert.True(WaitFor(Function() Led(1) = Black AndAlso Member("btnLine3").Text = "Linea 3", 60))
+        Assert.Equal(Black, Led(3))
     End Sub
 
     <Fact>
@@ -114,6 +121,7 @@ Public Class AssistanceTests
         Assert.False(Vnc.HasExited)
         Run("KillAssistance")
         Assert.True(Vnc.WaitForExit(10000))
+        CType(Member("NotifyIcon1"), NotifyIcon).Visible = False
     End Sub
 
     <Fact>
@@ -171,6 +179,7 @@ Public Class AssistanceTests
         Run("RunTeamViewer")
         Assert.True(WaitFor(Function() Member("lblTVDownloadStatus").Text = "Connection error", 30))
         Cut.Stop()
+        Assert.Equal(3000, New FileInfo(Path.Combine(Folder, "TeamViewer.temp")).Length)
         Assert.False(File.Exists(Path.Combine(Folder, "TeamViewer.exe")))
     End Sub
 
