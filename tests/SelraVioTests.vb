@@ -260,6 +260,33 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub ScrollButtonsTurnTheWheelOnTheList()
+        Using frm As New Form() With {.StartPosition = FormStartPosition.Manual, .Location = New Point(0, 0), .Size = New Size(400, 450)},
+              sc As New UCScroll() With {.SCROLL_WEIGHT = 3}
+            frm.Controls.Add(sc)
+            frm.Show()
+            sc.DataSource = Enumerable.Range(1, 30).Select(Function(i) "item " & i).ToList()
+            ' X sends a wheel turn to the window under the pointer.
+            Cursor.Position = sc.List.PointToScreen(New Point(20, 20))
+            CType(Member(sc, "btnDown"), Button).PerformClick()
+            Dim until As Date = Now.AddSeconds(3)
+            While sc.List.TopIndex = 0 AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
+            Dim down As Integer = sc.List.TopIndex
+            Assert.True(down > 0)
+            CType(Member(sc, "btnUp"), Button).PerformClick()
+            until = Now.AddSeconds(3)
+            While sc.List.TopIndex = down AndAlso Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
+            Assert.True(sc.List.TopIndex < down)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ComboHeightSetsItsFontSize()
         Using frm As New Form(), combo As New MyCombo()
             frm.Controls.Add(combo)
@@ -302,6 +329,49 @@ Public Class SelraVioTests
                     ' Esc gives back the text the box had; Enter keeps what was typed.
                     Assert.Equal(If(key = Keys.Escape, "old", "new"), box.Text)
                 Next
+            Finally
+                SelraVio.Common.TouchScreenMode = False
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyboardKeysTypeIntoTheTarget()
+        Using frm As New Form(), box As New SYTextBox()
+            frm.Controls.Add(box)
+            frm.Show()
+            SelraVio.Common.TouchScreenMode = True
+            Try
+                Dim stage As Integer = 0
+                Dim waited As Integer = 0
+                Using WhileModal(Function()
+                                     Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
+                                     If kb Is Nothing Then Return False
+                                     kb.Refresh()
+                                     Dim rects = CType(Member(kb, "rect_array"), Rectangle()())
+                                     Dim chars = CType(Member(kb, "char_array"), String()())
+                                     Dim find = Function(s As String) As Point
+                                                    For i As Integer = 0 To chars.Length - 1
+                                                        Dim j As Integer = Array.IndexOf(chars(i), s)
+                                                        If j >= 0 Then Return New Point(rects(i)(j).X + rects(i)(j).Width \ 2, rects(i)(j).Y + rects(i)(j).Height \ 2)
+                                                    Next
+                                                    Return Point.Empty
+                                                End Function
+                                     If stage = 0 Then
+                                         ' A touch puts the pointer on the key; X sends the key to the window under it.
+                                         Cursor.Position = kb.PointToScreen(find("a"))
+                                         Click(kb, find("a"))
+                                         stage = 1
+                                         Return False
+                                     End If
+                                     waited += 1
+                                     If box.Text = "" AndAlso waited < 20 Then Return False
+                                     Click(kb, find("@[ENTER]"))
+                                     Return True
+                                 End Function)
+                    box.SimulateMouseClick()
+                End Using
+                Assert.Equal("a", box.Text)
             Finally
                 SelraVio.Common.TouchScreenMode = False
             End Try
