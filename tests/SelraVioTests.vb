@@ -379,6 +379,34 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub TastieraRaisesKeysAndNumericModeKeepsTheSeparatorKey()
+        Using frm As New Form(), kb As New UcTastiera()
+            frm.Controls.Add(kb)
+            frm.Show()
+            Dim typed As String = ""
+            Dim deletes As Integer = 0
+            AddHandler kb.KeyboardButtonPressed, Sub(s As Object, k As Char) typed &= k
+            AddHandler kb.KeyboardButtonDeletePressed, Sub(s As Object) deletes += 1
+            Dim keys As Control.ControlCollection = CType(Member(kb, "pnlKeyboard"), Control).Controls
+            CType(keys("SyButton24"), SYButton).PerformClick()
+            CType(keys("btnNum7"), SYButton).PerformClick()
+            CType(keys("btnDelete"), SYButton).PerformClick()
+            Assert.Equal("A7", typed)
+            Assert.Equal(1, deletes)
+
+            Dim comma As Boolean = (SelraVio.Common.DecimalSeparator() = ",")
+            kb.KeyboardType = UcTastiera.eKeyboardType.Numeric
+            Assert.False(keys("SyButton24").Enabled)
+            Assert.True(keys("btnNum7").Enabled)
+            Assert.True(keys("btnDelete").Enabled)
+            Assert.Equal(comma, keys("btnVirgola").Enabled)
+            Assert.Equal(Not comma, keys("btnPunto").Enabled)
+            kb.KeyboardType = UcTastiera.eKeyboardType.NumericOnlyInteger
+            Assert.False(keys("btnVirgola").Enabled OrElse keys("btnPunto").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TouchComboPicksFromTheListForm()
         Using frm As New Form(), combo As New SYComboBox() With {.isTouch = True}
             combo.Items.AddRange({"a", "b", "c"})
