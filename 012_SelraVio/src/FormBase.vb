@@ -106,9 +106,10 @@ Partial Public Class FormBase
     ''' pointer is over it) above the controls' area, and a frame round the form.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        MyBase.OnPaint(e)
         If b_recalculate OrElse m_caption_font Is Nothing Then Recalculate()
         Dim g As Graphics = e.Graphics
+        ' Forms that set ControlStyles.Opaque get no background painted, so it is painted here.
+        g.Clear(BackColor)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
@@ -133,6 +134,7 @@ Partial Public Class FormBase
         Using pen As New Pen(SystemColors.ActiveBorder)
             g.DrawRectangle(pen, m_rect)
         End Using
+        MyBase.OnPaint(e)
     End Sub
 
     Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)

@@ -694,16 +694,16 @@ Public Class FormKeyboard
 
     ''' <summary>
     ''' Width of a key in slots of w_rect_min: the wide keys of the first and last rows take more
-    ''' than one slot, and the space bar four.
+    ''' than one slot, and the space bar three and a half.
     ''' </summary>
     Private Function KeySlots(ByVal str As String) As Decimal
         Select Case str
-            Case "@[SHIFT]", "@[DEL]", "@[ESC]", "@[NUM]"
+            Case "@[SHIFT]", "@[DEL]", "@[ESC]"
                 Return 1.5D
-            Case "@[ENTER]"
+            Case "@[NUM]", "@[ENTER]"
                 Return 2D
             Case "@[SPACE]"
-                Return 4D
+                Return 3.5D
             Case Else
                 Return 1D
         End Select
