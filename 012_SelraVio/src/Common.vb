@@ -42,9 +42,11 @@ Public Module Common
     End Sub
 
     ''' <summary>
-    ''' Opens the on-screen keyboard on the target; the call returns when the keyboard closes.
+    ''' Opens the on-screen keyboard on the target; the call returns when the keyboard closes. A
+    ''' target already on the keyboard (its parent is the FormKeyboard) opens no second one.
     ''' </summary>
     Public Sub ManageKeyboard(ByVal target As Control, ByVal parent As Control)
+        If TypeOf parent Is FormKeyboard Then Exit Sub
         Using frm As New FormKeyboard(target)
             frm.ShowDialog(If(parent Is Nothing, Nothing, parent.FindForm()))
         End Using
