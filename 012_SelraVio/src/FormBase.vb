@@ -93,7 +93,9 @@ Partial Public Class FormBase
         m_image = Nothing
         Dim textX As Integer = m_rect_Caption.X + m_margin_caption.Left
         If Me.Icon IsNot Nothing Then
-            m_image = New Bitmap(Me.Icon.ToBitmap(), innerHeight, innerHeight)
+            Using ico As Bitmap = Me.Icon.ToBitmap()
+                m_image = New Bitmap(ico, innerHeight, innerHeight)
+            End Using
             m_image_location = New Point(textX, m_rect_Caption.Y + m_margin_caption.Top)
             textX += innerHeight + m_margin_caption.Left
         End If
