@@ -43,6 +43,15 @@ Public Class SelraVioTests
         Return If(e.Handled, Nothing, CStr(e.KeyChar))
     End Function
 
+    ''' <summary>Handles the window messages that come in the next milliseconds.</summary>
+    Private Shared Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
     ''' <summary>Runs check on the UI thread, every 100 ms, while a modal dialog is open.</summary>
     Private Shared Function WhileModal(ByVal check As Func(Of Boolean)) As Timer
         Dim t As New Timer With {.Interval = 100}
@@ -261,27 +270,21 @@ Public Class SelraVioTests
 
     <Fact>
     Public Sub ScrollButtonsTurnTheWheelOnTheList()
-        Using frm As New Form() With {.StartPosition = FormStartPosition.Manual, .Location = New Point(0, 0), .Size = New Size(400, 450)},
+        ' Away from where the other tests' windows open, since X sends a wheel turn to the window
+        ' under the pointer.
+        Using frm As New Form() With {.StartPosition = FormStartPosition.Manual, .Location = New Point(850, 550), .Size = New Size(400, 450)},
               sc As New UCScroll() With {.SCROLL_WEIGHT = 3}
             frm.Controls.Add(sc)
             frm.Show()
             sc.DataSource = Enumerable.Range(1, 30).Select(Function(i) "item " & i).ToList()
-            ' X sends a wheel turn to the window under the pointer.
+            Pump(300)
             Cursor.Position = sc.List.PointToScreen(New Point(20, 20))
             CType(Member(sc, "btnDown"), Button).PerformClick()
-            Dim until As Date = Now.AddSeconds(3)
-            While sc.List.TopIndex = 0 AndAlso Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            End While
+            Pump(500)
             Dim down As Integer = sc.List.TopIndex
             Assert.True(down > 0)
             CType(Member(sc, "btnUp"), Button).PerformClick()
-            until = Now.AddSeconds(3)
-            While sc.List.TopIndex = down AndAlso Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            End While
+            Pump(500)
             Assert.True(sc.List.TopIndex < down)
         End Using
     End Sub
@@ -358,9 +361,10 @@ Public Class SelraVioTests
                                                     Return Point.Empty
                                                 End Function
                                      If stage = 0 Then
-                                         ' A touch puts the pointer on the key; X sends the key to the window under it.
-                                         Cursor.Position = kb.PointToScreen(find("a"))
-                                         Click(kb, find("a"))
+                                         ' A touch puts the pointer on the key; X sends the key to the window under
+                                         ' it. "p" ends the top row, away from where other tests' windows open.
+                                         Cursor.Position = kb.PointToScreen(find("p"))
+                                         Click(kb, find("p"))
                                          stage = 1
                                          Return False
                                      End If
@@ -371,7 +375,7 @@ Public Class SelraVioTests
                                  End Function)
                     box.SimulateMouseClick()
                 End Using
-                Assert.Equal("a", box.Text)
+                Assert.Equal("p", box.Text)
             Finally
                 SelraVio.Common.TouchScreenMode = False
             End Try
