@@ -208,6 +208,27 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub AnagBaseInInsertOnlyModeStartsANewRecordAndSavesWithOk()
+        Using frm As New FormAnagBase()
+            Dim events As New List(Of String)
+            AddHandler frm.OnNew, Sub(ByRef Cancel As Boolean) events.Add("new")
+            AddHandler frm.OnSave, Sub(ByRef Cancel As Boolean) events.Add("save")
+            AddHandler frm.OnUndo, Sub(ByRef Cancel As Boolean) events.Add("undo")
+            ' As the screens that inherit the form set it.
+            frm.MinimumSize = New Size(700, 500)
+            frm.SetInsertOnlyMode()
+            frm.Show()
+            Pump(200)
+            Assert.False(CType(Member(frm, "pnlButtons"), Control).Visible)
+            Assert.True(CType(Member(frm, "btnSave"), Button).Enabled)
+            CType(Member(frm, "btnOk"), Button).PerformClick()
+            Pump(200)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal({"new", "save", "undo"}, events.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CloseButtonOfTouchFormClosesItUnlessCancelled()
         Using frm As New FormAnagBaseTouch()
             frm.Show()
