@@ -43,6 +43,15 @@ Public Class SelraVioTests
         Return If(e.Handled, Nothing, CStr(e.KeyChar))
     End Function
 
+    ''' <summary>Handles the window messages that come in the next milliseconds.</summary>
+    Private Shared Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
     ''' <summary>Runs check on the UI thread, every 100 ms, while a modal dialog is open.</summary>
     Private Shared Function WhileModal(ByVal check As Func(Of Boolean)) As Timer
         Dim t As New Timer With {.Interval = 100}
@@ -199,6 +208,27 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub AnagBaseInInsertOnlyModeStartsANewRecordAndSavesWithOk()
+        Using frm As New FormAnagBase()
+            Dim events As New List(Of String)
+            AddHandler frm.OnNew, Sub(ByRef Cancel As Boolean) events.Add("new")
+            AddHandler frm.OnSave, Sub(ByRef Cancel As Boolean) events.Add("save")
+            AddHandler frm.OnUndo, Sub(ByRef Cancel As Boolean) events.Add("undo")
+            ' As the screens that inherit the form set it.
+            frm.MinimumSize = New Size(700, 500)
+            frm.SetInsertOnlyMode()
+            frm.Show()
+            Pump(200)
+            Assert.False(CType(Member(frm, "pnlButtons"), Control).Visible)
+            Assert.True(CType(Member(frm, "btnSave"), Button).Enabled)
+            CType(Member(frm, "btnOk"), Button).PerformClick()
+            Pump(200)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.Equal({"new", "save", "undo"}, events.ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CloseButtonOfTouchFormClosesItUnlessCancelled()
         Using frm As New FormAnagBaseTouch()
             frm.Show()
@@ -260,6 +290,27 @@ Public Class SelraVioTests
     End Sub
 
     <Fact>
+    Public Sub ScrollButtonsTurnTheWheelOnTheList()
+        ' Away from where the other tests' windows open, since X sends a wheel turn to the window
+        ' under the pointer.
+        Using frm As New Form() With {.StartPosition = FormStartPosition.Manual, .Location = New Point(850, 550), .Size = New Size(400, 450)},
+              sc As New UCScroll() With {.SCROLL_WEIGHT = 3}
+            frm.Controls.Add(sc)
+            frm.Show()
+            sc.DataSource = Enumerable.Range(1, 30).Select(Function(i) "item " & i).ToList()
+            Pump(300)
+            Cursor.Position = sc.List.PointToScreen(New Point(20, 20))
+            CType(Member(sc, "btnDown"), Button).PerformClick()
+            Pump(500)
+            Dim down As Integer = sc.List.TopIndex
+            Assert.True(down > 0)
+            CType(Member(sc, "btnUp"), Button).PerformClick()
+            Pump(500)
+            Assert.True(sc.List.TopIndex < down)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ComboHeightSetsItsFontSize()
         Using frm As New Form(), combo As New MyCombo()
             frm.Controls.Add(combo)
@@ -305,6 +356,78 @@ Public Class SelraVioTests
             Finally
                 SelraVio.Common.TouchScreenMode = False
             End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyboardKeysTypeIntoTheTarget()
+        Using frm As New Form(), box As New SYTextBox()
+            frm.Controls.Add(box)
+            frm.Show()
+            SelraVio.Common.TouchScreenMode = True
+            Try
+                Dim stage As Integer = 0
+                Dim waited As Integer = 0
+                Using WhileModal(Function()
+                                     Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
+                                     If kb Is Nothing Then Return False
+                                     kb.Refresh()
+                                     Dim rects = CType(Member(kb, "rect_array"), Rectangle()())
+                                     Dim chars = CType(Member(kb, "char_array"), String()())
+                                     Dim find = Function(s As String) As Point
+                                                    For i As Integer = 0 To chars.Length - 1
+                                                        Dim j As Integer = Array.IndexOf(chars(i), s)
+                                                        If j >= 0 Then Return New Point(rects(i)(j).X + rects(i)(j).Width \ 2, rects(i)(j).Y + rects(i)(j).Height \ 2)
+                                                    Next
+                                                    Return Point.Empty
+                                                End Function
+                                     If stage = 0 Then
+                                         ' A touch puts the pointer on the key; X sends the key to the window under
+                                         ' it. "p" ends the top row, away from where other tests' windows open.
+                                         Cursor.Position = kb.PointToScreen(find("p"))
+                                         Click(kb, find("p"))
+                                         stage = 1
+                                         Return False
+                                     End If
+                                     waited += 1
+                                     If box.Text = "" AndAlso waited < 20 Then Return False
+                                     Click(kb, find("@[ENTER]"))
+                                     Return True
+                                 End Function)
+                    box.SimulateMouseClick()
+                End Using
+                Assert.Equal("p", box.Text)
+            Finally
+                SelraVio.Common.TouchScreenMode = False
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TastieraRaisesKeysAndNumericModeKeepsTheSeparatorKey()
+        Using frm As New Form(), kb As New UcTastiera()
+            frm.Controls.Add(kb)
+            frm.Show()
+            Dim typed As String = ""
+            Dim deletes As Integer = 0
+            AddHandler kb.KeyboardButtonPressed, Sub(s As Object, k As Char) typed &= k
+            AddHandler kb.KeyboardButtonDeletePressed, Sub(s As Object) deletes += 1
+            Dim keys As Control.ControlCollection = CType(Member(kb, "pnlKeyboard"), Control).Controls
+            CType(keys("SyButton24"), SYButton).PerformClick()
+            CType(keys("btnNum7"), SYButton).PerformClick()
+            CType(keys("btnDelete"), SYButton).PerformClick()
+            Assert.Equal("A7", typed)
+            Assert.Equal(1, deletes)
+
+            Dim comma As Boolean = (SelraVio.Common.DecimalSeparator() = ",")
+            kb.KeyboardType = UcTastiera.eKeyboardType.Numeric
+            Assert.False(keys("SyButton24").Enabled)
+            Assert.True(keys("btnNum7").Enabled)
+            Assert.True(keys("btnDelete").Enabled)
+            Assert.Equal(comma, keys("btnVirgola").Enabled)
+            Assert.Equal(Not comma, keys("btnPunto").Enabled)
+            kb.KeyboardType = UcTastiera.eKeyboardType.NumericOnlyInteger
+            Assert.False(keys("btnVirgola").Enabled OrElse keys("btnPunto").Enabled)
         End Using
     End Sub
 

@@ -93,7 +93,9 @@ Partial Public Class FormBase
         m_image = Nothing
         Dim textX As Integer = m_rect_Caption.X + m_margin_caption.Left
         If Me.Icon IsNot Nothing Then
-            m_image = New Bitmap(Me.Icon.ToBitmap(), innerHeight, innerHeight)
+            Using ico As Bitmap = Me.Icon.ToBitmap()
+                m_image = New Bitmap(ico, innerHeight, innerHeight)
+            End Using
             m_image_location = New Point(textX, m_rect_Caption.Y + m_margin_caption.Top)
             textX += innerHeight + m_margin_caption.Left
         End If
@@ -106,9 +108,10 @@ Partial Public Class FormBase
     ''' pointer is over it) above the controls' area, and a frame round the form.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        MyBase.OnPaint(e)
         If b_recalculate OrElse m_caption_font Is Nothing Then Recalculate()
         Dim g As Graphics = e.Graphics
+        ' Forms that set ControlStyles.Opaque get no background painted, so it is painted here.
+        g.Clear(BackColor)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
@@ -133,6 +136,7 @@ Partial Public Class FormBase
         Using pen As New Pen(SystemColors.ActiveBorder)
             g.DrawRectangle(pen, m_rect)
         End Using
+        MyBase.OnPaint(e)
     End Sub
 
     Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
