@@ -122,6 +122,8 @@ Public Class ClassLicenseTests
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start()
         Assert.True(t.Join(30000))
+        ' The expiry starts the reminder again (every 15 s): stopped here, or it would end a later test's dialogs.
+        demoTimer.Stop()
         RemoveHandler ModuleCheck.DemoTimerExpired, handler
         Assert.True(expired)
         Assert.True(ModuleCheck.DemoExpired)
