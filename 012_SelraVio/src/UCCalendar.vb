@@ -304,8 +304,8 @@ Public Class UCCalendar
         _daysListNames = New List(Of String)
 
         For i As Integer = 1 To 7
-            ' These are abbreviated names. Entry i-1 goes to header lblDi.
-            _daysListNames.Add(WeekdayName(i, True))
+            ' These are abbreviated names, Monday first as the grid. Entry i-1 goes to header lblDi.
+            _daysListNames.Add(WeekdayName(i, True, FirstDayOfWeek.Monday))
         Next
 
     End Sub
