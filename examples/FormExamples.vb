@@ -7,6 +7,8 @@ Imports SelraVio
 Public Module ModuleMain
     Public Sub Main()
         Application.EnableVisualStyles()
+        ' English: section 1 of the program's language file.
+        LanguageInterface.InitializeLanguages(IO.Path.Combine(Application.StartupPath, "Configuration", "SMConfig", "Language.ini"), 1)
         Application.Run(New FormExamples())
     End Sub
 
@@ -83,8 +85,8 @@ Public Class FormArticles
 
     Public Sub New()
         Text = "FormAnagBase: articles"
-        ListSource = dt
         AddFields(SplitContainer2.Panel1, dt)
+        ListSource = dt
     End Sub
     Private Sub Articles_OnSelection() Handles Me.OnSelection
         ShowRow(Me, dt, SelectedItem)
@@ -104,6 +106,7 @@ Public Class FormArticles
     End Sub
     Private Sub Articles_OnDelete(ByRef Cancel As Boolean) Handles Me.OnDelete
         CType(SelectedItem.DataBoundItem, DataRowView).Row.Delete()
+        ShowRow(Me, dt, SelectedItem)
     End Sub
 End Class
 
@@ -115,8 +118,8 @@ Public Class FormArticlesTouch
 
     Public Sub New()
         Text = "FormAnagBaseTouch: articles"
-        ListSource = dt
         AddFields(SplitContainer2.Panel1, dt)
+        ListSource = dt
     End Sub
     Private Sub Articles_OnSelection() Handles Me.OnSelection
         ShowRow(Me, dt, SelectedItem)
@@ -136,6 +139,7 @@ Public Class FormArticlesTouch
     End Sub
     Private Sub Articles_OnDelete(ByRef Cancel As Boolean) Handles Me.OnDelete
         CType(SelectedItem.DataBoundItem, DataRowView).Row.Delete()
+        ShowRow(Me, dt, SelectedItem)
     End Sub
 End Class
 
@@ -224,7 +228,7 @@ Public Class FormExamples
         Dim i As Integer = 0
         For Each r As DataRow In Articles().Rows
             Dim item As New UCListItem With {.IDAcc = i, .Codice = CStr(r("Code")), .Descrizione = CStr(r("Description"))}
-            AddHandler item.CheckedChanged, Sub(s As UCListItem, e As EventArgs) Report(s.FindForm(), s.Codice & If(s.Abilitato, " chosen", " left"))
+            AddHandler item.CheckedChanged, Sub(s As UCListItem, e As EventArgs) Report(s.FindForm(), s.Codice & If(s.Abilitato, " chosen, quantity " & s.Qta, " left"))
             items.Add(item)
             i += 1
         Next
