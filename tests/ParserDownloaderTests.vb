@@ -42,7 +42,10 @@ Public Class ParserDownloaderTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Directory.Exists(LocalParserDirectory) Then Directory.Delete(LocalParserDirectory, True)
+        ' Only the served files: the folder also holds the parsers that the program ships.
+        For Each name As String In {"ALPHA.xml", "BETA.xml"}
+            If File.Exists(LocalParserDirectory & "\" & name) Then File.Delete(LocalParserDirectory & "\" & name)
+        Next
     End Sub
 
     Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
