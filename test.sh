@@ -5,8 +5,9 @@ set -o pipefail
 cd "$(dirname "$0")"
 dotnet build ScaleMonitor.sln -nologo -v q || exit 1
 if [ -z "$DISPLAY" ]; then
-  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-  XVFB=$!; export DISPLAY=:99; sleep 1
+  n=99; while [ -e /tmp/.X11-unix/X$n ] || [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+  Xvfb :$n -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  XVFB=$!; export DISPLAY=:$n; sleep 1
 fi
 export MONO_IOMAP=all
 # The runner is copied beside the program: the code's AppPath (the running program's folder) is then build/.

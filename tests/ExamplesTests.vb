@@ -52,7 +52,7 @@ Public Class ExamplesTests
             Dim message As Form = Nothing
             Dim t As New Windows.Forms.Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
-                                   message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot frm)
+                                   message = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().FullName.Contains("MessageBox"))
                                    If message Is Nothing Then Return
                                    t.Stop()
                                    message.Close()
