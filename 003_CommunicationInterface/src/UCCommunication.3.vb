@@ -155,7 +155,7 @@ Partial Public Class UCCommunication
                     ComboBoxParity.SelectedItem = _Scale.COM_Parity.ToString()
                     ComboBoxBaud.SelectedItem = _Scale.COM_Baudrate.ToString()
                     ComboBoxData.SelectedItem = _Scale.COM_Databits.ToString()
-                    ComboBoxStop.SelectedItem = _Scale.COM_StopBits.ToString()
+                    ComboBoxStop.SelectedItem = CInt(_Scale.COM_StopBits).ToString()
                     CheckBoxAPI.Checked = _Scale.UseKernelAPI
                 Case ClassScale.ComunicationMode.UseTCP
                     RadioButtonUDP.Checked = False
@@ -383,7 +383,7 @@ Partial Public Class UCCommunication
     End Function
     Public Sub GetParameters()
         _Port = ComboBoxPorts.SelectedItem
-        _Parity = ComboBoxParity.SelectedItem
+        If ComboBoxParity.SelectedItem IsNot Nothing Then _Parity = [Enum].Parse(GetType(System.IO.Ports.Parity), ComboBoxParity.SelectedItem)
         _Baudrate = ComboBoxBaud.SelectedItem
         _Databits = ComboBoxData.SelectedItem
         _Stopbits = ComboBoxStop.SelectedItem

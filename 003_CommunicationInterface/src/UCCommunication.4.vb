@@ -105,7 +105,7 @@ Partial Public Class UCCommunication
                 Case RadioButtonCOM.Checked
                     ' CInt and CType throw on empty or non-numeric combo text; the Catch reports
                     ' that through GotInsuccess.
-                    _CommunicationInterface = New ClassCOMCommunication(ComboBoxPorts.Text, CInt(ComboBoxBaud.Text), CType(CType(ComboBoxParity.SelectedItem, Integer), Parity), CInt(ComboBoxData.Text), CType(CType(ComboBoxStop.Text, Integer), StopBits))
+                    _CommunicationInterface = New ClassCOMCommunication(ComboBoxPorts.Text, CInt(ComboBoxBaud.Text), _Parity, CInt(ComboBoxData.Text), CType(CType(ComboBoxStop.Text, Integer), StopBits))
                 Case RadioButtonTCP.Checked
                     _CommunicationInterface = New ClassTCPCommunication(_IPAddress, _TCPPort, _UseProxy, _ProxyAddress, _ProxyPort)
                     ' Only the TCP link gets the connection timeout.
@@ -173,7 +173,7 @@ Partial Public Class UCCommunication
                     ' An existing link is kept, so only the call that builds it uses the controls
                     ' as they are at that moment.
                     If _CommunicationInterface Is Nothing Then
-                        _CommunicationInterface = New ClassCOMCommunication(ComboBoxPorts.Text, CInt(ComboBoxBaud.Text), CType(CType(ComboBoxParity.SelectedItem, Integer), Parity), CInt(ComboBoxData.Text), CType(CType(ComboBoxStop.Text, Integer), StopBits))
+                        _CommunicationInterface = New ClassCOMCommunication(ComboBoxPorts.Text, CInt(ComboBoxBaud.Text), _Parity, CInt(ComboBoxData.Text), CType(CType(ComboBoxStop.Text, Integer), StopBits))
                     End If
                 Catch ex As Exception
                     RaiseEvent GotInsuccess(ex.Message)
@@ -320,7 +320,7 @@ Partial Public Class UCCommunication
         LabelCommandLenght.Visible = CheckBoxExpertMode.Checked
     End Sub
 
-    Private Sub ButtonTestCOM_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonTestCOM.Click
+    Private Sub ButtonTestCOM_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonTestCOM.Click, ButtonTest.Click
         TestCommunication(CheckBoxExpertMode.Checked)
     End Sub
 
@@ -399,7 +399,7 @@ Partial Public Class UCCommunication
     ''' <summary>
     ''' With no languages loaded the designer texts stay.
     ''' </summary>
-    Private Sub UCCommunication_Load(sender As Object, e As EventArgs)
+    Private Sub UCCommunication_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not ModuleLanguage.Languages Is Nothing Then
             ModuleLanguage.Languages.SelectedLanguage.CercaControlli(Me)
         End If

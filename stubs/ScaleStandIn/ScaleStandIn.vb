@@ -16,12 +16,12 @@ Public Module Program
     Private _Line As ScaleLine
 
     Private Const Usage As String = "ScaleStandIn [--tcp PORT] [--udp 127.0.0.x:PORT] [--serial LINK] [--address 01,02] " &
-        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--seconds N]" & vbLf &
+        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--discover DEVICE] [--seconds N]" & vbLf &
         "NAME is one of none, CRLF, CR, LF, STX, ESC."
 
     Public Function Main(ByVal Args As String()) As Integer
         Dim TcpPort As Integer = -1, UdpEndPoint As IPEndPoint = Nothing, SerialLink As String = ""
-        Dim Addresses As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600
+        Dim Addresses As String = "", Discover As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600
         Dim Prefix As String = "", Suffix As String = vbCrLf, RPrefix As String = "", RSuffix As String = vbCrLf
         Try
             For I As Integer = 0 To Args.Length - 1
@@ -39,11 +39,12 @@ Public Module Program
                     Case "--rsuffix" : I += 1 : RSuffix = ControlText(Args(I))
                     Case "--push" : I += 1 : PushMs = CInt(Args(I))
                     Case "--no-alibi" : Alibi = False
+                    Case "--discover" : I += 1 : Discover = Args(I)
                     Case "--seconds" : I += 1 : Seconds = CInt(Args(I))
                     Case Else : Throw New ArgumentException("unknown option " & Args(I))
                 End Select
             Next
-            If TcpPort < 0 And UdpEndPoint Is Nothing And SerialLink = "" Then Throw New ArgumentException("nothing to serve")
+            If TcpPort < 0 And UdpEndPoint Is Nothing And SerialLink = "" And Discover = "" Then Throw New ArgumentException("nothing to serve")
             If Suffix = "" Then Throw New ArgumentException("--suffix cannot be none")
             _Line = New ScaleLine(Addresses, Alibi, Prefix, Suffix, RPrefix, RSuffix)
         Catch ex As Exception
@@ -54,6 +55,7 @@ Public Module Program
         If TcpPort >= 0 Then ServeTcp(TcpPort)
         If UdpEndPoint IsNot Nothing Then ServeUdp(UdpEndPoint)
         If SerialLink <> "" Then ServePty(SerialLink)
+        If Discover <> "" Then ServeDiscovery(Discover)
         If PushMs > 0 Then Background(Sub()
                                           Do Until _Stop.WaitOne(PushMs)
                                               _Line.Push()
@@ -142,6 +144,21 @@ Public Module Program
     Private Function UdpPeer(ByVal Udp As UdpClient, ByVal Peer As IPEndPoint) As Connection
         Return New Connection(_Line, "UDP " & Peer.ToString(), Sub(B) Udp.Send(B, B.Length, Peer))
     End Function
+#End Region
+
+#Region "Discovery: the device-server search (one DISCOVER datagram to UDP port 2362) gets the device's name"
+    Private Sub ServeDiscovery(ByVal Device As String)
+        Dim Udp As New UdpClient(New IPEndPoint(IPAddress.Loopback, 2362))
+        Console.WriteLine("discovery 127.0.0.1:2362 as " & Device)
+        Background(Sub()
+                       Do
+                           Dim From As New IPEndPoint(IPAddress.Any, 0)
+                           Dim Query As String = Latin1.GetString(Udp.Receive(From))
+                           Console.WriteLine("discovery <- " & Query & " from " & From.ToString())
+                           If Query = "DISCOVER" Then Udp.Send(Latin1.GetBytes(Device), Device.Length, From)
+                       Loop
+                   End Sub)
+    End Sub
 #End Region
 
 #Region "Serial: a pseudo-terminal whose other end is reached through the symbolic link LINK"

@@ -1,0 +1,276 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports CommunicationInterface
+Imports Xunit
+
+''' <summary>
+''' The configuration screens of 003 (UCScales, FormConfiguration, UCCommunication,
+''' FormAutomaticSearch), driven as a user would, against the scale stand-in (build/ScaleStandIn.exe).
+''' </summary>
+Public Class ConfigurationScreensTests
+
+    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    ''' <summary>
+    ''' The program loads its languages before any screen opens; the screens read their texts there.
+    ''' </summary>
+    Public Sub New()
+        LanguageInterface.InitializeLanguages(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "SMConfig", "Language.ini"), 1)
+    End Sub
+
+    ''' <summary>
+    ''' A control or field of a screen that the screen keeps to itself.
+    ''' </summary>
+    Private Shared Function Part(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Dim p As PropertyInfo = owner.GetType().GetProperty(name, Hidden)
+        If p IsNot Nothing Then Return CType(p.GetValue(owner, Nothing), T)
+        Return CType(owner.GetType().GetField(name, Hidden).GetValue(owner), T)
+    End Function
+
+    ''' <summary>
+    ''' A click as the mouse gives it: a check box or radio button changes, then Click is raised.
+    ''' </summary>
+    Private Shared Sub ClickOn(ByVal owner As Object, ByVal name As String)
+        ClickOn(Part(Of Control)(owner, name))
+    End Sub
+
+    Private Shared Sub ClickOn(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Runs action while a timer hands each dialog that it opens, the top one, to the steps in turn;
+    ''' a step returns False while what it waits for is not there yet. A step runs from the message
+    ''' queue, not in the tick, so that the timer keeps ticking in a dialog the step opens. Whatever is
+    ''' left open after 40 s is closed, so that a failing test ends. Returns the number of steps taken.
+    ''' </summary>
+    Private Shared Function WithDialogs(ByVal action As Action, ByVal ParamArray steps As Func(Of Form, Boolean)()) As Integer
+        Dim index As Integer = 0, queued As Boolean = False
+        Dim deadline As Date = Now.AddSeconds(40)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       If queued OrElse Application.OpenForms.Count = 0 Then Exit Sub
+                                       Dim top As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                                       If Now > deadline Then
+                                           top.Close()
+                                       ElseIf index < steps.Length Then
+                                           Dim current As Integer = index
+                                           index += 1
+                                           queued = True
+                                           top.BeginInvoke(New MethodInvoker(Sub()
+                                                                                 queued = False
+                                                                                 If Not steps(current)(top) Then index = current
+                                                                             End Sub))
+                                       End If
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return index
+    End Function
+
+    Private Shared Function Host(ByVal c As Control) As Form
+        Dim f As New Form With {.Size = New Drawing.Size(900, 700)}
+        c.Dock = DockStyle.Fill
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
+
+    ''' <summary>
+    ''' Starts the scale stand-in with the arguments and waits for its "ready" line.
+    ''' </summary>
+    Private Shared Function StartStandIn(ByVal arguments As String) As Process
+        Dim ready As New Threading.ManualResetEvent(False)
+        Dim p As New Process With {.StartInfo = New ProcessStartInfo("mono", "ScaleStandIn.exe " & arguments & " --seconds 120") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}}
+        AddHandler p.OutputDataReceived, Sub(sender, e)
+                                             If e.Data IsNot Nothing AndAlso e.Data.StartsWith("ready") Then ready.Set()
+                                         End Sub
+        p.Start()
+        p.BeginOutputReadLine()
+        Assert.True(ready.WaitOne(20000), "the scale stand-in did not start")
+        Return p
+    End Function
+
+    Private Shared Sub StopStandIn(ByVal p As Process)
+        If Not p.HasExited Then p.Kill()
+        p.WaitForExit(5000)
+    End Sub
+
+    <Fact>
+    Public Sub RadioButtonsSwitchPanelsAndMode()
+        Dim uc As New UCCommunication
+        Using f As Form = Host(uc)
+            Assert.Equal(ClassScale.ComunicationMode.UseCOM, uc.CommunicationMode)
+            Assert.True(Part(Of Control)(uc, "ComboBoxPorts").Enabled)
+            Assert.False(Part(Of Control)(uc, "TextBoxAddress").Enabled)
+
+            ClickOn(uc, "RadioButtonTCP")
+            Assert.Equal(ClassScale.ComunicationMode.UseTCP, uc.CommunicationMode)
+            Assert.True(Part(Of Control)(uc, "TextBoxAddress").Enabled)
+            Assert.False(Part(Of Control)(uc, "ComboBoxPorts").Enabled)
+
+            ClickOn(uc, "RadioButtonUDP")
+            Assert.Equal(ClassScale.ComunicationMode.UseUDP, uc.CommunicationMode)
+            Assert.True(Part(Of Control)(uc, "TextBoxAddress").Enabled)
+
+            ClickOn(uc, "RadioButtonCOM")
+            Assert.Equal(ClassScale.ComunicationMode.UseCOM, uc.CommunicationMode)
+            Assert.True(Part(Of Control)(uc, "ComboBoxBaud").Enabled)
+            Assert.False(Part(Of Control)(uc, "TextBoxPort").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProxyAndSocketServerCheckBoxesSwitchTheirFields()
+        Dim uc As New UCCommunication
+        Using f As Form = Host(uc)
+            ClickOn(uc, "RadioButtonTCP")
+            ClickOn(uc, "CheckBox1")
+            Assert.True(uc.UseProxy)
+            Assert.True(Part(Of Control)(uc, "TextBoxProxyAddress").Enabled)
+            ClickOn(uc, "CheckBox1")
+            Assert.False(uc.UseProxy)
+            Assert.False(Part(Of Control)(uc, "TextBoxProxyPort").Enabled)
+
+            Assert.False(Part(Of Control)(uc, "ComboBoxAddressList").Enabled)
+            ClickOn(uc, "CheckBoxEnableSocketServer")
+            Assert.True(uc.ListenerUseListener)
+            Assert.True(Part(Of Control)(uc, "NumericUpDown1").Enabled)
+            Assert.Equal("127.0.0.1", Part(Of ComboBox)(uc, "ComboBoxAddressList").Text)
+            ClickOn(uc, "CheckBoxEnableSocketServer")
+            Assert.False(uc.ListenerUseListener)
+            Assert.False(Part(Of Control)(uc, "NumericUpDownConnections").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TestConnectionSucceedsWithTheScaleAndFailsWithoutIt()
+        Dim port As Integer = FreePort()
+        Dim standIn As Process = StartStandIn("--tcp " & port)
+        Dim uc As New UCCommunication
+        Dim results As New List(Of String)
+        AddHandler uc.GotSuccess, Sub() results.Add("success")
+        AddHandler uc.GotInsuccess, Sub(message) results.Add("failure")
+        Using f As Form = Host(uc)
+            ClickOn(uc, "RadioButtonTCP")
+            Part(Of TextBox)(uc, "TextBoxAddress").Text = "127.0.0.1"
+            Part(Of TextBox)(uc, "TextBoxPort").Text = CStr(port)
+            Try
+                ClickOn(uc, "ButtonTest")
+            Finally
+                StopStandIn(standIn)
+            End Try
+            ClickOn(uc, "ButtonTest")
+        End Using
+        Assert.Equal({"success", "failure"}, results)
+    End Sub
+
+    <Fact>
+    Public Sub ScaleAddedThroughTheDialogIsSavedAndReadBackWithItsSettings()
+        Dim description As String = "ConfigurationScreensTest"
+        Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "ComConfig", "Scales", description & ".xml")
+        IO.File.Delete(file)
+        Dim scales As New UCScales
+        Using f As Form = Host(scales)
+            scales.LoadScales(False)
+            Dim done As Integer = WithDialogs(
+                Sub() scales.Perform_AddScaleClick(),
+                Function(top) TypeOf top Is FormConfiguration AndAlso Click(top, "_ButtonOK"),
+                Function(top)
+                    ' an empty description is refused with a message, and the dialog stays open
+                    If TypeOf top Is FormConfiguration Then Return False
+                    top.DialogResult = DialogResult.OK
+                    Return True
+                End Function,
+                Function(top)
+                    Dim dialog As FormConfiguration = CType(top, FormConfiguration)
+                    Part(Of TextBox)(dialog, "_TextDescription").Text = description
+                    ClickOn(dialog.UCCommunication, "RadioButtonTCP")
+                    Part(Of TextBox)(dialog.UCCommunication, "TextBoxAddress").Text = "127.0.0.1"
+                    Part(Of TextBox)(dialog.UCCommunication, "TextBoxPort").Text = "5601"
+                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxRSuffix").SelectedItem = "CR"
+                    Part(Of NumericUpDown)(dialog.UCCommunication, "NumericUpDownTimer").Value = 250
+                    Dim capacities As List(Of ClassCapacity) = dialog.Capacities
+                    capacities(0) = New ClassCapacity(True, "1", 15, ClassCapacity.eUnitaDiMisura.Kg, 5, ClassCapacity.eUnitaDiMisura.g, 3)
+                    dialog.Capacities = capacities
+                    Return Click(top, "_ButtonOK")
+                End Function)
+            Assert.Equal(3, done)
+            Assert.True(IO.File.Exists(file))
+            Dim scale As ClassScale = scales.AllScales.Cast(Of ClassScale).Single(Function(s) s.Description = description)
+            Assert.Equal(ClassScale.ComunicationMode.UseTCP, scale.CommunicationMode)
+            Assert.Equal("127.0.0.1", scale.Socket_IPAddress)
+            Assert.Equal("5601", scale.Socket_TCPPort)
+            Assert.Equal(vbCr, scale.ReceivingSuffix)
+            Assert.Equal(vbCrLf, scale.CommandTerminator)
+            Assert.Equal(250, scale.TimerScaleInterval)
+            Assert.True(scale.Capacities(0).Enabled)
+            Assert.Equal(15D, scale.Capacities(0).Capacity)
+
+            ' configured again: the dialog shows what was saved, and OK keeps it
+            Dim shown As String = ""
+            WithDialogs(Sub() scales.Perform_ConfigureClick(scale, False),
+                        Function(top)
+                            Dim dialog As FormConfiguration = CType(top, FormConfiguration)
+                            shown = Part(Of TextBox)(dialog.UCCommunication, "TextBoxPort").Text & " " &
+                                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxRSuffix").Text & " " &
+                                    Part(Of RadioButton)(dialog.UCCommunication, "RadioButtonTCP").Checked
+                            Return Click(top, "_ButtonOK")
+                        End Function)
+            Assert.Equal("5601 CR True", shown)
+            Dim again As ClassScale = scales.AllScales.Cast(Of ClassScale).Single(Function(s) s.Description = description)
+            Assert.Equal("5601", again.Socket_TCPPort)
+            Assert.Equal(vbCr, again.ReceivingSuffix)
+            Assert.Equal(250, again.TimerScaleInterval)
+
+            scales.RemoveScale(again)
+            Assert.False(IO.File.Exists(file))
+            Assert.DoesNotContain(again, scales.AllScales.Cast(Of ClassScale))
+        End Using
+    End Sub
+
+    Private Shared Function Click(ByVal owner As Object, ByVal name As String) As Boolean
+        ClickOn(owner, name)
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub AutomaticSearchFindsTheScaleOnTheNetworkAndWritesItsSettings()
+        Dim standIn As Process = StartStandIn("--tcp 2001 --discover DIGI")
+        Dim uc As New UCCommunication
+        Try
+            Using f As Form = Host(uc)
+                WithDialogs(Sub() ClickOn(uc, "ButtonAutoDetect"),
+                            Function(top)
+                                Dim found As UCDeviceItem = Part(Of FlowLayoutPanel)(top, "flpDevices").Controls.OfType(Of UCDeviceItem).FirstOrDefault()
+                                If found Is Nothing Then Return False
+                                ClickOn(found)
+                                Return Click(top, "btnSelect")
+                            End Function)
+                Assert.Equal(ClassScale.ComunicationMode.UseTCP, uc.OScale.CommunicationMode)
+                Assert.Equal("127.0.0.1 - STANDIN", uc.OScale.Description)
+                Assert.True(Part(Of RadioButton)(uc, "RadioButtonTCP").Checked)
+                Assert.Equal("127.0.0.1", Part(Of TextBox)(uc, "TextBoxAddress").Text)
+                Assert.Equal("2001", Part(Of TextBox)(uc, "TextBoxPort").Text)
+            End Using
+        Finally
+            StopStandIn(standIn)
+        End Try
+    End Sub
+
+End Class
