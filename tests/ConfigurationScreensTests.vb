@@ -257,7 +257,7 @@ Public Class ConfigurationScreensTests
             Using f As Form = Host(uc)
                 WithDialogs(Sub() ClickOn(uc, "ButtonAutoDetect"),
                             Function(top)
-                                Dim found As UCDeviceItem = Part(Of FlowLayoutPanel)(top, "flpDevices").Controls.OfType(Of UCDeviceItem).FirstOrDefault()
+                                Dim found As UCDeviceItem = Part(Of FlowLayoutPanel)(top, "flpDevices").Controls.OfType(Of UCDeviceItem).FirstOrDefault(Function(d) d.Device.Type = UCDeviceItem.eDeviceType.Ehternet)
                                 If found Is Nothing Then Return False
                                 ClickOn(found)
                                 Return Click(top, "btnSelect")
@@ -270,6 +270,62 @@ Public Class ConfigurationScreensTests
             End Using
         Finally
             StopStandIn(standIn)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ListedScaleConnectsShowsItsFieldsLiveServesSocketClientsAndDisconnects()
+        Dim port As Integer = FreePort(), serverPort As Integer = FreePort()
+        Dim description As String = "ConfigurationScreensListed"
+        Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "ComConfig", "Scales", description & ".xml")
+        Dim config As New ClassDeSerConfiguration With {.Description = description, .CommunicationMode = ClassScale.ComunicationMode.UseTCP,
+            .Socket_IPAddress = "127.0.0.1", .Socket_TCPPort = CStr(port), .TimerScaleInterval = 50,
+            .ListenerUseListener = True, .ListenerIPAddress = "127.0.0.1", .ListenerTCPPort = serverPort}
+        config.SerializeConfig(file)
+        Dim standIn As Process = StartStandIn("--tcp " & port)
+        Dim scales As New UCScales
+        Dim ask As Func(Of String) = Function()
+                                         Using client As New TcpClient("127.0.0.1", serverPort)
+                                             Dim stream As NetworkStream = client.GetStream()
+                                             stream.Write(Text.Encoding.ASCII.GetBytes("RALL" & vbCrLf), 0, 6)
+                                             Dim answer As String = ""
+                                             Dim buffer(255) As Byte
+                                             Dim until As Date = Now.AddSeconds(5)
+                                             Do Until answer.EndsWith(vbCrLf) OrElse Now > until
+                                                 If client.Available > 0 Then answer &= Text.Encoding.ASCII.GetString(buffer, 0, stream.Read(buffer, 0, buffer.Length))
+                                                 Application.DoEvents()
+                                             Loop
+                                             Return answer
+                                         End Using
+                                     End Function
+        Try
+            Using f As Form = Host(scales)
+                scales.LoadScales(False)
+                Dim scale As ClassScale = scales.AllScales.Cast(Of ClassScale).Single(Function(s) s.Description = description)
+                scale.ListItem.Selected = True
+                scales.Perform_ConnectClick()
+                Assert.True(CommunicationTests.WaitFor(Function() scale.ScaleState = ClassScale.CommunicationStatus.OnLine, 10))
+
+                scales.Perform_ViewDetailsClick()
+                Dim monitor As FormMonitor = Application.OpenForms.OfType(Of FormMonitor).Single()
+                Dim shown As Func(Of String, String) = Function(name) Part(Of Label)(Part(Of FlowLayoutPanel)(monitor, "FlowLayoutPanelParametri").Controls.OfType(Of UCParametro).First(Function(p) p.Parametro = name), "lblValore").Text
+                Assert.True(CommunicationTests.WaitFor(Function() shown("Gross_UM") = "kg" AndAlso IsNumeric(shown("Net")), 10))
+                monitor.Close()
+
+                Assert.Matches("^(ST|US),.*kg\r\n$", ask())
+                Part(Of ToolStripMenuItem)(scales, "StopListenerToolStripMenuItem").PerformClick()
+                Assert.Throws(Of SocketException)(Sub() ask())
+                Part(Of ToolStripMenuItem)(scales, "StartListenerToolStripMenuItem").PerformClick()
+                Assert.Matches("kg\r\n$", ask())
+
+                scales.Perform_DisconnectClick()
+                Assert.Equal(ClassScale.CommunicationStatus.Disconnected, scale.ScaleState)
+                Assert.Equal("Disconnected", scale.ListItem.SubItems(2).Text)
+                scale.StopListen()
+            End Using
+        Finally
+            StopStandIn(standIn)
+            IO.File.Delete(file)
         End Try
     End Sub
 

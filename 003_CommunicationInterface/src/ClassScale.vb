@@ -287,9 +287,13 @@ Public Class ClassScale
         EnqueueCommand(New ClassEnqueueableCommand(Value, False, 0))
     End Sub
 
+    ''' <summary>
+    ''' The command polled: the expert-mode command when there is one, else the default command. It
+    ''' is kept in CommunicationCommand, where the monitor and the activities look for its answers.
+    ''' </summary>
     Private Function PollCommand() As String
-        If ExpertMode AndAlso CommunicationCommand <> "" Then Return CommunicationCommand
-        Return Common.DefaultCommunicationCommand
+        If Not ExpertMode OrElse CommunicationCommand = "" Then CommunicationCommand = Common.DefaultCommunicationCommand
+        Return CommunicationCommand
     End Function
 
     Private Function CommandTimeout() As Integer
