@@ -194,15 +194,16 @@ Public Class ConfigurationScreensTests
                 Function(top)
                     ' an empty description is refused with a message, and the dialog stays open
                     If TypeOf top Is FormConfiguration Then Return False
-                    top.DialogResult = DialogResult.OK
+                    ClickOn(top.Controls.OfType(Of Button).Single())
                     Return True
                 End Function,
                 Function(top)
                     Dim dialog As FormConfiguration = CType(top, FormConfiguration)
                     Part(Of TextBox)(dialog, "_TextDescription").Text = description
-                    ClickOn(dialog.UCCommunication, "RadioButtonTCP")
-                    Part(Of TextBox)(dialog.UCCommunication, "TextBoxAddress").Text = "127.0.0.1"
-                    Part(Of TextBox)(dialog.UCCommunication, "TextBoxPort").Text = "5601"
+                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxBaud").SelectedItem = "19200"
+                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxParity").SelectedItem = "Even"
+                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxData").SelectedItem = "7"
+                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxStop").SelectedItem = "2"
                     Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxRSuffix").SelectedItem = "CR"
                     Part(Of NumericUpDown)(dialog.UCCommunication, "NumericUpDownTimer").Value = 250
                     Dim capacities As List(Of ClassCapacity) = dialog.Capacities
@@ -213,27 +214,33 @@ Public Class ConfigurationScreensTests
             Assert.Equal(3, done)
             Assert.True(IO.File.Exists(file))
             Dim scale As ClassScale = scales.AllScales.Cast(Of ClassScale).Single(Function(s) s.Description = description)
-            Assert.Equal(ClassScale.ComunicationMode.UseTCP, scale.CommunicationMode)
-            Assert.Equal("127.0.0.1", scale.Socket_IPAddress)
-            Assert.Equal("5601", scale.Socket_TCPPort)
+            Assert.Equal(ClassScale.ComunicationMode.UseCOM, scale.CommunicationMode)
+            Assert.Equal(19200, scale.COM_Baudrate)
+            Assert.Equal(IO.Ports.Parity.Even, scale.COM_Parity)
+            Assert.Equal(7, scale.COM_Databits)
+            Assert.Equal(IO.Ports.StopBits.Two, scale.COM_StopBits)
             Assert.Equal(vbCr, scale.ReceivingSuffix)
             Assert.Equal(vbCrLf, scale.CommandTerminator)
             Assert.Equal(250, scale.TimerScaleInterval)
             Assert.True(scale.Capacities(0).Enabled)
             Assert.Equal(15D, scale.Capacities(0).Capacity)
 
-            ' configured again: the dialog shows what was saved, and OK keeps it
+            ' configured again: the dialog shows what was saved; switched to TCP, the rest is kept
             Dim shown As String = ""
             WithDialogs(Sub() scales.Perform_ConfigureClick(scale, False),
                         Function(top)
                             Dim dialog As FormConfiguration = CType(top, FormConfiguration)
-                            shown = Part(Of TextBox)(dialog.UCCommunication, "TextBoxPort").Text & " " &
-                                    Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxRSuffix").Text & " " &
-                                    Part(Of RadioButton)(dialog.UCCommunication, "RadioButtonTCP").Checked
+                            shown = String.Join(" ", {"ComboBoxBaud", "ComboBoxParity", "ComboBoxData", "ComboBoxStop", "ComboBoxRSuffix"}.Select(Function(n) Part(Of ComboBox)(dialog.UCCommunication, n).Text)) &
+                                    " " & Part(Of RadioButton)(dialog.UCCommunication, "RadioButtonCOM").Checked
+                            ClickOn(dialog.UCCommunication, "RadioButtonTCP")
+                            Part(Of TextBox)(dialog.UCCommunication, "TextBoxAddress").Text = "127.0.0.1"
+                            Part(Of TextBox)(dialog.UCCommunication, "TextBoxPort").Text = "5601"
                             Return Click(top, "_ButtonOK")
                         End Function)
-            Assert.Equal("5601 CR True", shown)
+            Assert.Equal("19200 Even 7 2 CR True", shown)
             Dim again As ClassScale = scales.AllScales.Cast(Of ClassScale).Single(Function(s) s.Description = description)
+            Assert.Equal(ClassScale.ComunicationMode.UseTCP, again.CommunicationMode)
+            Assert.Equal("127.0.0.1", again.Socket_IPAddress)
             Assert.Equal("5601", again.Socket_TCPPort)
             Assert.Equal(vbCr, again.ReceivingSuffix)
             Assert.Equal(250, again.TimerScaleInterval)
