@@ -245,7 +245,8 @@ Public Class ConfigurationScreensTests
             Assert.Equal(vbCr, again.ReceivingSuffix)
             Assert.Equal(250, again.TimerScaleInterval)
 
-            scales.RemoveScale(again)
+            WithDialogs(Sub() scales.Perform_DeleteClick(again),
+                        Function(top) Click(top.Controls.OfType(Of Button).Single(Function(b) b.Text = "Yes")))
             Assert.False(IO.File.Exists(file))
             Assert.DoesNotContain(again, scales.AllScales.Cast(Of ClassScale))
         End Using
@@ -253,6 +254,11 @@ Public Class ConfigurationScreensTests
 
     Private Shared Function Click(ByVal owner As Object, ByVal name As String) As Boolean
         ClickOn(owner, name)
+        Return True
+    End Function
+
+    Private Shared Function Click(ByVal c As Control) As Boolean
+        ClickOn(c)
         Return True
     End Function
 
