@@ -103,10 +103,12 @@ Partial Public Class FormWizard
             Case eInstallazione.Lingua
                 UcTitolo.Caption = Languages.GetValue("0301", "Benvenuto, seleziona la lingua predefinita")
                 If ddlLingua.DataSource Is Nothing Then
+                    ' Binding the list selects its first language, so the current one is read first.
+                    Dim Lingua As Integer = Languages.SelectedLanguage.IndexValue
                     ddlLingua.DisplayMember = "Description"
                     ddlLingua.ValueMember = "IndexValue"
                     ddlLingua.DataSource = Languages
-                    ddlLingua.SelectedValue = Languages.SelectedLanguage.IndexValue
+                    ddlLingua.SelectedValue = Lingua
                 End If
             Case eInstallazione.Bilancia
                 UcTitolo.Caption = Languages.GetValue("0305", "Ricerca della bilancia")
