@@ -9,6 +9,8 @@ if [ -z "$DISPLAY" ]; then
   XVFB=$!; export DISPLAY=:99; sleep 1
 fi
 export MONO_IOMAP=all
+# The scale stand-in's serial line is a pty: Mono's SerialPort opens it through the modem-line shim.
+export LD_PRELOAD=$PWD/build/libttyshim.so
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 (cd build && timeout 1800 mono "$RUNNER" Tests.dll -noshadow) 2>&1 | tee build/test-output.txt
 rc=$?

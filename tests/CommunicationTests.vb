@@ -104,7 +104,7 @@ Public Class CommunicationTests
     ''' <summary>
     ''' Runs the message loop (the scale's timer) until the condition holds or the seconds pass.
     ''' </summary>
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+    Friend Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
         Dim until As Date = Now.AddSeconds(seconds)
         Do Until condition() OrElse Now > until
             Application.DoEvents()

@@ -1590,7 +1590,7 @@ Public Class ClassActivity
             End Using
 
 
-        Else
+        ElseIf SalvataggioDb Then
             WriteToDb(itm)
         End If
 
@@ -1656,6 +1656,8 @@ Public Class ClassActivity
                             Query &= ")"
 
                             Manager.ExecuteQuery(Query)
+                            ' DATA21 to DATA50, which WriteToDb fills, as the start's upgrade adds them.
+                            Common.UpdateDatabase(ConnectionStringDatabase)
 
                         End If
 

@@ -311,6 +311,7 @@ Public Class FormScale
         UCList.GestioneStatoColonne()
         UCList.AutoScroll = False
         _SettedUp = True
+        RemoveHandler UCList.ColumChanged, AddressOf ColumnChanged
         AddHandler UCList.ColumChanged, AddressOf ColumnChanged
         _Activity.Serialize(Common.AppPath & "\Configuration\SMConfig\Activities\" & _Activity.ActivityScale.Description & ".xml")
         Try

@@ -16,12 +16,12 @@ Public Module Program
     Private _Line As ScaleLine
 
     Private Const Usage As String = "ScaleStandIn [--tcp PORT] [--udp 127.0.0.x:PORT] [--serial LINK] [--address 01,02] " &
-        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--seconds N]" & vbLf &
+        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--memory FOLDER] [--seconds N]" & vbLf &
         "NAME is one of none, CRLF, CR, LF, STX, ESC."
 
     Public Function Main(ByVal Args As String()) As Integer
         Dim TcpPort As Integer = -1, UdpEndPoint As IPEndPoint = Nothing, SerialLink As String = ""
-        Dim Addresses As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600
+        Dim Addresses As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600, Memory As String = ""
         Dim Prefix As String = "", Suffix As String = vbCrLf, RPrefix As String = "", RSuffix As String = vbCrLf
         Try
             For I As Integer = 0 To Args.Length - 1
@@ -39,6 +39,7 @@ Public Module Program
                     Case "--rsuffix" : I += 1 : RSuffix = ControlText(Args(I))
                     Case "--push" : I += 1 : PushMs = CInt(Args(I))
                     Case "--no-alibi" : Alibi = False
+                    Case "--memory" : I += 1 : Memory = Args(I)
                     Case "--seconds" : I += 1 : Seconds = CInt(Args(I))
                     Case Else : Throw New ArgumentException("unknown option " & Args(I))
                 End Select
@@ -46,6 +47,7 @@ Public Module Program
             If TcpPort < 0 And UdpEndPoint Is Nothing And SerialLink = "" Then Throw New ArgumentException("nothing to serve")
             If Suffix = "" Then Throw New ArgumentException("--suffix cannot be none")
             _Line = New ScaleLine(Addresses, Alibi, Prefix, Suffix, RPrefix, RSuffix)
+            _Line.Memory = New ScaleMemory(Memory)
         Catch ex As Exception
             Console.Error.WriteLine(ex.Message & vbLf & Usage)
             Return 2
@@ -193,6 +195,7 @@ Public Class ScaleLine
     Public ReadOnly Prefix, Suffix, ReceivingPrefix, ReceivingSuffix As String
     Private ReadOnly _Scales As New Dictionary(Of String, ScaleModel)
     Private ReadOnly _Connections As New List(Of Connection)
+    Public Memory As ScaleMemory
 
     Public Sub New(ByVal Addresses As String, ByVal Alibi As Boolean, ByVal Prefix As String, ByVal Suffix As String, ByVal ReceivingPrefix As String, ByVal ReceivingSuffix As String)
         Me.Prefix = Prefix : Me.Suffix = Suffix : Me.ReceivingPrefix = ReceivingPrefix : Me.ReceivingSuffix = ReceivingSuffix
@@ -215,6 +218,8 @@ Public Class ScaleLine
             If Frame.LastIndexOf(Prefix) < 0 Then Return Nothing
             Frame = Frame.Substring(Frame.LastIndexOf(Prefix) + Prefix.Length)
         End If
+        ' The bridge to the scale's memory and printer port belongs to the line, not to an address.
+        If Frame = "BRIDGE1" Then Return "OK"
         If _Scales.ContainsKey("") Then Return _Scales("").Answer(Frame)
         If Frame.Length < 2 OrElse Not _Scales.ContainsKey(Frame.Substring(0, 2)) Then Return Nothing
         Dim Text As String = _Scales(Frame.Substring(0, 2)).Answer(Frame.Substring(2))
@@ -264,7 +269,25 @@ Public Class Connection
 
     Public Sub Receive(ByVal Data As Byte(), ByVal Count As Integer)
         _Buffer &= Latin1.GetString(Data, 0, Count)
-        Dim I As Integer = _Buffer.IndexOf(_Line.Suffix, StringComparison.Ordinal)
+        ' ESC #P (no terminator) switches the printer port's copy of the memory on and off.
+        Dim I As Integer = _Buffer.IndexOf(Chr(27) & "#P", StringComparison.Ordinal)
+        Do While I >= 0
+            _Buffer = _Buffer.Remove(I, 3)
+            Dim Answer As String = _Line.Memory.TogglePrinter()
+            Console.WriteLine(_Name & " <- ESC #P -> " & Answer)
+            Send(Answer)
+            I = _Buffer.IndexOf(Chr(27) & "#P", StringComparison.Ordinal)
+        Loop
+        ' A memory transfer frame: STX, counter digit, FO/FB/FC, NUL, parameter, CRC, ETX.
+        Dim M As Match = Regex.Match(_Buffer, "\x02[1-9]F[OBC]\x00[^\x03]*\x03")
+        Do While M.Success
+            _Buffer = _Buffer.Remove(M.Index, M.Length)
+            Dim Reply As Byte() = _Line.Memory.Answer(Latin1.GetBytes(M.Value))
+            Console.WriteLine(_Name & " <- " & M.Value.Substring(1, 3) & " -> " & If(Reply Is Nothing, "(no answer)", Reply.Length & " bytes"))
+            If Reply IsNot Nothing Then _Send(Reply)
+            M = Regex.Match(_Buffer, "\x02[1-9]F[OBC]\x00[^\x03]*\x03")
+        Loop
+        I = _Buffer.IndexOf(_Line.Suffix, StringComparison.Ordinal)
         Do While I >= 0
             Dim Frame As String = _Buffer.Substring(0, I)
             _Buffer = _Buffer.Substring(I + _Line.Suffix.Length)
@@ -381,5 +404,91 @@ Public Class ScaleModel
             End Select
             Return "ERR02"
         End SyncLock
+    End Function
+End Class
+
+''' <summary>
+''' The scale's file memory: the files of FOLDER (--memory), read out over the transfer that
+''' 011's FormImportazione runs after BRIDGE1 and ESC #P: FO opens a file by name, each FB sends its
+''' next block, FC closes it. A request is framed as STX, payload, CRC-16 low and high byte, ETX, with
+''' 0x02, 0x03 and 0x0A in payload and CRC sent as DLE (0x10) and the byte with bit 7 set; the CRC
+''' (reflected polynomial 0x8408, initial value 0xDECA) covers the plain payload. The payload is the
+''' counter digit, the command, NUL and the parameter (FO: the name in 13 bytes, NUL-padded; FB: the
+''' largest block, low byte first). A reply is STX, counter, command, NUL, status (0 done, 1 no such
+''' file, 2 no file open, 3 bad CRC), last-block flag (1), block length (low, high), the block, the
+''' CRC of all that and ETX, not escaped: the program takes bytes 9 up to the CRC as they come.
+''' </summary>
+Public Class ScaleMemory
+    Private ReadOnly _Folder As String
+    Private _Printer As Boolean
+    Private _File As Byte()
+    Private _Position As Integer
+
+    Public Sub New(ByVal Folder As String)
+        _Folder = Folder
+    End Sub
+
+    Public Function TogglePrinter() As String
+        SyncLock Me
+            _Printer = Not _Printer
+            Return If(_Printer, "ON", "OFF")
+        End SyncLock
+    End Function
+
+    Public Function Answer(ByVal Frame As Byte()) As Byte()
+        SyncLock Me
+            Dim Payload As New List(Of Byte)
+            For I As Integer = 1 To Frame.Length - 2
+                If Frame(I) = &H10 AndAlso I < Frame.Length - 2 Then
+                    I += 1
+                    Payload.Add(CByte(Frame(I) And &H7F))
+                Else
+                    Payload.Add(Frame(I))
+                End If
+            Next
+            If Payload.Count < 6 Then Return Nothing
+            Dim Crc As Integer = Payload(Payload.Count - 2) Or (CInt(Payload(Payload.Count - 1)) << 8)
+            Payload.RemoveRange(Payload.Count - 2, 2)
+            Dim Command As String = Latin1.GetString(Payload.ToArray(), 1, 2)
+            Dim Parameter As Byte() = Payload.Skip(4).ToArray()
+            Dim Status As Byte = 0, Last As Byte = 0, Block As Byte() = {}
+            If Crc16(Payload.ToArray()) <> Crc Then
+                Status = 3
+            ElseIf Command = "FO" Then
+                Dim Name As String = Latin1.GetString(Parameter).TrimEnd(Chr(0))
+                Dim Path As String = IO.Path.Combine(_Folder, Name)
+                _File = If(_Folder <> "" AndAlso Name <> "" AndAlso IO.File.Exists(Path), IO.File.ReadAllBytes(Path), Nothing)
+                _Position = 0
+                If _File Is Nothing Then Status = 1
+            ElseIf Command = "FB" Then
+                If _File Is Nothing Then
+                    Status = 2 : Last = 1
+                Else
+                    Dim Size As Integer = If(Parameter.Length >= 2, Parameter(0) Or (CInt(Parameter(1)) << 8), 0)
+                    Block = _File.Skip(_Position).Take(Math.Max(Size, 1)).ToArray()
+                    _Position += Block.Length
+                    If _Position >= _File.Length Then Last = 1
+                End If
+            Else
+                _File = Nothing
+            End If
+            Dim Reply As New List(Of Byte) From {Payload(0), Payload(1), Payload(2), 0, Status, Last, CByte(Block.Length And &HFF), CByte(Block.Length >> 8)}
+            Reply.AddRange(Block)
+            Dim ReplyCrc As Integer = Crc16(Reply.ToArray())
+            Reply.Insert(0, 2)
+            Reply.AddRange({CByte(ReplyCrc And &HFF), CByte(ReplyCrc >> 8), 3})
+            Return Reply.ToArray()
+        End SyncLock
+    End Function
+
+    Private Shared Function Crc16(ByVal Data As Byte()) As Integer
+        Dim Crc As Integer = &HDECA
+        For Each B As Byte In Data
+            Crc = Crc Xor B
+            For Bit As Integer = 1 To 8
+                Crc = If((Crc And 1) <> 0, (Crc >> 1) Xor &H8408, Crc >> 1)
+            Next
+        Next
+        Return Crc
     End Function
 End Class
