@@ -63,8 +63,8 @@ Public Class FormLogin
                 btnLogin_Click(Me, Nothing)
 
             Case 27
-                ' escape
-                Me.Close()
+                ' escape: the form has no exit button, so the key stands for it
+                btnEsci_Click(Me, Nothing)
                 Return
 
         End Select

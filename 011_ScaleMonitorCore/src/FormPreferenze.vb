@@ -198,6 +198,7 @@ Public Class FormPreferenze
         txtPassword.Text = DecodePassword(_Password)
         chkPasswordChiusura.Checked = _PasswordChiusura
         chkLog.Checked = _Log
+        chkErrorData.Checked = _Settings.ErrorDataEnable
         lblPathDb.Text = GetDb(_Settings.ConnectionStringDb)
         chkUseScript.Checked = _UseScript
         CaricaScript()
@@ -216,8 +217,8 @@ Public Class FormPreferenze
     End Sub
 
     ''' <summary>
-    ''' Most values come from the cached fields; IntervalPcOK, PasswordChiusura, Log and UseScript
-    ''' are read straight from the controls.
+    ''' Most values come from the cached fields; IntervalPcOK, PasswordChiusura, Log, ErrorDataEnable
+    ''' and UseScript are read straight from the controls.
     ''' </summary>
     Private Sub SalvaDati()
 
@@ -237,6 +238,7 @@ Public Class FormPreferenze
         _Settings.IntervalPcOK = NudPcOk.Value
         _Settings.PasswordChiusura = chkPasswordChiusura.Checked
         _Settings.Log = chkLog.Checked
+        _Settings.ErrorDataEnable = chkErrorData.Checked
         _Settings.UseScript = chkUseScript.Checked
 
         'Salvataggio Script

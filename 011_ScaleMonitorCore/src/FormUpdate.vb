@@ -106,8 +106,10 @@ Public NotInheritable Class FormUpdate
 
     Private Sub FormUpdate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me._upd = Nothing
-        ' Only a finished update makes closing this dialog end the whole application.
+        ' Only a finished update makes closing this dialog end the whole application. Exit raises
+        ' FormClosing again on every open form, this one too, so the flag is cleared first.
         If (Me._updated) Then
+            Me._updated = False
             Application.Exit()
         End If
     End Sub
