@@ -48,7 +48,8 @@ Public Class PreferencesTests
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType.Name = "MessageBoxForm" Then
-                Messages.Add(String.Join("|", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                ' Mono's message box draws its text, which it keeps in a field of its own.
+                Messages.Add(String.Join("|", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
                 f.DialogResult = MessageAnswer
             ElseIf TypeOf f Is FormUpdate AndAlso Find(Of Button)(f, "btnChiudi").Enabled Then
                 Dim bar As FlatProgressBar = Find(Of FlatProgressBar)(f, "prgProgress")
@@ -63,6 +64,8 @@ Public Class PreferencesTests
         Next
     End Sub
 
+    Private Const Script As String = "dim Output ' the input as it is"
+
     <Fact>
     Public Sub PreferencesAreSavedAndReadBackAtTheNextOpening()
         Using f As New FormPreferenze()
@@ -76,7 +79,7 @@ Public Class PreferencesTests
             Find(Of ComboBox)(f, "ddlCsvSepator").SelectedItem = ";"
             Find(Of TextBox)(f, "txtPassword").Text = "1234"
             Find(Of RadioButton)(f, "rdbAggSempre").Checked = True
-            Find(Of RichTextBox)(f, "txtScript").Text = "Output = Input"
+            Find(Of RichTextBox)(f, "txtScript").Text = Script
             Find(Of Button)(f, "btnSalva").PerformClick()
         End Using
 
@@ -88,7 +91,7 @@ Public Class PreferencesTests
         Assert.Equal(Common.eUpdateType.AlwaysUpdate, CType(saved.TipoAggiornamento, Common.eUpdateType))
         Assert.Equal(Common.EncodePassword("1234"), saved.pswd)
         Assert.NotEqual("1234", saved.pswd)
-        Assert.Equal("Output = Input", File.ReadAllText(Common.PathScript))
+        Assert.Equal(Script, File.ReadAllText(Common.PathScript))
 
         Using f As New FormPreferenze()
             f.Show()
@@ -99,7 +102,12 @@ Public Class PreferencesTests
             Assert.Equal(";", Find(Of ComboBox)(f, "ddlCsvSepator").Text)
             Assert.Equal("1234", Find(Of TextBox)(f, "txtPassword").Text)
             Assert.True(Find(Of RadioButton)(f, "rdbAggSempre").Checked)
-            Assert.Equal("Output = Input", Find(Of RichTextBox)(f, "txtScript").Text)
+            Dim editor As RichTextBox = Find(Of RichTextBox)(f, "txtScript")
+            Assert.Equal(Script, editor.Text)
+            editor.Select(0, 3)
+            Assert.Equal(Color.Blue, editor.SelectionColor)
+            editor.Select(Script.IndexOf("'"), 4)
+            Assert.Equal(Color.Green, editor.SelectionColor)
         End Using
     End Sub
 
@@ -131,7 +139,7 @@ Public Class PreferencesTests
             box.Text = "4321"
             Answerer.Start()
             Find(Of Button)(f, "btnLogin").PerformClick()
-            Assert.Single(Messages)
+            Assert.Contains(LanguageInterface.Languages.GetValue("0377", "Password Error!"), Assert.Single(Messages))
             Assert.True(f.Visible)
             Assert.Equal("", box.Text)
             box.Text = "1234"
@@ -160,7 +168,7 @@ Public Class PreferencesTests
     Public Sub UpdatePolicyAskAsksAndNoKeepsTheProgram()
         Dim requests As List(Of String) = StartWithPolicy(Common.eUpdateType.AskUpdate, "ask")
         Assert.Equal({"GET /ask/WeiMonitor.xml 200"}, requests)
-        Assert.Single(Messages)
+        Assert.Contains("1.1 ?", Assert.Single(Messages))
         Assert.False(File.Exists(AppFile("Policy.txt")))
     End Sub
 
@@ -170,6 +178,27 @@ Public Class PreferencesTests
         Assert.Empty(Messages)
         Assert.Equal("version 1", File.ReadAllText(AppFile("Policy.txt")))
         Assert.Equal("1/1 " & LanguageInterface.Languages.GetValue("0511", "Necessario riavviare il programma per applicare l'aggiornamento."), UpdateProgress)
+    End Sub
+
+    <Fact>
+    Public Sub CheckNowAsksForTheNewVersionOrTellsTheServerIsDown()
+        Dim settings As New ClassSettings
+        settings.LiveUpdateServer = Server.PublishVersion("now", 1, "")
+        settings.SerializeConfiguration(Common.SettingsFileName)
+        Answerer.Start()
+        For Each running As Boolean In {True, False}
+            If Not running Then
+                settings.LiveUpdateServer = "http://127.0.0.1:" & LiveUpdateTests.FreePort()
+                settings.SerializeConfiguration(Common.SettingsFileName)
+            End If
+            Using f As New FormPreferenze(FormPreferenze.ePreferenceSettings.Aggiornamento)
+                f.Show()
+                Find(Of Button)(f, "btnControllaAggiornamento").PerformClick()
+            End Using
+        Next
+        Assert.Equal(2, Messages.Count)
+        Assert.Contains("1.1 ?", Messages(0))
+        Assert.Contains(LanguageInterface.Languages.GetValue("0509", "Impossibile stabile la connessione col server!"), Messages(1))
     End Sub
 
     <Fact>
