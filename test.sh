@@ -10,16 +10,11 @@ if [ -z "$DISPLAY" ]; then
   XVFB=$!; export DISPLAY=:$n; sleep 1
 fi
 export MONO_IOMAP=all
-<<<<<<< HEAD
+# The scale stand-in's serial line is a pty: Mono's SerialPort opens it through the modem-line shim.
+export LD_PRELOAD=$PWD/build/libttyshim.so
 # The runner is copied beside the program: the code's AppPath (the running program's folder) is then build/.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* build/
 (cd build && timeout 1800 mono xunit.console.exe Tests.dll -noshadow) 2>&1 | tee build/test-output.txt
-=======
-# The scale stand-in's serial line is a pty: Mono's SerialPort opens it through the modem-line shim.
-export LD_PRELOAD=$PWD/build/libttyshim.so
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-(cd build && timeout 1800 mono "$RUNNER" Tests.dll -noshadow) 2>&1 | tee build/test-output.txt
->>>>>>> part-p15
 rc=$?
 [ -n "$XVFB" ] && kill $XVFB 2>/dev/null
 line=$(grep -ao "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" build/test-output.txt | tail -1)

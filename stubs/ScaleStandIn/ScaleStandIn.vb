@@ -16,20 +16,12 @@ Public Module Program
     Private _Line As ScaleLine
 
     Private Const Usage As String = "ScaleStandIn [--tcp PORT] [--udp 127.0.0.x:PORT] [--serial LINK] [--address 01,02] " &
-<<<<<<< HEAD
-        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--discover DEVICE] [--seconds N]" & vbLf &
-=======
-        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--memory FOLDER] [--seconds N]" & vbLf &
->>>>>>> part-p15
+        "[--prefix NAME] [--suffix NAME] [--rprefix NAME] [--rsuffix NAME] [--push MS] [--no-alibi] [--discover DEVICE] [--memory FOLDER] [--seconds N]" & vbLf &
         "NAME is one of none, CRLF, CR, LF, STX, ESC."
 
     Public Function Main(ByVal Args As String()) As Integer
         Dim TcpPort As Integer = -1, UdpEndPoint As IPEndPoint = Nothing, SerialLink As String = ""
-<<<<<<< HEAD
-        Dim Addresses As String = "", Discover As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600
-=======
-        Dim Addresses As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600, Memory As String = ""
->>>>>>> part-p15
+        Dim Addresses As String = "", Discover As String = "", PushMs As Integer = 0, Alibi As Boolean = True, Seconds As Integer = 600, Memory As String = ""
         Dim Prefix As String = "", Suffix As String = vbCrLf, RPrefix As String = "", RSuffix As String = vbCrLf
         Try
             For I As Integer = 0 To Args.Length - 1
@@ -47,11 +39,8 @@ Public Module Program
                     Case "--rsuffix" : I += 1 : RSuffix = ControlText(Args(I))
                     Case "--push" : I += 1 : PushMs = CInt(Args(I))
                     Case "--no-alibi" : Alibi = False
-<<<<<<< HEAD
                     Case "--discover" : I += 1 : Discover = Args(I)
-=======
                     Case "--memory" : I += 1 : Memory = Args(I)
->>>>>>> part-p15
                     Case "--seconds" : I += 1 : Seconds = CInt(Args(I))
                     Case Else : Throw New ArgumentException("unknown option " & Args(I))
                 End Select
