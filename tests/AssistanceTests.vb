@@ -30,7 +30,7 @@ Public Class AssistanceServerProcess
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Kill()
+        If Not Server.HasExited Then Server.Kill()
         Server.WaitForExit()
     End Sub
 End Class
