@@ -124,6 +124,8 @@ Public Class ClassLicenseTests
         Assert.True(t.Join(30000))
         ' The expiry starts the reminder again (every 15 s): stopped here, or it would end a later test's dialogs.
         demoTimer.Stop()
+        ' Under Mono the expiry's ExitThread leaves a quit message for this thread too: taken here, not by a later test's dialog.
+        Application.DoEvents()
         RemoveHandler ModuleCheck.DemoTimerExpired, handler
         Assert.True(expired)
         Assert.True(ModuleCheck.DemoExpired)
