@@ -85,6 +85,8 @@ Public Class WizardTests
                                     End If
                                 End Sub
         Ticker.Start()
+        ' A quit that an earlier test left on this thread (Application.ExitThread) would end the dialog at once.
+        Application.DoEvents()
         Dim Result As DialogResult = Wizard.ShowDialog()
         Ticker.Dispose()
         Scales.Add(Wizard.NomeBilancia)
