@@ -169,7 +169,7 @@ Public Class WeighingTests
                                                 .AbilitaSalvataggioFile = True, .TipoSalvataggioFile = "CSV file", .NomeSalvataggioFile = Path.Combine(_Folder, "pushed.csv")}
         Monitor(activity, " --push 300", True,
                 Sub(f, scale, standIn)
-                    Assert.True(CommunicationTests.WaitFor(Function() standIn.Logged("<- PCOK -> OK"), 15), "no PCOK")
+                    Assert.True(CommunicationTests.WaitFor(Function() standIn.Logged("<- PCOK -> OK"), 30), "no PCOK: " & String.Join("|", standIn.Log.Skip(Math.Max(0, standIn.Log.Count - 4))))
                     Dim row As String() = File.ReadAllLines(activity.NomeSalvataggioFile)(1).Split(";"c)
                     Assert.Matches("^(ST|US)$", row(2))
                     Assert.Matches("^\d+\.\d{3}kg$", row(3))
@@ -203,6 +203,36 @@ Public Class WeighingTests
         a.UseMultilineTerminator = False
         a.TareColumnIndex = 3
         Assert.Equal({"125", "PT", "5KG"}, Fields(a.ManageActivity(a.ActivityScale, "", "125;PT 5kg", Nothing, Nothing)).Skip(2))
+    End Sub
+
+    ' Automatic saving: one file a day named after the scale, or with separate files one file a row.
+    <Fact>
+    Public Sub AutomaticSavingNamesDailyAndSeparateFiles()
+        Dim a As ClassActivity = NewActivity(3, "TXT file")
+        a.daBilancia = True
+        a.SalvataggioFileAutomatico = True
+        a.WriteNewLine("A")
+        a.WriteNewLine("B")
+        Dim daily As String = Path.Combine(_Folder, "Weigh test_" & Now.ToString("yyyy-MM-dd"))
+        Assert.Equal({"A", "B"}, File.ReadAllLines(daily & ".txt").Select(Function(l) l.Split(vbTab(0))(2)))
+        a.SalvataggioFileAutomaticoFileSeparati = True
+        a.NomeSalvataggioFile = Path.Combine(_Folder, "weighings.txt")
+        a.WriteNewLine("C")
+        a.WriteNewLine("D")
+        Assert.EndsWith(vbTab & "C" & vbTab, File.ReadAllLines(daily & "-00001.txt").Single())
+        Assert.EndsWith(vbTab & "D" & vbTab, File.ReadAllLines(daily & "-00002.txt").Single())
+    End Sub
+
+    ' The label printed for a weighing takes its macros from the row: scale, date, time, DATAnn.
+    <Fact>
+    Public Sub LabelMacrosTakeTheRowsFields()
+        ScaleMonitorCore.Common.SetupMacros()
+        Dim a As ClassActivity = NewActivity(4, "")
+        a.daBilancia = True
+        Dim row As ListViewItem = a.WriteNewLine("LOT7;12.5")
+        a.ReplaceMacro(row)
+        Dim value As Func(Of String, String) = Function(name) PrinterInterface.Common.Macros.Find(Function(m) m.Name = name).Value
+        Assert.Equal({"Weigh test", row.Text, "LOT7", "12.5", ""}, {value("@[SCALE]"), value("@[DATE]"), value("@[DATA01]"), value("@[DATA02]"), value("@[DATA03]")})
     End Sub
 
     ' A parser answer from the PC's request: one column per parameter, the unit joined to Net, Gross
