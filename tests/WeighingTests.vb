@@ -131,8 +131,8 @@ Public Class WeighingTests
         End Using
     End Sub
 
-    ' The job: Start connects, the F5 hot key takes a stable weighing into the TXT file, TARE reaches the
-    ' scale, Stop disconnects.
+    ' The job: Start connects, the F5 hot key takes a stable weighing into the list and the TXT file,
+    ' Clear empties the list, TARE reaches the scale, Stop disconnects.
     <Fact>
     Public Sub KeyWeighingFromTheStandInReachesTheFile()
         Settings(Sub(s) s.MostraPulsantiZeroTara = True)
@@ -154,6 +154,11 @@ Public Class WeighingTests
                     Assert.Equal(Now.ToShortDateString, row(0))
                     Assert.Equal("ST", row(2))
                     Assert.Matches("^\d+\.\d{3}kg$", row(3))
+
+                    Dim list As ListView = FindControl(Of ListView)(f, "ListViewData")
+                    Assert.NotEqual(0, list.Items.Count)
+                    ClickTool(f, "ToolStripButtonClear")
+                    Assert.Equal(0, list.Items.Count)
 
                     FindControl(Of Button)(f, "btnTare").PerformClick()
                     Assert.True(CommunicationTests.WaitFor(Function() standIn.Logged("<- TARE -> OK"), 10))
