@@ -9,6 +9,8 @@ if [ -z "$DISPLAY" ]; then
   Xvfb :$n -screen 0 1280x1024x24 >/dev/null 2>&1 &
   XVFB=$!; export DISPLAY=:$n; sleep 1
 fi
+# The spooler's label printer: a local CUPS queue "Labels" printing to build/labels.prn (root, loopback only).
+[ -x /usr/sbin/cupsd ] && bash stubs/cups/setup.sh "$PWD/build/labels.prn"
 export MONO_IOMAP=all
 # The scale stand-in's serial line is a pty: Mono's SerialPort opens it through the modem-line shim.
 export LD_PRELOAD=$PWD/build/libttyshim.so

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports CommunicationInterface
 Imports ScaleMonitorCore
@@ -179,6 +180,36 @@ Public Class WeighingTests
                     Assert.Matches("^(ST|US)$", row(2))
                     Assert.Matches("^\d+\.\d{3}kg$", row(3))
                 End Sub)
+    End Sub
+
+    ' The job: with printing on, each pushed row prints the activity's Windows label, its macros filled
+    ' from the row, on the spooler's printer: the CUPS queue "Labels" that test.sh sets up
+    ' (stubs/cups/setup.sh), whose device is the file build/labels.prn.
+    <Fact>
+    Public Sub PushedRowsPrintTheirLabelOnTheSpooler()
+        Dim job As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "labels.prn")
+        File.Delete(job)
+        ScaleMonitorCore.Common.SetupMacros()
+        PrinterInterface.Common.Source = PrinterInterface.Common.enSource.File
+        Dim label As New PrinterInterface.ClassEtichetta With {.LabelType = PrinterInterface.ClassEtichetta.enLabelType.Windows}
+        label.WindowsLabel.Elements = New PrinterInterface.Elements
+        label.WindowsLabel.Elements.AddElement(New PrinterInterface.TextElement With {.Text = "@[SCALE] @[DATA01] @[DATA02]", .X = 5, .Y = 5})
+        Directory.CreateDirectory(PrinterInterface.Common.AppPath() & "Configuration\Labels")
+        Dim labelFile As String = PrinterInterface.Common.AppPath() & "Configuration\Labels\Weigh label.XML"
+        File.WriteAllBytes(labelFile, label.Serialize())
+        Dim activity As New ClassActivity With {.daBilancia = True, .SoloAscolto = True, .Separatore = ",",
+                                                .StampaEtichetta = True, .NomeEtichetta = "Weigh label", .NomeStampante = "Labels"}
+        Try
+            Monitor(activity, " --push 300", True,
+                    Sub(f, scale, standIn)
+                        ' The text of the PostScript job: cairo shows it as [(strings) kerning ...]TJ.
+                        Dim shown As Func(Of String) = Function() String.Concat(Regex.Matches(If(File.Exists(job), File.ReadAllText(job), ""), "\(([^)]*)\)(?=(?:[-\d.\s]|\([^)]*\))*\]TJ)").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+                        Assert.True(CommunicationTests.WaitFor(Function() Regex.IsMatch(shown(), "^Weigh test (ST|US) +\d+\.\d{3}kg$"), 30), "printed: " & shown())
+                    End Sub)
+        Finally
+            File.Delete(labelFile)
+            PrinterInterface.Common.Source = PrinterInterface.Common.enSource.DB
+        End Try
     End Sub
 
     ' Pushed by the scale (listen-only): the raw line split on the separator goes to the CSV file under
