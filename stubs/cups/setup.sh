@@ -4,8 +4,10 @@
 # a PostScript job file. Usage (as root): setup.sh <job file>. Needs Debian's cups-daemon, cups-client and
 # cups-core-drivers (pstops). cupsd listens on localhost and its local socket only (Debian's cupsd.conf).
 set -e
-if ! grep -q '^FileDevice Yes' /etc/cups/cups-files.conf; then
-  echo 'FileDevice Yes' >> /etc/cups/cups-files.conf
+if ! grep -q '^FileDevice Yes' /etc/cups/cups-files.conf || grep -q '^Browsing Yes' /etc/cups/cupsd.conf; then
+  grep -q '^FileDevice Yes' /etc/cups/cups-files.conf || echo 'FileDevice Yes' >> /etc/cups/cups-files.conf
+  # Nothing is announced to the network.
+  sed -i 's/^Browsing Yes/Browsing No/' /etc/cups/cupsd.conf
   # A scheduler already running reads the setting again on SIGHUP.
   pid=$(pgrep -x cupsd || true); [ -n "$pid" ] && kill -HUP $pid && sleep 2
 fi
