@@ -24,6 +24,8 @@ Public Class PreferencesTests
             If Not File.Exists(AppFile(name)) AndAlso Not Directory.Exists(AppFile(name)) Then Created.Add(AppFile(name))
         Next
         Directory.CreateDirectory(AppFile("Configuration/SMConfig"))
+        ' A quit left queued by an earlier test's Application.ExitThread would end the first modal window at once.
+        Application.DoEvents()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
