@@ -24,12 +24,13 @@ Public Class PreferencesTests
             If Not File.Exists(AppFile(name)) AndAlso Not Directory.Exists(AppFile(name)) Then Created.Add(AppFile(name))
         Next
         Directory.CreateDirectory(AppFile("Configuration/SMConfig"))
-        ' A quit left queued by an earlier test's Application.ExitThread would end the first modal window at once.
+        ' A quit left queued (Application.Exit, ExitThread) would end the next modal window at once.
         Application.DoEvents()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Answerer.Stop()
+        Application.DoEvents()
         For Each name As String In Created
             If Directory.Exists(name) Then Directory.Delete(name, True) Else File.Delete(name)
         Next
