@@ -13,7 +13,6 @@ Public Class PreferencesTests
     Private ReadOnly Server As UpdateServerFixture
     Private ReadOnly Created As New List(Of String)
     Private WithEvents Answerer As New Timer With {.Interval = 100}
-    Private MessageAnswer As DialogResult = DialogResult.No
     Private ReadOnly Messages As New List(Of String)
     Private UpdateProgress As String = Nothing
 
@@ -45,7 +44,7 @@ Public Class PreferencesTests
     End Function
 
     ''' <summary>
-    ''' Plays the user while a modal window runs: answers message boxes with MessageAnswer, closes
+    ''' Plays the user while a modal window runs: answers message boxes No, closes
     ''' FormUpdate once its update is done, leaves the first-use wizard and closes the main window.
     ''' </summary>
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
@@ -53,7 +52,7 @@ Public Class PreferencesTests
             If f.GetType.Name = "MessageBoxForm" Then
                 ' Mono's message box draws its text, which it keeps in a field of its own.
                 Messages.Add(String.Join("|", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
-                f.DialogResult = MessageAnswer
+                f.DialogResult = DialogResult.No
             ElseIf TypeOf f Is FormUpdate AndAlso Find(Of Button)(f, "btnChiudi").Enabled Then
                 Dim bar As FlatProgressBar = Find(Of FlatProgressBar)(f, "prgProgress")
                 UpdateProgress = String.Format("{0}/{1} {2}", bar.Value, bar.MaximumValue, Find(Of Label)(f, "lblState").Text)
