@@ -356,6 +356,9 @@ Public Class WeighingTests
     ''' <summary>Answers the file dialog that FormImportazione opens with the given file (Mono's dialog: its
     ''' file name box and its Open button).</summary>
     Private Shared Function AnswerFileDialog(ByVal fileName As String) As Timer
+        ' Mono's dialog opens on the user's Desktop folder (or the last one it used) and stops with a message
+        ' box when that folder is missing, as in a fresh home folder.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim t As New Timer With {.Interval = 300}
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         AddHandler t.Tick, Sub()
