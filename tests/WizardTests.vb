@@ -53,6 +53,16 @@ Public Class WizardTests
         Find(Of Button)(Wizard, Name).PerformClick()
     End Sub
 
+    ''' <summary>The manual search's connection test on TCP 127.0.0.1:Port; returns whether Next is enabled after it.</summary>
+    Private Shared Function TestConnection(ByVal Wizard As FormWizard, ByVal Port As Integer) As Boolean
+        Click(Wizard, "btnRicercaManuale")
+        Find(Of RadioButton)(Wizard, "rdbTCPIP").Checked = True
+        Find(Of TextBox)(Wizard, "txtIP").Text = "127.0.0.1"
+        Find(Of TextBox)(Wizard, "txtPorta").Text = CStr(Port)
+        Click(Wizard, "Button1")
+        Return Find(Of Button)(Wizard, "btnNext").Enabled
+    End Function
+
     Private Shared Function CallPrivate(ByVal Wizard As FormWizard, ByVal Name As String, ByVal ParamArray Arguments As Object()) As Object
         Return GetType(FormWizard).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Wizard, Arguments)
     End Function
@@ -101,14 +111,7 @@ Public Class WizardTests
 
         Dim Result As DialogResult = Run(Wizard,
             Sub() Click(Wizard, "btnNext"),
-            Sub()
-                Click(Wizard, "btnRicercaManuale")
-                Find(Of RadioButton)(Wizard, "rdbTCPIP").Checked = True
-                Find(Of TextBox)(Wizard, "txtIP").Text = "127.0.0.1"
-                Find(Of TextBox)(Wizard, "txtPorta").Text = CStr(Port)
-                Click(Wizard, "Button1")
-                Found = Find(Of Button)(Wizard, "btnNext").Enabled
-            End Sub,
+            Sub() Found = TestConnection(Wizard, Port),
             Sub() Click(Wizard, "btnNext"),
             Sub() Click(Wizard, "btnBack"),
             Sub() Click(Wizard, "btnNext"),
@@ -148,11 +151,7 @@ Public Class WizardTests
             Sub() Click(Wizard, "btnNext"),
             Sub()
                 OnScaleStep = Find(Of Panel)(Wizard, "pnlBilancia").Visible
-                Click(Wizard, "btnRicercaManuale")
-                Find(Of RadioButton)(Wizard, "rdbTCPIP").Checked = True
-                Find(Of TextBox)(Wizard, "txtIP").Text = "127.0.0.1"
-                Find(Of TextBox)(Wizard, "txtPorta").Text = CStr(LiveUpdateTests.FreePort())
-                Click(Wizard, "Button1")
+                TestConnection(Wizard, LiveUpdateTests.FreePort())
             End Sub,
             Sub() NextEnabled = Find(Of Button)(Wizard, "btnNext").Enabled)
 
@@ -165,6 +164,7 @@ Public Class WizardTests
     Public Sub TestaPortaAsksTheVersionAfterThe485Address()
         Dim Port As Integer = StartStandIn("--address 01", "01VER")
         Dim Wizard As New FormWizard
+        CallPrivate(Wizard, "ApriRicerca", "")
         Dim Connected As New ClassTCPCommunication("127.0.0.1", CStr(Port), False, Nothing, Nothing)
         Connected.Connect("")
         Assert.Equal("01VER,1.00,STANDIN", CallPrivate(Wizard, "TestaPorta", Connected, "01"))
@@ -173,6 +173,69 @@ Public Class WizardTests
         Dim Closed As New ClassTCPCommunication("127.0.0.1", CStr(LiveUpdateTests.FreePort()), False, Nothing, Nothing)
         Closed.Connect("")
         Assert.Equal("", CallPrivate(Wizard, "TestaPorta", Closed, ""))
+        CallPrivate(Wizard, "ChiudiRicerca")
+    End Sub
+
+    ' While the connection test waits, FormRicerca shows the address under test on its own thread;
+    ' its Stop ends the test as if nothing had answered, so the reply that comes after it is not taken.
+    <Fact>
+    Public Sub TheConnectionTestShowsFormRicercaAndStopsOnItsButton()
+        Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Listener.Start()
+        Dim Port As Integer = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
+        Dim Stopped As New Threading.ManualResetEvent(False)
+        Dim Received As String = String.Empty
+        Dim Scale As New Threading.Thread(Sub()
+                                              Using Client As Net.Sockets.TcpClient = Listener.AcceptTcpClient()
+                                                  Dim Buffer(255) As Byte
+                                                  Received = Text.Encoding.ASCII.GetString(Buffer, 0, Client.GetStream().Read(Buffer, 0, Buffer.Length))
+                                                  Stopped.WaitOne(3000)
+                                                  Dim Reply As Byte() = Text.Encoding.ASCII.GetBytes("VER,1.00,STANDIN" & vbCrLf)
+                                                  Client.GetStream().Write(Reply, 0, Reply.Length)
+                                                  Client.ReceiveTimeout = 800
+                                                  Try
+                                                      Received &= Text.Encoding.ASCII.GetString(Buffer, 0, Client.GetStream().Read(Buffer, 0, Buffer.Length))
+                                                  Catch ex As IOException
+                                                  End Try
+                                              End Using
+                                          End Sub)
+        Scale.Start()
+        Dim Shown As String = String.Empty
+        Dim Watcher As New Threading.Thread(Sub()
+                                                Dim Until As Date = Now.AddSeconds(10)
+                                                Do While Shown = String.Empty AndAlso Now < Until
+                                                    Try
+                                                        For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                                            If TypeOf Open Is FormRicerca Then
+                                                                Open.Invoke(Sub()
+                                                                                Dim Label As Control = Open.Controls.Find("lblCurrentTest", True)(0)
+                                                                                If Label.Text = "lblCurrentTest" Then Exit Sub
+                                                                                Shown = Label.Text
+                                                                                CType(Open.Controls.Find("btnAbort", True)(0), Button).PerformClick()
+                                                                            End Sub)
+                                                            End If
+                                                        Next
+                                                    Catch ex As InvalidOperationException
+                                                    End Try
+                                                    Threading.Thread.Sleep(10)
+                                                Loop
+                                                Stopped.Set()
+                                            End Sub)
+        Watcher.Start()
+        Dim Wizard As New FormWizard With {.WizardConfigurazione = True}
+        Dim NextEnabled As Boolean = True
+
+        Run(Wizard,
+            Sub() Click(Wizard, "btnNext"),
+            Sub() NextEnabled = TestConnection(Wizard, Port))
+        Scale.Join()
+        Listener.Stop()
+
+        Assert.Equal("127.0.0.1:" & Port, Shown)
+        Assert.Equal("VER" & vbCrLf, Received)
+        Assert.Single(Messages)
+        Assert.False(NextEnabled)
+        Assert.Empty(Application.OpenForms.OfType(Of FormRicerca)())
     End Sub
 
     <Fact>

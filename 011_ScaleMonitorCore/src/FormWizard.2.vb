@@ -491,6 +491,7 @@ Partial Public Class FormWizard
 
 
         Me.Cursor = Cursors.WaitCursor
+        ApriRicerca(IIf(UsaCom, ddlCOM.Text & " " & ddlCOMBaudrade.Text, txtIP.Text & ":" & txtPorta.Text))
         _port.Connect("")
         Dim Risp As String = String.Empty
         If chk485.Checked And Not String.IsNullOrEmpty(txt485.Text) Then
@@ -498,6 +499,7 @@ Partial Public Class FormWizard
         Else
             Risp = TestaPorta(_port, "")
         End If
+        ChiudiRicerca()
 
         ' The TestaPorta reply must have exactly three comma-separated fields. The first must end
         ' in "VER", and the third is the scale type.

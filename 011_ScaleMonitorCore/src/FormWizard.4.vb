@@ -159,12 +159,39 @@ Partial Public Class FormWizard
             For i As Integer = 1 To 4
                 System.Threading.Thread.Sleep(100)
                 Risp = Risp & Porta.Read()
-                If Risp.EndsWith(vbCrLf) Then Exit For
+                If Risp.EndsWith(vbCrLf) OrElse _Ricerca.Abort Then Exit For
             Next
             If Risp.EndsWith(vbCrLf) Then Risp = Risp.Substring(0, Risp.Length - 2)
+            ' Stop in FormRicerca ends the test as if the scale had not answered.
+            If _Ricerca.Abort Then Risp = String.Empty
         End If
         Return Risp
     End Function
+
+    ''' <summary>
+    ''' FormRicerca runs on its own thread while the connection test holds this one: it is created
+    ''' there, so that its timer ticks there, shows StatusContent and closes it once CloseMe is set.
+    ''' </summary>
+    Private _Ricerca As FormRicerca = Nothing
+    Private _RicercaThread As System.Threading.Thread = Nothing
+
+    Private Sub ApriRicerca(ByVal Test As String)
+        Dim Pronta As New System.Threading.ManualResetEvent(False)
+        _RicercaThread = New System.Threading.Thread(Sub()
+                                                         _Ricerca = New FormRicerca With {.StatusContent = Test}
+                                                         Pronta.Set()
+                                                         Application.Run(_Ricerca)
+                                                     End Sub)
+        _RicercaThread.SetApartmentState(System.Threading.ApartmentState.STA)
+        _RicercaThread.IsBackground = True
+        _RicercaThread.Start()
+        Pronta.WaitOne()
+    End Sub
+
+    Private Sub ChiudiRicerca()
+        _Ricerca.CloseMe = True
+        _RicercaThread.Join()
+    End Sub
 
     ''' <summary>
     ''' True when the parser file of the scale type, &lt;type&gt;.xml, is in the parser folder.
