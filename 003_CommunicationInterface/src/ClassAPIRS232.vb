@@ -15,9 +15,9 @@ Public Class ClassAPIRS232
     End Enum
 
     Public Enum DataStopBit
-        StopBit_1 = 0
-        StopBit_15 = 1
+        StopBit_1 = 1
         StopBit_2 = 2
+        StopBit_15 = 3
     End Enum
 
     Private _SerialPort As SerialPort = Nothing
@@ -56,21 +56,8 @@ Public Class ClassAPIRS232
         End Get
     End Property
 
-    Public Shared Function ToDataStopBit(ByVal Value As StopBits) As DataStopBit
-        Select Case Value
-            Case StopBits.Two
-                Return DataStopBit.StopBit_2
-            Case StopBits.OnePointFive
-                Return DataStopBit.StopBit_15
-        End Select
-        Return DataStopBit.StopBit_1
-    End Function
-
     Public Sub Open()
-        Dim _Stop As StopBits = StopBits.One
-        If StopBit = DataStopBit.StopBit_15 Then _Stop = StopBits.OnePointFive
-        If StopBit = DataStopBit.StopBit_2 Then _Stop = StopBits.Two
-        _SerialPort = New SerialPort("COM" & Port, BaudRate, CType(Parity, IO.Ports.Parity), DataBit, _Stop)
+        _SerialPort = New SerialPort("COM" & Port, BaudRate, CType(Parity, IO.Ports.Parity), DataBit, CType(StopBit, StopBits))
         _SerialPort.ReadBufferSize = Math.Max(BufferSize, 4096)
         _SerialPort.Open()
     End Sub
@@ -95,8 +82,7 @@ Public Class ClassAPIRS232
             _Count = _SerialPort.Read(_Buffer, 0, Bytes)
         Catch ex As TimeoutException
         End Try
-        ReDim Preserve _Buffer(Math.Max(_Count, 1) - 1)
-        If _Count = 0 Then _Buffer = New Byte() {}
+        ReDim Preserve _Buffer(_Count - 1)
         _InputStream = _Buffer
         Return _Count
     End Function

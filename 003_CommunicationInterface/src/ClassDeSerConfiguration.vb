@@ -135,8 +135,6 @@ Imports System.Xml.Serialization
             If _Framing.Contains(_Property.Name) Then _Value = Decode(CStr(_Value))
             CallByName(Scale, _Property.Name, CallType.Let, _Value)
         Next
-        Description = _Read.Description
-        Capacities = _Read.Capacities
         Return Scale
     End Function
 

@@ -215,7 +215,7 @@ Public Class ClassScale
             Select Case CommunicationMode
                 Case ComunicationMode.UseCOM
                     If UseKernelAPI Then
-                        Return New ClassAPISerialPort(CInt(Val(COM_Port.ToUpper.Replace("COM", ""))), COM_Baudrate, COM_Databits, CType(COM_Parity, ClassAPIRS232.DataParity), ClassAPIRS232.ToDataStopBit(COM_StopBits))
+                        Return New ClassAPISerialPort(CInt(Val(COM_Port.ToUpper.Replace("COM", ""))), COM_Baudrate, COM_Databits, CType(COM_Parity, ClassAPIRS232.DataParity), CType(COM_StopBits, ClassAPIRS232.DataStopBit))
                     End If
                     Return New ClassCOMCommunication(COM_Port, COM_Baudrate, COM_Parity, COM_Databits, COM_StopBits)
                 Case ComunicationMode.UseTCP

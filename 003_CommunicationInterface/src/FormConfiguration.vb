@@ -29,10 +29,6 @@ Public Class FormConfiguration
     Private WithEvents _ButtonOK As New Button With {.Text = "OK"}
     Private _ButtonCancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
 
-    Private _Text_COMTabPage As String = "COM"
-    Private _Text_TCPTabPage As String = "TCP"
-    Private _Text_UnitaDiMisura As String = "Unit"
-    Private _Text_Extra As String = "Extra"
     Private _DescriptionErrorMessage As String = "Insert a valid description"
     Private _PlatformErrorMessage As String = "Enable at least one platform"
     Private _TextDescriptionExists As String = "Another scale has been configured with this description."
@@ -158,7 +154,7 @@ Public Class FormConfiguration
             Exit Sub
         End If
         If Not UCCommunication.CheckSettings() Then Exit Sub
-        GetGlobalConfiguration()
+        ConfigurationFileName = _Description
         RaiseEvent ConfigurationComplited(Me)
         Me.DialogResult = DialogResult.OK
     End Sub
@@ -397,21 +393,21 @@ Public Class FormConfiguration
         End Set
     End Property
 
+    ''' <summary>
+    ''' This form has no tab pages and no unit or extra fields: UCScales' texts for them have no control here.
+    ''' </summary>
     Public WriteOnly Property Text_COMTabPage() As String
         Set(ByVal value As String)
-            _Text_COMTabPage = value
         End Set
     End Property
 
     Public WriteOnly Property Text_TCPTabPage() As String
         Set(ByVal value As String)
-            _Text_TCPTabPage = value
         End Set
     End Property
 
     Public WriteOnly Property Text_UnitaDiMisura() As String
         Set(ByVal value As String)
-            _Text_UnitaDiMisura = value
         End Set
     End Property
 
@@ -423,7 +419,6 @@ Public Class FormConfiguration
 
     Public WriteOnly Property Text_Extra() As String
         Set(ByVal value As String)
-            _Text_Extra = value
         End Set
     End Property
 

@@ -68,7 +68,7 @@ Partial Class UcParserItem
         Me.lblSize.ForeColor = System.Drawing.Color.Gray
         Me.lblSize.Location = New System.Drawing.Point(357, 19)
         Me.lblSize.Name = "lblSize"
-        Me.lblSize.Size = New System.Drawing.Size(76, 15)
+        Me.lblSize.Size = New System.Drawing.Size(76, 12)
         Me.lblSize.TabIndex = 2
         Me.lblSize.Text = "500kb"
         Me.lblSize.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -28,7 +28,6 @@ Partial Class MDIParentMain
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuWindows = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuScaleList = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuTile = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem()
         Me.pnlScales = New System.Windows.Forms.Panel()
@@ -76,7 +75,7 @@ Partial Class MDIParentMain
         '
         'mnuWindows
         '
-        Me.mnuWindows.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuScaleList, Me.mnuTile})
+        Me.mnuWindows.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuScaleList})
         Me.mnuWindows.Name = "mnuWindows"
         Me.mnuWindows.Text = "Finestre"
         '
@@ -86,11 +85,6 @@ Partial Class MDIParentMain
         Me.mnuScaleList.CheckOnClick = True
         Me.mnuScaleList.Name = "mnuScaleList"
         Me.mnuScaleList.Text = "Elenco bilance"
-        '
-        'mnuTile
-        '
-        Me.mnuTile.Name = "mnuTile"
-        Me.mnuTile.Text = "Affianca"
         '
         'mnuHelp
         '
@@ -146,7 +140,6 @@ Partial Class MDIParentMain
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWindows As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuScaleList As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuTile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents pnlScales As System.Windows.Forms.Panel

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports CommunicationInterface
 Imports LanguageInterface
 
@@ -29,10 +28,10 @@ Public Class MDIParentMain
         mnuScaleList.Image = My.Resources.up
         UcScales.SetMaxScales(CShort(Common.MaxScales))
         UcScales.LoadScales(settings.AutomaticStart)
+        RefreshText()
         For Each s As ClassScale In UcScales.AllScales
             OpenScale(s)
         Next
-        RefreshText()
         ' First use: no scale yet, so the wizard starts at once and cancelling it quits.
         If UcScales.AllScales.Count = 0 Then NewScale(True)
     End Sub
@@ -50,8 +49,7 @@ Public Class MDIParentMain
         If scale Is Nothing OrElse _Forms.ContainsKey(scale) Then Return
         Dim f As New FormScale()
         f.MonitoringScale = scale
-        Dim activityFile As String = AppPath & "\Configuration\SMConfig\Activities\" & scale.Description & ".xml"
-        If File.Exists(activityFile) Then f.CurrentActivity = ClassActivity.Deserialize(activityFile)
+        f.CurrentActivity = ClassActivity.Deserialize(AppPath & "\Configuration\SMConfig\Activities\" & scale.Description & ".xml")
         If f.CurrentActivity Is Nothing Then f.CurrentActivity = New ClassActivity
         AddHandler f.DeleteScale, AddressOf FormScale_DeleteScale
         f.MdiParent = Me
@@ -180,9 +178,6 @@ Public Class MDIParentMain
         mnuScaleList.Image = If(mnuScaleList.Checked, My.Resources.up, My.Resources.down)
     End Sub
 
-    Private Sub mnuTile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTile.Click
-        Me.LayoutMdi(MdiLayout.TileVertical)
-    End Sub
 #End Region
 
     ''' <summary>Started as an icon, the window comes back from the tray.</summary>

@@ -90,4 +90,22 @@ Public Module Common
         Loop
     End Function
 
+    ''' <summary>
+    ''' Rectangle with corners rounded by arcs of Arc pixels (a plain rectangle when Arc is 0).
+    ''' </summary>
+    Friend Function RoundedPath(ByVal Rect As Rectangle, ByVal Arc As Integer) As Drawing2D.GraphicsPath
+        Dim pth As New Drawing2D.GraphicsPath()
+        Dim d As Integer = Math.Min(Arc, Math.Min(Rect.Width, Rect.Height))
+        If d <= 0 Then
+            pth.AddRectangle(Rect)
+            Return pth
+        End If
+        pth.AddArc(Rect.X, Rect.Y, d, d, 180, 90)
+        pth.AddArc(Rect.Right - d, Rect.Y, d, d, 270, 90)
+        pth.AddArc(Rect.Right - d, Rect.Bottom - d, d, d, 0, 90)
+        pth.AddArc(Rect.X, Rect.Bottom - d, d, d, 90, 90)
+        pth.CloseFigure()
+        Return pth
+    End Function
+
 End Module

@@ -33,7 +33,6 @@ Public Class FlatButton
     Private m_BorderWidth As Integer = 1
     Private m_ImageButton As Image = Nothing
     Private m_ImageAlign As eImageAlign = eImageAlign.Left
-    Private m_ImageStyle As eImageStyle = eImageStyle.Normal
     Private m_Style As eStyle = eStyle.Flat
     Private m_TextAlign As eTextAlign = eTextAlign.Center
     Private m_Hover As Boolean = False
@@ -108,17 +107,9 @@ Public Class FlatButton
     End Property
 
     ''' <summary>
-    ''' Normal draws the image at its own size.
+    ''' Normal, the one style, draws the image at its own size.
     ''' </summary>
-    Public Property ImageStyle() As eImageStyle
-        Get
-            Return m_ImageStyle
-        End Get
-        Set(ByVal value As eImageStyle)
-            m_ImageStyle = value
-            Invalidate()
-        End Set
-    End Property
+    Public Property ImageStyle() As eImageStyle = eImageStyle.Normal
 
     Public Property Style() As eStyle
         Get

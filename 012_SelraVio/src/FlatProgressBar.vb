@@ -31,8 +31,6 @@ Public Class FlatProgressBar
     Private m_Value As Decimal = 0
     Private m_ShowValue As Boolean = True
     Private m_Style As eStyle = eStyle.Flat
-    Private m_StyleAlign As eStyleAlign = eStyleAlign.Horizontal
-    Private m_TextAlign As eTextAlign = eTextAlign.Center
 
     Public Sub New()
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or
@@ -138,25 +136,11 @@ Public Class FlatProgressBar
         End Set
     End Property
 
-    Public Property StyleAlign() As eStyleAlign
-        Get
-            Return m_StyleAlign
-        End Get
-        Set(ByVal value As eStyleAlign)
-            m_StyleAlign = value
-            Invalidate()
-        End Set
-    End Property
-
-    Public Property TextAlign() As eTextAlign
-        Get
-            Return m_TextAlign
-        End Get
-        Set(ByVal value As eTextAlign)
-            m_TextAlign = value
-            Invalidate()
-        End Set
-    End Property
+    ''' <summary>
+    ''' Set by the designers; the bar has one direction and one text place, so nothing reads them.
+    ''' </summary>
+    Public Property StyleAlign() As eStyleAlign = eStyleAlign.Horizontal
+    Public Property TextAlign() As eTextAlign = eTextAlign.Center
 
     ''' <summary>
     ''' The filled share of the bar, from 0 to 1; 0 when the range is empty.

@@ -268,6 +268,7 @@ Public Class FormAnagBaseTouch
     End Sub
     Private Sub FormAnagBaseTouch_CloseButtonPressed(ByVal sender As Form, ByRef _CancelExit As Boolean) Handles Me.CloseButtonPressed
         ButtonEsci_Click(sender, EventArgs.Empty)
+        _CancelExit = True
     End Sub
 
 

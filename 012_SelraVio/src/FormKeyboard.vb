@@ -745,18 +745,7 @@ Public Class FormKeyboard
     ''' Rectangle with corners rounded by ArcPixels.
     ''' </summary>
     Private Function GetButtonPath(ByVal rect As Rectangle) As GraphicsPath
-        Dim myPath As New GraphicsPath
-        Dim d As Integer = Math.Min(m_ArcPixels, Math.Min(rect.Width, rect.Height))
-        If d <= 0 Then
-            myPath.AddRectangle(rect)
-            Return myPath
-        End If
-        myPath.AddArc(rect.X, rect.Y, d, d, 180, 90)
-        myPath.AddArc(rect.Right - d, rect.Y, d, d, 270, 90)
-        myPath.AddArc(rect.Right - d, rect.Bottom - d, d, d, 0, 90)
-        myPath.AddArc(rect.X, rect.Bottom - d, d, d, 90, 90)
-        myPath.CloseFigure()
-        Return myPath
+        Return RoundedPath(rect, m_ArcPixels)
     End Function
 
     ''' <summary>

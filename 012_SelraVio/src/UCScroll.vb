@@ -560,19 +560,7 @@ Public Class UCScroll
     ''' and bottom edges so the border pen stays visible.
     ''' </summary>
     Private Function GetExternalPath(ByVal _rec As Rectangle, ByVal _arc As Integer) As GraphicsPath
-        Dim pth As New GraphicsPath()
-        Dim r As New Rectangle(_rec.X, _rec.Y, _rec.Width - 1, _rec.Height - 1)
-        Dim d As Integer = Math.Min(_arc, Math.Min(r.Width, r.Height))
-        If d <= 0 Then
-            pth.AddRectangle(r)
-            Return pth
-        End If
-        pth.AddArc(r.X, r.Y, d, d, 180, 90)
-        pth.AddArc(r.Right - d, r.Y, d, d, 270, 90)
-        pth.AddArc(r.Right - d, r.Bottom - d, d, d, 0, 90)
-        pth.AddArc(r.X, r.Bottom - d, d, d, 90, 90)
-        pth.CloseFigure()
-        Return pth
+        Return RoundedPath(New Rectangle(_rec.X, _rec.Y, _rec.Width - 1, _rec.Height - 1), _arc)
     End Function
 
     Private Function GetInsideRec(ByVal _rec As Rectangle) As Rectangle

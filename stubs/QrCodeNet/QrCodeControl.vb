@@ -1,6 +1,7 @@
 ' Stand-in for the QrCode.Net library's Windows Forms control (not served by a package registry):
 ' only the members that PrinterInterface calls. The code is encoded with QRCoder and drawn by the
-' control itself, one module every ModuleSize pixels, a quiet zone of four modules around it.
+' control itself, scaled into the control (ModuleSize pixels a module with AutoSize), a quiet zone of
+' four modules around it.
 Namespace Global.Gma.QrCodeNet.Encoding.Windows.Forms
 
     Public Class QrCodeControl

@@ -27,20 +27,6 @@ Namespace My.Resources
             End Get
         End Property
         
-        '''<summary>
-        '''  Overrides the current thread's CurrentUICulture property for all
-        '''  resource lookups using this strongly typed resource class.
-        '''</summary>
-        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set
-                resourceCulture = value
-            End Set
-        End Property
-        
         Friend ReadOnly Property black() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("black", resourceCulture)
