@@ -9,32 +9,6 @@ Imports System.Windows.Forms
 Imports Assistance
 Imports Xunit
 
-''' <summary>
-''' The assistance servers' stand-in (stubs/AssistanceServer) on loopback until it is disposed: line states,
-''' port checks and the TeamViewer file on the ports that Assistance's settings name.
-''' </summary>
-Public Class AssistanceServerProcess
-    Implements IDisposable
-
-    Private ReadOnly Server As Process
-
-    Public Sub New(ByVal args As String)
-        Dim Info As New ProcessStartInfo("mono", String.Format("""{0}"" {1}", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AssistanceServer.exe"), args))
-        Info.UseShellExecute = False
-        Info.RedirectStandardOutput = True
-        Server = Process.Start(Info)
-        Dim Ready As New ManualResetEvent(False)
-        AddHandler Server.OutputDataReceived, Sub(s, e) Ready.Set()
-        Server.BeginOutputReadLine()
-        Ready.WaitOne(30000)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Not Server.HasExited Then Server.Kill()
-        Server.WaitForExit()
-    End Sub
-End Class
-
 Public Class AssistanceTests
     Implements IDisposable
 
@@ -72,16 +46,6 @@ Public Class AssistanceTests
         Return GetType(Form1).GetField(name, Hidden).GetValue(Form)
     End Function
 
-    ''' <summary>Lets the form handle its messages until the condition holds or the time is up.</summary>
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim Until As Date = Date.Now.AddSeconds(seconds)
-        Do Until condition() OrElse Date.Now > Until
-            Application.DoEvents()
-            Thread.Sleep(50)
-        Loop
-        Return condition()
-    End Function
-
     ''' <summary>The colour in the middle of a line button's LED.</summary>
     Private Function Led(ByVal line As Integer) As Integer
         Return CType(CType(Member("btnLine" & line), SYButton).Image, Bitmap).GetPixel(12, 12).ToArgb()
@@ -94,14 +58,14 @@ Public Class AssistanceTests
 
     <Fact>
     Public Sub LinesShowTheStateThatTheLineStatusServerGives()
-        Using New AssistanceServerProcess("--lines 0,1,3,-1,0")
+        Using New StandInProcess("AssistanceServer.exe", "--lines 0,1,3,-1,0")
             Form.Show()
-            WaitFor(Function() Led(1) = Green AndAlso Led(2) = Red AndAlso Member("btnLine3").Text = "Offline" AndAlso Led(4) = Gray AndAlso Led(5) = Green, 30)
+            CommunicationTests.WaitFor(Function() Led(1) = Green AndAlso Led(2) = Red AndAlso Member("btnLine3").Text = "Offline" AndAlso Led(4) = Gray AndAlso Led(5) = Green, 30)
             Assert.Equal({Green, Red, Black, Gray, Green}, {Led(1), Led(2), Led(3), Led(4), Led(5)})
             Assert.Equal({"Linea 1", "Linea 2", "Offline"}, {Member("btnLine1").Text, Member("btnLine2").Text, Member("btnLine3").Text})
         End Using
         ' Server down and its port closed: unknown line, not reachable.
-        Assert.True(WaitFor(Function() Led(1) = Black AndAlso Member("btnLine3").Text = "Linea 3", 60))
+        Assert.True(CommunicationTests.WaitFor(Function() Led(1) = Black AndAlso Member("btnLine3").Text = "Linea 3", 60))
         Assert.Equal(Black, Led(3))
     End Sub
 
@@ -115,7 +79,7 @@ Public Class AssistanceTests
         Assert.False(Form.Visible)
         Assert.True(CType(Member("NotifyIcon1"), NotifyIcon).Visible)
         Dim Vnc As Process = Member("_VNCProc")
-        Assert.True(WaitFor(Function() File.Exists(Path.Combine(Folder, "assistance_server.pid")), 10))
+        Assert.True(CommunicationTests.WaitFor(Function() File.Exists(Path.Combine(Folder, "assistance_server.pid")), 10))
         Dim Log As String() = File.ReadAllLines(Path.Combine(Folder, "assistance_server.log"))
         Assert.Equal({"-kill", "-sc_exit -sc_prompt -connect 127.0.0.12::5501 -run"}, Log.Select(Function(l) l.Substring(20)).ToArray())
         Assert.False(Vnc.HasExited)
@@ -126,7 +90,7 @@ Public Class AssistanceTests
 
     <Fact>
     Public Sub GetLineStatusGivesTheLineStateOrMinusOne()
-        Using New AssistanceServerProcess("--lines 0,1,3,-1")
+        Using New StandInProcess("AssistanceServer.exe", "--lines 0,1,3,-1")
             Assert.Equal({0, 1, 3, -1, -1}, {"ASSISTENZA1", "ASSISTENZA2", "ASSISTENZA3", "ASSISTENZA4", "ASSISTENZA9"}.Select(Function(n) CInt(Run("GetLineStatus", n))).ToArray())
         End Using
         Assert.Equal(-1, Run("GetLineStatus", "ASSISTENZA1"))
@@ -134,7 +98,7 @@ Public Class AssistanceTests
 
     <Fact>
     Public Sub IsPortOpenOnlyWhenTheCheckAnswersOK()
-        Using New AssistanceServerProcess("--ports 5510")
+        Using New StandInProcess("AssistanceServer.exe", "--ports 5510")
             Assert.True(Run("IsPortOpen", 5510))
         End Using
         Assert.False(Run("IsPortOpen", 5510))
@@ -152,14 +116,14 @@ Public Class AssistanceTests
 
     <Fact>
     Public Sub TeamViewerIsDownloadedWholeAndStarted()
-        Using New AssistanceServerProcess("")
+        Using New StandInProcess("AssistanceServer.exe", "")
             Form.Show()
             Run("btnTeamViewer_Click", Member("btnTeamViewer"), EventArgs.Empty)
-            Assert.True(WaitFor(Function() Form.IsDisposed, 30))
+            Assert.True(CommunicationTests.WaitFor(Function() Form.IsDisposed, 30))
         End Using
         Assert.Equal(File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramStandIn.exe")), File.ReadAllBytes(Path.Combine(Folder, "TeamViewer.exe")))
         Assert.Equal(100D, CType(Member("pbTV"), FlatProgressBar).Value)
-        Assert.True(WaitFor(Function() File.Exists(Path.Combine(Folder, "TeamViewer.pid")), 10))
+        Assert.True(CommunicationTests.WaitFor(Function() File.Exists(Path.Combine(Folder, "TeamViewer.pid")), 10))
     End Sub
 
     <Fact>
@@ -177,7 +141,7 @@ Public Class AssistanceTests
                                 End Sub)
         Serve.Start()
         Run("RunTeamViewer")
-        Assert.True(WaitFor(Function() Member("lblTVDownloadStatus").Text = "Connection error", 30))
+        Assert.True(CommunicationTests.WaitFor(Function() Member("lblTVDownloadStatus").Text = "Connection error", 30))
         Cut.Stop()
         Assert.Equal(3000, New FileInfo(Path.Combine(Folder, "TeamViewer.temp")).Length)
         Assert.False(File.Exists(Path.Combine(Folder, "TeamViewer.exe")))

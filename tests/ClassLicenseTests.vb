@@ -53,7 +53,7 @@ Public Class ClassLicenseTests
     <Fact>
     Public Sub RegisterTakesACodeAndReportsTheServersRefusal()
         Dim listener As New HttpListener()
-        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim port As Integer = LiveUpdateTests.FreePort()
         listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
         listener.Start()
         Dim request As String = Nothing

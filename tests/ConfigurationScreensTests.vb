@@ -82,35 +82,6 @@ Public Class ConfigurationScreensTests
         Return f
     End Function
 
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return port
-    End Function
-
-    ''' <summary>
-    ''' Starts the scale stand-in with the arguments and waits for its "ready" line.
-    ''' </summary>
-    Private Shared Function StartStandIn(ByVal arguments As String) As Process
-        Dim ready As New Threading.ManualResetEvent(False)
-        Dim p As New Process With {.StartInfo = New ProcessStartInfo("mono", "ScaleStandIn.exe " & arguments & " --seconds 120") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}}
-        AddHandler p.OutputDataReceived, Sub(sender, e)
-                                             If e.Data IsNot Nothing AndAlso e.Data.StartsWith("ready") Then ready.Set()
-                                         End Sub
-        p.Start()
-        p.BeginOutputReadLine()
-        Assert.True(ready.WaitOne(20000), "the scale stand-in did not start")
-        Return p
-    End Function
-
-    Private Shared Sub StopStandIn(ByVal p As Process)
-        If Not p.HasExited Then p.Kill()
-        p.WaitForExit(5000)
-    End Sub
-
     <Fact>
     Public Sub RadioButtonsSwitchPanelsAndMode()
         Dim uc As New UCCommunication
@@ -160,8 +131,8 @@ Public Class ConfigurationScreensTests
 
     <Fact>
     Public Sub TestConnectionSucceedsWithTheScaleAndFailsWithoutIt()
-        Dim port As Integer = FreePort()
-        Dim standIn As Process = StartStandIn("--tcp " & port)
+        Dim port As Integer = LiveUpdateTests.FreePort()
+        Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
         Dim uc As New UCCommunication
         Dim results As New List(Of String)
         AddHandler uc.GotSuccess, Sub() results.Add("success")
@@ -173,7 +144,7 @@ Public Class ConfigurationScreensTests
             Try
                 ClickOn(uc, "ButtonTest")
             Finally
-                StopStandIn(standIn)
+                standIn.Dispose()
             End Try
             ClickOn(uc, "ButtonTest")
         End Using
@@ -264,7 +235,7 @@ Public Class ConfigurationScreensTests
 
     <Fact>
     Public Sub AutomaticSearchFindsTheScaleOnTheNetworkAndWritesItsSettings()
-        Dim standIn As Process = StartStandIn("--tcp 2001 --discover DIGI")
+        Dim standIn As StandInProcess = StandInProcess.Scale("--tcp 2001 --discover DIGI")
         Dim uc As New UCCommunication
         Try
             Using f As Form = Host(uc)
@@ -282,20 +253,20 @@ Public Class ConfigurationScreensTests
                 Assert.Equal("2001", Part(Of TextBox)(uc, "TextBoxPort").Text)
             End Using
         Finally
-            StopStandIn(standIn)
+            standIn.Dispose()
         End Try
     End Sub
 
     <Fact>
     Public Sub ListedScaleConnectsShowsItsFieldsLiveServesSocketClientsAndDisconnects()
-        Dim port As Integer = FreePort(), serverPort As Integer = FreePort()
+        Dim port As Integer = LiveUpdateTests.FreePort(), serverPort As Integer = LiveUpdateTests.FreePort()
         Dim description As String = "ConfigurationScreensListed"
         Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "ComConfig", "Scales", description & ".xml")
         Dim config As New ClassDeSerConfiguration With {.Description = description, .CommunicationMode = ClassScale.ComunicationMode.UseTCP,
             .Socket_IPAddress = "127.0.0.1", .Socket_TCPPort = CStr(port), .TimerScaleInterval = 50,
             .ListenerUseListener = True, .ListenerIPAddress = "127.0.0.1", .ListenerTCPPort = serverPort}
         config.SerializeConfig(file)
-        Dim standIn As Process = StartStandIn("--tcp " & port)
+        Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
         Dim scales As New UCScales
         Dim ask As Func(Of String) = Function()
                                          Using client As New TcpClient("127.0.0.1", serverPort)
@@ -337,7 +308,7 @@ Public Class ConfigurationScreensTests
                 scale.StopListen()
             End Using
         Finally
-            StopStandIn(standIn)
+            standIn.Dispose()
             IO.File.Delete(file)
         End Try
     End Sub

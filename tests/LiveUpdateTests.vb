@@ -13,24 +13,13 @@ Public Class UpdateServerFixture
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
     Public ReadOnly Port As Integer = LiveUpdateTests.FreePort()
-    Public ReadOnly Requests As New List(Of String)
-    Private ReadOnly Server As Process
+    Public ReadOnly Requests As List(Of String)
+    Private ReadOnly Server As StandInProcess
 
     Public Sub New()
         Directory.CreateDirectory(Root)
-        Dim Info As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" {2}", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe"), Root, Port))
-        Info.UseShellExecute = False
-        Info.RedirectStandardOutput = True
-        Server = Process.Start(Info)
-        Dim Ready As New ManualResetEvent(False)
-        AddHandler Server.OutputDataReceived, Sub(s, e)
-                                                  SyncLock Requests
-                                                      Requests.Add(e.Data)
-                                                  End SyncLock
-                                                  Ready.Set()
-                                              End Sub
-        Server.BeginOutputReadLine()
-        Ready.WaitOne(30000)
+        Server = New StandInProcess("UpdateServer.exe", String.Format("""{0}"" {1}", Root, Port))
+        Requests = Server.Log
     End Sub
 
     ''' <summary>Publishes a file of the update named test; returns its CRC32.</summary>
@@ -49,7 +38,7 @@ Public Class UpdateServerFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Kill()
+        Server.Dispose()
         Directory.Delete(Root, True)
     End Sub
 End Class

@@ -12,21 +12,17 @@ Public Class ParserServerFixture
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
     Public ReadOnly Url As String = String.Format("http://127.0.0.1:{0}", LiveUpdateTests.FreePort())
-    Private ReadOnly Server As Process
+    Private ReadOnly Server As StandInProcess
 
     Public Sub New()
         Directory.CreateDirectory(Root)
         File.WriteAllText(Path.Combine(Root, "ALPHA.xml"), New String("a"c, 600))
         File.WriteAllText(Path.Combine(Root, "BETA.xml"), "<Parser />")
-        Dim Info As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" {2}", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ParserServer.exe"), Root, Url.Split(":"c)(2)))
-        Info.UseShellExecute = False
-        Info.RedirectStandardOutput = True
-        Server = Process.Start(Info)
-        Server.StandardOutput.ReadLine()
+        Server = New StandInProcess("ParserServer.exe", String.Format("""{0}"" {1}", Root, Url.Split(":"c)(2)))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Server.Kill()
+        Server.Dispose()
         Directory.Delete(Root, True)
     End Sub
 End Class
@@ -48,14 +44,6 @@ Public Class ParserDownloaderTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim Limit As Date = Date.Now.AddSeconds(30)
-        Do While Not done() AndAlso Date.Now < Limit
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
-    End Sub
-
     Private Shared Function Local(ByVal name As String) As String
         Dim FilePath As String = LocalParserDirectory & "\" & name
         Return If(File.Exists(FilePath), File.ReadAllText(FilePath), Nothing)
@@ -71,7 +59,7 @@ Public Class ParserDownloaderTests
             Assert.Equal(Date.Today.ToShortDateString(), Items(1).Controls("lblPubblicationDate").Text)
 
             CType(Form.Controls("btnDownloadAll"), Button).PerformClick()
-            WaitFor(Function() Items.All(Function(i) Not CType(i, UcParserItem).Downloading))
+            CommunicationTests.WaitFor(Function() Items.All(Function(i) Not CType(i, UcParserItem).Downloading), 30)
         End Using
         Assert.Equal(New String("a"c, 600), Local("ALPHA.xml"))
         Assert.Equal("<Parser />", Local("BETA.xml"))
@@ -83,7 +71,7 @@ Public Class ParserDownloaderTests
         Using Item As New UcParserItem(ParserFile)
             Item.StartDownload()
             Assert.True(Item.Downloading)
-            WaitFor(Function() Not Item.Downloading)
+            CommunicationTests.WaitFor(Function() Not Item.Downloading, 30)
         End Using
         Assert.Equal(New String("a"c, 600), Local("ALPHA.xml"))
     End Sub

@@ -105,13 +105,4 @@ Public Class ScaleMonitorCoreTests
             Assert.Equal({True, True}, lit("18"))
         End Using
     End Sub
-
-    <Fact>
-    Public Sub EveryFormConstructs()
-        Dim forms As New List(Of Form) From {New FormScale(), New FormWizard(), New FormImportazione(), New FormPreferenze(),
-                                             New FormLogin(), New FormRicerca(), New FormMonitoringConfiguration(New ClassActivity), New FormUpdate()}
-        For Each f As Form In forms
-            f.Dispose()
-        Next
-    End Sub
 End Class

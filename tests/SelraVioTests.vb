@@ -326,81 +326,83 @@ Public Class SelraVioTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub KeyboardOpensOnTheTextBoxInTouchMode()
+    ''' <summary>Runs test on a SYTextBox shown in a form in touch-screen mode.</summary>
+    Private Shared Sub InTouchMode(ByVal test As Action(Of Form, SYTextBox))
         Using frm As New Form(), box As New SYTextBox()
             frm.Controls.Add(box)
             frm.Show()
             SelraVio.Common.TouchScreenMode = True
             Try
-                For Each key As Keys In {Keys.Escape, Keys.Enter}
-                    box.Text = "old"
-                    Dim host As Form = Nothing
-                    Using WhileModal(Function()
-                                         Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
-                                         If kb Is Nothing Then Return False
-                                         kb.Refresh()
-                                         host = box.FindForm()
-                                         box.Text = "new"
-                                         Raise(kb, "OnKeyDown", New KeyEventArgs(key))
-                                         Raise(kb, "OnKeyUp", New KeyEventArgs(key))
-                                         Return True
-                                     End Function)
-                        box.SimulateMouseClick()
-                    End Using
-                    Assert.IsType(Of FormKeyboard)(host)
-                    Assert.Same(frm, box.Parent)
-                    ' Esc gives back the text the box had; Enter keeps what was typed.
-                    Assert.Equal(If(key = Keys.Escape, "old", "new"), box.Text)
-                Next
+                test(frm, box)
             Finally
                 SelraVio.Common.TouchScreenMode = False
             End Try
         End Using
     End Sub
 
+    ''' <summary>Clicks the box and hands the keyboard that opens to answer until answer gives True.</summary>
+    Private Shared Sub OnKeyboard(ByVal box As SYTextBox, ByVal answer As Func(Of FormKeyboard, Boolean))
+        Using WhileModal(Function()
+                             Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
+                             If kb Is Nothing Then Return False
+                             kb.Refresh()
+                             Return answer(kb)
+                         End Function)
+            box.SimulateMouseClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyboardOpensOnTheTextBoxInTouchMode()
+        InTouchMode(Sub(frm, box)
+                        For Each key As Keys In {Keys.Escape, Keys.Enter}
+                            box.Text = "old"
+                            Dim host As Form = Nothing
+                            OnKeyboard(box, Function(kb)
+                                                host = box.FindForm()
+                                                box.Text = "new"
+                                                Raise(kb, "OnKeyDown", New KeyEventArgs(key))
+                                                Raise(kb, "OnKeyUp", New KeyEventArgs(key))
+                                                Return True
+                                            End Function)
+                            Assert.IsType(Of FormKeyboard)(host)
+                            Assert.Same(frm, box.Parent)
+                            ' Esc gives back the text the box had; Enter keeps what was typed.
+                            Assert.Equal(If(key = Keys.Escape, "old", "new"), box.Text)
+                        Next
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub KeyboardKeysTypeIntoTheTarget()
-        Using frm As New Form(), box As New SYTextBox()
-            frm.Controls.Add(box)
-            frm.Show()
-            SelraVio.Common.TouchScreenMode = True
-            Try
-                Dim stage As Integer = 0
-                Dim waited As Integer = 0
-                Using WhileModal(Function()
-                                     Dim kb As FormKeyboard = Application.OpenForms.OfType(Of FormKeyboard)().FirstOrDefault()
-                                     If kb Is Nothing Then Return False
-                                     kb.Refresh()
-                                     Dim rects = CType(Member(kb, "rect_array"), Rectangle()())
-                                     Dim chars = CType(Member(kb, "char_array"), String()())
-                                     Dim find = Function(s As String) As Point
-                                                    For i As Integer = 0 To chars.Length - 1
-                                                        Dim j As Integer = Array.IndexOf(chars(i), s)
-                                                        If j >= 0 Then Return New Point(rects(i)(j).X + rects(i)(j).Width \ 2, rects(i)(j).Y + rects(i)(j).Height \ 2)
-                                                    Next
-                                                    Return Point.Empty
-                                                End Function
-                                     If stage = 0 Then
-                                         ' A touch puts the pointer on the key; X sends the key to the window under
-                                         ' it. "p" ends the top row, away from where other tests' windows open.
-                                         Cursor.Position = kb.PointToScreen(find("p"))
-                                         Click(kb, find("p"))
-                                         stage = 1
-                                         Return False
-                                     End If
-                                     waited += 1
-                                     If box.Text = "" AndAlso waited < 20 Then Return False
-                                     Click(kb, find("@[ENTER]"))
-                                     Return True
-                                 End Function)
-                    box.SimulateMouseClick()
-                End Using
-                Assert.Equal("p", box.Text)
-            Finally
-                SelraVio.Common.TouchScreenMode = False
-            End Try
-        End Using
+        InTouchMode(Sub(frm, box)
+                        Dim stage As Integer = 0
+                        Dim waited As Integer = 0
+                        OnKeyboard(box, Function(kb)
+                                            Dim rects = CType(Member(kb, "rect_array"), Rectangle()())
+                                            Dim chars = CType(Member(kb, "char_array"), String()())
+                                            Dim find = Function(s As String) As Point
+                                                           For i As Integer = 0 To chars.Length - 1
+                                                               Dim j As Integer = Array.IndexOf(chars(i), s)
+                                                               If j >= 0 Then Return New Point(rects(i)(j).X + rects(i)(j).Width \ 2, rects(i)(j).Y + rects(i)(j).Height \ 2)
+                                                           Next
+                                                           Return Point.Empty
+                                                       End Function
+                                            If stage = 0 Then
+                                                ' A touch puts the pointer on the key; X sends the key to the window under
+                                                ' it. "p" ends the top row, away from where other tests' windows open.
+                                                Cursor.Position = kb.PointToScreen(find("p"))
+                                                Click(kb, find("p"))
+                                                stage = 1
+                                                Return False
+                                            End If
+                                            waited += 1
+                                            If box.Text = "" AndAlso waited < 20 Then Return False
+                                            Click(kb, find("@[ENTER]"))
+                                            Return True
+                                        End Function)
+                        Assert.Equal("p", box.Text)
+                    End Sub)
     End Sub
 
     <Fact>

@@ -6,7 +6,7 @@ Imports ScaleMonitorCore
 Imports Xunit
 
 ''' <summary>
-''' The scale stand-in (build/ScaleStandIn.exe) as a child process; its log lines are kept.
+''' A stand-in program of build/ (the scale, the servers) as a child process; its output lines are kept.
 ''' </summary>
 Friend Class StandInProcess
     Implements IDisposable
@@ -14,15 +14,21 @@ Friend Class StandInProcess
     Private ReadOnly _Process As Process
     Public ReadOnly Log As New List(Of String)
 
-    Public Sub New(ByVal Arguments As String)
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ScaleStandIn.exe") & """ " & Arguments & " --seconds 120") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+    ''' <summary>Starts Program with the arguments and waits for an output line that holds Ready.</summary>
+    Public Sub New(ByVal Program As String, ByVal Arguments As String, Optional ByVal Ready As String = "")
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Program) & """ " & Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         _Process = Process.Start(start)
         AddHandler _Process.OutputDataReceived, Sub(s, e)
                                                     If e.Data IsNot Nothing Then SyncLock Log : Log.Add(e.Data) : End SyncLock
                                                 End Sub
         _Process.BeginOutputReadLine()
-        CommunicationTests.WaitFor(Function() Logged("ready"), 20)
+        Assert.True(CommunicationTests.WaitFor(Function() Logged(Ready), 30), Program & " did not start")
     End Sub
+
+    ''' <summary>The scale stand-in with the arguments, for two minutes at the most.</summary>
+    Public Shared Function Scale(ByVal Arguments As String) As StandInProcess
+        Return New StandInProcess("ScaleStandIn.exe", Arguments & " --seconds 120", "ready")
+    End Function
 
     Public Function Logged(ByVal Text As String) As Boolean
         SyncLock Log
@@ -32,6 +38,7 @@ Friend Class StandInProcess
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not _Process.HasExited Then _Process.Kill()
+        _Process.WaitForExit(5000)
         _Process.Dispose()
     End Sub
 End Class
@@ -65,14 +72,6 @@ Public Class WeighingTests
         change(s)
         s.SerializeConfiguration(ScaleMonitorCore.Common.SettingsFileName)
     End Sub
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Return port
-    End Function
 
     ''' <summary>An activity with n enabled columns (date, time, then the data), as SetupListView leaves it.</summary>
     Private Function NewActivity(ByVal columns As Integer, ByVal fileType As String) As ClassActivity
@@ -112,8 +111,8 @@ Public Class WeighingTests
     ''' ManageActivity), with the activity saved as the wizard saves it; started with its Start button.
     ''' </summary>
     Private Sub Monitor(ByVal activity As ClassActivity, ByVal standInOptions As String, ByVal onlyListen As Boolean, ByVal work As Action(Of FormScale, ClassScale, StandInProcess))
-        Dim port As Integer = FreePort()
-        Using standIn As New StandInProcess("--tcp " & port & standInOptions)
+        Dim port As Integer = LiveUpdateTests.FreePort()
+        Using standIn As StandInProcess = StandInProcess.Scale("--tcp " & port & standInOptions)
             Dim collector As New ClassScales
             Dim scale As New ClassScale With {.Description = "Weigh test", .CommunicationMode = ClassScale.ComunicationMode.Socket_TCP, .OnlyListen = onlyListen,
                                               .Socket_IPAddress = "127.0.0.1", .Socket_TCPPort = CStr(port), .TimerScaleInterval = 50, .Collector = collector}
@@ -419,7 +418,7 @@ Public Class WeighingTests
         Dim content As String = String.Join(vbCrLf, Enumerable.Range(1, 40).Select(Function(i) "L" & i & ";" & (i * 10)))
         File.WriteAllText(Path.Combine(memory, "PRINTER.TXT"), content)
         Dim link As String = Path.Combine(_Folder, "ttyScale")
-        Using standIn As New StandInProcess("--serial " & link & " --memory " & memory)
+        Using standIn As StandInProcess = StandInProcess.Scale("--serial " & link & " --memory " & memory)
             Dim scale As New ClassScale With {.Description = "Weigh test", .CommunicationMode = ClassScale.ComunicationMode.Seriale, .COM_Port = link}
             Dim lines As List(Of String) = Import(NewActivity(4, ""), scale, Function(c) c.Items.Count - 2)
             Assert.Equal(content.Split({vbCrLf}, StringSplitOptions.None), lines)

@@ -13,7 +13,7 @@ Imports Xunit
 Public Class WizardTests
     Implements IDisposable
 
-    Private ReadOnly StandIns As New List(Of Process)
+    Private ReadOnly StandIns As New List(Of StandInProcess)
     Private ReadOnly Messages As New List(Of String)
     Private ReadOnly Scales As New List(Of String)
     Private Shared ReadOnly ScalesFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "ComConfig", "Scales")
@@ -26,15 +26,7 @@ Public Class WizardTests
     ''' <summary>Starts the stand-in on a free port of 127.0.0.1, sends it one Frame and returns the port.</summary>
     Private Function StartStandIn(ByVal Options As String, ByVal Frame As String) As Integer
         Dim Port As Integer = LiveUpdateTests.FreePort()
-        Dim Info As New ProcessStartInfo("mono", String.Format("""{0}"" --tcp {1} --seconds 120 {2}", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ScaleStandIn.exe"), Port, Options))
-        Info.UseShellExecute = False
-        Info.RedirectStandardOutput = True
-        Dim StandIn As Process = Process.Start(Info)
-        StandIns.Add(StandIn)
-        Dim Line As String
-        Do
-            Line = StandIn.StandardOutput.ReadLine()
-        Loop Until Line Is Nothing OrElse Line.StartsWith("ready")
+        StandIns.Add(StandInProcess.Scale(String.Format("--tcp {0} {1}", Port, Options)))
         ' The frame that the test sends comes first, so that the wizard's short waits for an answer do not
         ' meet a stand-in still starting.
         Using Client As New Net.Sockets.TcpClient("127.0.0.1", Port)
@@ -305,8 +297,8 @@ Public Class WizardTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each StandIn As Process In StandIns
-            StandIn.Kill()
+        For Each StandIn As StandInProcess In StandIns
+            StandIn.Dispose()
         Next
         For Each Name As String In Scales
             File.Delete(Path.Combine(ScalesFolder, Name & ".xml"))
