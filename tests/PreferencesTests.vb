@@ -203,6 +203,24 @@ Public Class PreferencesTests
         Assert.Contains(LanguageInterface.Languages.GetValue("0509", "Impossibile stabile la connessione col server!"), Messages(1))
     End Sub
 
+    ' A first start in the licensed mode: the database is written from the template, whose DATA table the start
+    ' finds (no connection message) and upgrades to DATA50.
+    <Fact>
+    Public Sub ScaleMonitorFirstStartFindsTheTablesOfTheTemplate()
+        File.Delete(AppFile("Configuration/SMConfig/data.mdb"))
+        Common.AppMode = Common.eAppMode.ScaleMonitor
+        Try
+            StartWithPolicy(Common.eUpdateType.NeverUpdate, "database")
+        Finally
+            Common.AppMode = Common.eAppMode.WeiMonitor
+        End Try
+        Assert.Empty(Messages)
+        Using db As New ScaleMonitorCore.DataManager(ClassSettings.DeserializeConfig(Common.SettingsFileName).ConnectionStringDb)
+            Assert.NotNull(db.ExecuteQueryDatatable("SELECT TOP 1 [DATA50] FROM [DATA]"))
+            Assert.NotNull(db.ExecuteQueryDatatable("SELECT NULL FROM [ETICHETTE]"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UpdatePolicyNeverAsksNoServer()
         Assert.Empty(StartWithPolicy(Common.eUpdateType.NeverUpdate, "never"))

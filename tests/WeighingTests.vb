@@ -325,8 +325,11 @@ Public Class WeighingTests
     <Fact>
     Public Sub DuplicateRowsAreKeptOutOfFileAndDatabase()
         Dim db As String = Path.Combine(_Folder, "data.mdb")
-        File.WriteAllBytes(db, New Byte() {})
-        Settings(Sub(s) s.ConnectionStringDb = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db & ";Persist Security Info=False")
+        Dim connection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db & ";Persist Security Info=False"
+        ' The database as the start leaves it: written from the template, then upgraded.
+        File.WriteAllBytes(db, New Resources.ResourceManager("ScaleMonitorCore.Resources", GetType(ClassActivity).Assembly).GetObject("data"))
+        ScaleMonitorCore.Common.UpdateDatabase(connection)
+        Settings(Sub(s) s.ConnectionStringDb = connection)
         ScaleMonitorCore.Common.AppMode = ScaleMonitorCore.Common.eAppMode.ScaleMonitor
         Dim a As ClassActivity = NewActivity(4, "CSV file")
         a.daBilancia = True
