@@ -324,6 +324,8 @@ Public Class ClassScale
             If _Frozen OrElse Environment.TickCount - _SentAt <= Math.Max(_Waiting.Timeout, TimerScaleInterval) Then Exit Sub
             ManageTimeout()
         End If
+        ' A dropped port tries to reconnect on each Read; a Write while it is down would close it for good.
+        If _Port.CommunicationStatus = CommunicationStatus.Disconnected Then Exit Sub
 
         Dim _Next As ClassEnqueueableCommand = Nothing
         SyncLock _Queue

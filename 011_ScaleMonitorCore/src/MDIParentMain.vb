@@ -18,7 +18,6 @@ Public Class MDIParentMain
     End Sub
 
     Private Sub MDIParentMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        Dim settings As ClassSettings = ClassSettings.DeserializeConfig(SettingsFileName)
         Me.Text = String.Format("{0} - {1}", NomeProgramma, Application.ProductVersion)
         If SoftwareIcon IsNot Nothing Then Me.Icon = SoftwareIcon
         NotifyIcon1.Icon = Me.Icon
@@ -27,7 +26,7 @@ Public Class MDIParentMain
         pnlScales.BackgroundImage = My.Resources.blue_bar
         mnuScaleList.Image = My.Resources.up
         UcScales.SetMaxScales(CShort(Common.MaxScales))
-        UcScales.LoadScales(settings.AutomaticStart)
+        UcScales.LoadScales()
         RefreshText()
         For Each s As ClassScale In UcScales.AllScales
             OpenScale(s)
