@@ -130,25 +130,33 @@ Public Class ConfigurationScreensTests
     End Sub
 
     <Fact>
-    Public Sub TestConnectionSucceedsWithTheScaleAndFailsWithoutIt()
+    Public Sub TestConnectionTellsItsResultInFormConfiguration()
         Dim port As Integer = LiveUpdateTests.FreePort()
         Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
-        Dim uc As New UCCommunication
-        Dim results As New List(Of String)
-        AddHandler uc.GotSuccess, Sub() results.Add("success")
-        AddHandler uc.GotInsuccess, Sub(message) results.Add("failure")
-        Using f As Form = Host(uc)
+        Dim shown As New List(Of String)
+        ' Mono's message box keeps its text in a field of its own; OK closes it.
+        Dim readMessage As Func(Of Form, Boolean) = Function(top)
+                                                        If top.GetType.Name <> "MessageBoxForm" Then Return False
+                                                        shown.Add(String.Join("|", top.GetType.GetFields(Hidden).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(top)))))
+                                                        top.DialogResult = DialogResult.OK
+                                                        Return True
+                                                    End Function
+        Using dialog As New FormConfiguration
+            dialog.Show()
+            Dim uc As UCCommunication = dialog.UCCommunication
             ClickOn(uc, "RadioButtonTCP")
             Part(Of TextBox)(uc, "TextBoxAddress").Text = "127.0.0.1"
             Part(Of TextBox)(uc, "TextBoxPort").Text = CStr(port)
             Try
-                ClickOn(uc, "ButtonTest")
+                Assert.Equal(1, WithDialogs(Sub() ClickOn(uc, "ButtonTest"), readMessage))
             Finally
                 standIn.Dispose()
             End Try
-            ClickOn(uc, "ButtonTest")
+            Assert.Equal(1, WithDialogs(Sub() ClickOn(uc, "ButtonTest"), readMessage))
         End Using
-        Assert.Equal({"success", "failure"}, results)
+        Assert.Contains("Connected", shown(0))
+        Assert.DoesNotContain("Not Connected", shown(0))
+        Assert.Contains("Not Connected to scale" & vbNewLine & "Cannot connect", shown(1))
     End Sub
 
     <Fact>

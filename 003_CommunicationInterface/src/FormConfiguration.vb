@@ -11,7 +11,7 @@ Public Class FormConfiguration
 
     Public Event ConfigurationComplited(ByVal sender As FormConfiguration)
 
-    Public UCCommunication As New UCCommunication
+    Public WithEvents UCCommunication As New UCCommunication
     Public Property ConfigurationFileName As String = String.Empty
     Public Property OnConfigure As Boolean = False
     Public Property PiattaformeObbligatorie As Boolean = False
@@ -37,6 +37,8 @@ Public Class FormConfiguration
     Private _Platform_Division_Text As String = "Division:"
     Private _Platform_Decimals_Text As String = "Decimals:"
     Private _Text_Remote As String = "Remote"
+    Private _Text_ConnectionScaleMessage As String = "Connected"
+    Private _Text_NotConnectedToScale As String = "Not Connected to scale"
 
     Public Sub New()
         Me.Text = "Configuration"
@@ -139,6 +141,17 @@ Public Class FormConfiguration
     ''' configured again), no enabled platform when platforms are required, and settings that do
     ''' not validate.
     ''' </summary>
+    ''' <summary>
+    ''' The outcome of Test Connection (COM and TCP panels), told with the scale texts of 003's ClassScales.
+    ''' </summary>
+    Private Sub UCCommunication_GotSuccess() Handles UCCommunication.GotSuccess
+        MessageBox.Show(_Text_ConnectionScaleMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub UCCommunication_GotInsuccess(ByVal ErrorMessage As String) Handles UCCommunication.GotInsuccess
+        MessageBox.Show(_Text_NotConnectedToScale & vbNewLine & ErrorMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+    End Sub
+
     Private Sub _ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles _ButtonOK.Click
         Dim _Description As String = _TextDescription.Text.Trim
         If _Description = "" Then
