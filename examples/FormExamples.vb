@@ -170,6 +170,10 @@ Public Class FormExamples
         Add("UserControlConfiguration", AddressOf ShowHotKeys)
         Add("UCIPAddress", AddressOf ShowIPAddress)
         Add("UCPrinterConfig", AddressOf ShowPrinterConfig)
+        Add("ClassSmartCardCommunication", AddressOf ShowSmartCard)
+        Add("FormAutoDetect", AddressOf ShowAutoDetect)
+        Add("Printer: network and serial labels", AddressOf ShowLabelPrinters)
+        Add("LiveUpdater: restore the last version", AddressOf ShowRestore)
     End Sub
 
     Private Sub Add(ByVal text As String, ByVal open As Action)
@@ -207,7 +211,7 @@ Public Class FormExamples
         ' scrolls past the top and throws.
         sc.List.ItemHeight = sc.ITM_HEIGHT
         Dim frm As Form = Host("UCScroll", sc)
-        AddHandler sc.SelectedIndexChanged, Sub(s As Object, i As Integer) Report(frm, "Chosen: " & sc.List.GetItemText(sc.List.SelectedItem))
+        AddHandler sc.SelectedIndexChanged, Sub(s As Object, i As Integer) Report(frm, "Chosen: " & CStr(CType(sc.List.SelectedItem, DataRowView)(sc.DisplayMember)))
         frm.Show()
     End Sub
 
@@ -287,6 +291,90 @@ Public Class FormExamples
                               End Sub
         uc.Initialize()
         uc.SetValues(New PrinterInterface.ClassPrinterConfig With {.PrintSpeed = 4, .Density = 8})
+        frm.Show()
+    End Sub
+
+    Private Sub ShowSmartCard()
+        Dim reader As New CommunicationInterface.ClassSmartCardCommunication()
+        Dim grid As New DataGridView With {.Size = New Size(560, 200), .AllowUserToAddRows = False, .ReadOnly = True, .RowHeadersVisible = False}
+        For Each name As String In {"Customer", "Receiver", "Supplier", "Material", "Carrier"}
+            grid.Columns.Add(name, name)
+        Next
+        Dim frm As Form = Host("ClassSmartCardCommunication: put a card in the reader", grid)
+        ' A caller polls Read: it gives a card's memory once, then nothing until the card is taken out.
+        Dim poll As New Timer With {.Interval = 500}
+        AddHandler reader.GotConnection, Sub(s As Object) Report(frm, "Connected: waiting for a card")
+        AddHandler reader.GotConnectionError, Sub(s As Object, message As String) Report(frm, "Connect failed: " & message)
+        AddHandler poll.Tick, Sub()
+                                  Dim memory As String = reader.Read()
+                                  If memory = "" Then Return
+                                  Dim offsets As Integer() = {CommunicationInterface.SmartCard.SC_CUSTOMER_OFFSET, CommunicationInterface.SmartCard.SC_RECEIVER_OFFSET,
+                                      CommunicationInterface.SmartCard.SC_SUPPLIER_OFFSET, CommunicationInterface.SmartCard.SC_MATERIAL_OFFSET, CommunicationInterface.SmartCard.SC_CARRIER_OFFSET}
+                                  ' Each field is 31 characters padded with spaces, then a zero.
+                                  grid.Rows.Add(Array.ConvertAll(offsets, Function(o) memory.Substring(o, 31).TrimEnd(" "c, ChrW(0))))
+                                  Report(frm, "Card read at " & Now.ToLongTimeString())
+                              End Sub
+        AddHandler frm.FormClosed, Sub()
+                                       poll.Dispose()
+                                       reader.Disconnect("")
+                                   End Sub
+        frm.Show()
+        If reader.Connect("") Then poll.Start()
+    End Sub
+
+    Private Sub ShowAutoDetect()
+        Using dlg As New CommunicationInterface.FormAutoDetect()
+            dlg.ShowDialog()
+            If dlg.Success Then MsgBox("Port " & dlg.Serial.PortName & ", " & dlg.Serial.BaudRate & " baud, parity " & dlg.Serial.Parity.ToString() & ", " &
+                                       dlg.Serial.DataBits & " data bits, stop bits " & dlg.Serial.StopBits.ToString() & ", 485 address """ & dlg.Add485 & """")
+        End Using
+    End Sub
+
+    Private Sub ShowLabelPrinters()
+        Dim models As New ComboBox With {.Width = 200, .DropDownStyle = ComboBoxStyle.DropDownList,
+            .DataSource = [Enum].GetValues(GetType(PrinterInterface.ClassPrinterInterface.ePrinterModel)).Cast(Of PrinterInterface.ClassPrinterInterface.ePrinterModel)().Where(Function(m) m <> PrinterInterface.ClassPrinterInterface.ePrinterModel.None).ToList()}
+        Dim txt As New TextBox With {.Width = 200, .Text = "LOT42"}
+        Dim address As New TextBox With {.Width = 200, .Text = "127.0.0.1"}
+        Dim port As New NumericUpDown With {.Maximum = 65535, .Value = 9100}
+        Dim btnNetwork As New Button With {.Text = "Print on the network printer", .AutoSize = True}
+        Dim serialPort As New ComboBox With {.Width = 200, .DataSource = IO.Ports.SerialPort.GetPortNames()}
+        Dim btnSerial As New Button With {.Text = "Print on the serial printer", .AutoSize = True}
+        Dim codes As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Size = New Size(500, 150)}
+        Dim frm As Form = Host("Printer: model, macro text, network printer, serial port", models, txt, address, port, btnNetwork, serialPort, btnSerial, codes)
+        Dim print As Action(Of PrinterInterface.IPrinter, String) =
+            Sub(printer, target)
+                Dim model As PrinterInterface.ClassPrinterInterface.ePrinterModel = CType(models.SelectedItem, PrinterInterface.ClassPrinterInterface.ePrinterModel)
+                Dim label As New PrinterInterface.ClassEtichetta With {.Model = model, .Width = 50, .Height = 30}
+                label.LabelTextList.Add(New PrinterInterface.LabelText(model) With {.X = 10, .Y = 10, .Text = "Lot"})
+                label.LabelTextList.Add(New PrinterInterface.LabelText(model) With {.X = 10, .Y = 60, .Macro = "@[DATA01]"})
+                ' The program prints the labels that the editor saved, read back as saved.
+                label = PrinterInterface.ClassEtichetta.DeSerialize(label.Serialize())
+                Dim macros As New List(Of PrinterInterface.Common.stMacro) From {New PrinterInterface.Common.stMacro("@[DATA01]", txt.Text, "")}
+                Dim output As String = label.PrintToString(New PrinterInterface.ClassPrinterInterface(model), macros, 1, PrinterInterface.ClassEtichetta.enPrintMode.Full)
+                codes.Text = output
+                Dim document As New PrinterInterface.Elements
+                document.AddElement(output)
+                Dim failure As Exception = Nothing
+                Using printer
+                    printer.Print(document, failure)
+                End Using
+                Report(frm, If(failure Is Nothing, output.Length & " bytes sent to " & target, failure.Message))
+            End Sub
+        AddHandler btnNetwork.Click, Sub() print(New PrinterInterface.Printer(address.Text, CInt(port.Value)), address.Text & ":" & port.Value)
+        AddHandler btnSerial.Click, Sub() print(New PrinterInterface.Printer(New IO.Ports.SerialPort(serialPort.Text)), serialPort.Text)
+        frm.Show()
+    End Sub
+
+    Private Sub ShowRestore()
+        Dim restored As New ListBox With {.Size = New Size(500, 150)}
+        Dim frm As Form = Host("LiveUpdater: the program's folder", restored)
+        Dim upd As New LiveUpdate.LiveUpdater("http://127.0.0.1", "WeiMonitor", Application.StartupPath)
+        AddHandler upd.NoBackupAvailable, Sub() restored.Items.Add("No backup in " & IO.Path.Combine(Application.StartupPath, "Backup"))
+        AddHandler upd.RestoreStarted, Sub(s As LiveUpdate.LiveUpdater, t As Date, v As LiveUpdate.ClassVersionInfo) restored.Items.Add("Restoring version " & v.Version)
+        AddHandler upd.FileRestored, Sub(s As LiveUpdate.LiveUpdater, v As LiveUpdate.ClassVersionInfo, name As String) restored.Items.Add("Restored " & name)
+        AddHandler upd.RestoreFinished, Sub(s As LiveUpdate.LiveUpdater, t As Date, v As LiveUpdate.ClassVersionInfo) restored.Items.Add("Version " & v.Version & " restored")
+        Report(frm, If(upd.CheckLastUpdateResult(), "The last update ended well", "The last update did not end well"))
+        upd.RestoreLastVersion()
         frm.Show()
     End Sub
 End Class
