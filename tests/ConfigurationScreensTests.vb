@@ -257,6 +257,31 @@ Public Class ConfigurationScreensTests
         End Try
     End Sub
 
+    ' The ports that Mono lists at 9600-N-8-1 (Force, as the screen opens) with each terminator; the scale
+    ' that answers VER is offered, and Yes keeps its settings. Another pty's scale is answered No.
+    <Fact>
+    Public Sub AutoDetectFindsTheSerialScaleAndKeepsItsSettings()
+        Dim link As String = "/dev/ttyUSB" & Process.GetCurrentProcess().Id
+        Try
+            Using standIn As StandInProcess = StandInProcess.Scale("--serial " & link), dialog As New FormAutoDetect
+                WithDialogs(Sub() dialog.ShowDialog(),
+                            Function(top) Click(top, "ButtonStart"),
+                            Function(top)
+                                If top Is dialog Then Return False
+                                Dim ours As Boolean = Part(Of String)(top, "msgbox_text").Contains(link)
+                                ClickOn(top.Controls.OfType(Of Button).First(Function(b) b.Text = If(ours, "Yes", "No") OrElse b.Text = "OK"))
+                                Return ours
+                            End Function)
+                Assert.True(dialog.Success)
+                Assert.Equal({link, "9600", "None", "8", "One", ""},
+                             {dialog.Serial.PortName, CStr(dialog.Serial.BaudRate), dialog.Serial.Parity.ToString(), CStr(dialog.Serial.DataBits), dialog.Serial.StopBits.ToString(), dialog.Add485})
+            End Using
+        Finally
+            ' A killed stand-in leaves its link behind.
+            File.Delete(link)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ListedScaleConnectsShowsItsFieldsLiveServesSocketClientsAndDisconnects()
         Dim port As Integer = LiveUpdateTests.FreePort(), serverPort As Integer = LiveUpdateTests.FreePort()

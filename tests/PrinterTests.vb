@@ -68,6 +68,29 @@ Public Class PrinterTests
         Assert.EndsWith("W" & vbCr & "Q00003" & vbCr & "E" & vbCr, dpl)
     End Sub
 
+    ' A serial printer on a pty that socat (Debian's package) keeps open and copies into a file.
+    <Fact>
+    Public Sub SerialLabelPrintsOnTheSerialPrinter()
+        Dim dpl As String = SerialLabel(DATAMAX).PrintToString(New ClassPrinterInterface(DATAMAX), Macros(), 1, ClassEtichetta.enPrintMode.Full)
+        Dim link As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Using socat As Process = Process.Start("socat", "-u PTY,link=" & link & ",raw,echo=0,ignoreeof OPEN:" & link & ".prn,creat")
+            Try
+                Assert.True(CommunicationTests.WaitFor(Function() File.Exists(link), 10))
+                Dim document As New Elements
+                document.AddElement(dpl)
+                Dim failure As Exception = Nothing
+                Using printer As IPrinter = New Printer(New IO.Ports.SerialPort(link))
+                    printer.Print(document, failure)
+                End Using
+                Assert.Null(failure)
+                Assert.True(CommunicationTests.WaitFor(Function() File.ReadAllText(link & ".prn", Encoding.ASCII) = dpl, 10))
+            Finally
+                socat.Kill()
+                File.Delete(link & ".prn")
+            End Try
+        End Using
+    End Sub
+
     ' ReplaceMacros: structures keep their other text, a barcode structure loses its brackets and turns ^ into
     ' FNC1, an image macro names its file, and @[nnn] escapes of a serial text become characters.
     <Fact>
