@@ -88,8 +88,8 @@ Public Class ClassLicenseTests
             listener.Close()
             Common.LicenseServer = "localhost"
         End Try
-        Assert.Equal("Il codice di registrazione deve essere di 20 caratteri.", results(0))
-        Assert.Equal("Attivazione non riuscita." & vbNewLine & "Codice errore: 16", results(1))
+        Assert.Equal("The registration code must be 20 characters long.", results(0))
+        Assert.Equal("Activation failed." & vbNewLine & "Error code: 16", results(1))
         Assert.StartsWith("/LicenseActivation.aspx?d=", request)
         Assert.Contains("&k=", request)
     End Sub
@@ -201,11 +201,11 @@ Public Class ClassLicenseTests
         Using f As New FormExpireWarning With {.DaysLeft = 12}
             f.Show()
             Application.DoEvents()
-            Assert.Equal("La licenza scadrà tra 12 giorni.", Find(Of Label)(f, "lblText").Text)
+            Assert.Equal("The licence will expire in 12 days.", Find(Of Label)(f, "lblText").Text)
         End Using
         Using f As New FormRevoke()
             f.Show()
-            Assert.StartsWith("La licenza verrà rimossa", Find(Of Label)(f, "Label1").Text)
+            Assert.StartsWith("The licence will be removed", Find(Of Label)(f, "Label1").Text)
         End Using
     End Sub
 End Class

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports LanguageInterface
 Imports Xunit
@@ -11,12 +12,38 @@ Public Class LanguageTests
         Return path
     End Function
 
+    ''' <summary>
+    ''' Every key that a designer's Tag or a GetValue call of the parts names (a prefix and a number) has
+    ''' a text in both sections, and a form shows the English texts in section 1 and the Italian ones again
+    ''' in section 0.
+    ''' </summary>
     <Fact>
-    Public Sub ShippedFileHasItalianThenEnglish()
-        Dim languages As New CLanguages(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "SMConfig", "Language.ini"))
-        Assert.Equal(2, languages.Count)
-        Assert.Equal("Italiano", languages(0).Description)
-        Assert.Equal("English", languages(1).Description)
+    Public Sub ShippedFileTranslatesEveryKeyInItalianAndEnglish()
+        Dim file As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Configuration", "SMConfig", "Language.ini")
+        Dim shipped As New CLanguages(file)
+        Assert.Equal("Italiano", shipped(0).Description)
+        Assert.Equal("English", shipped(1).Description)
+        Dim keys As New SortedSet(Of String)
+        For Each part As String In Directory.GetDirectories(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ".."), "0*_*")
+            For Each source As String In Directory.GetFiles(part, "*.vb", SearchOption.AllDirectories)
+                For Each m As Match In Regex.Matches(IO.File.ReadAllText(source), "(?:\.Tag = |GetValue\()""([A-Z]*[0-9]+)""")
+                    keys.Add(m.Groups(1).Value)
+                Next
+            Next
+        Next
+        Assert.True(keys.Count > 300)
+        Assert.Empty(keys.Where(Function(k) shipped(0).GetValue(k, "") = "" OrElse shipped(1).GetValue(k, "") = ""))
+
+        InitializeLanguages(file, 1)
+        Using f As New ScaleMonitorCore.FormLogin()
+            f.Show()
+            Assert.Equal("Insert the administrator Password :", f.Controls.Find("lblTesto", True)(0).Text)
+            Assert.Equal("Show characters", f.Controls.Find("chkMostraCaratteri", True)(0).Text)
+            Languages.SetSelectedLanguage(0)
+            Languages.SelectedLanguage.CercaControlli(CType(f, Control))
+            Assert.Equal("Inserire la Password di amministratore :", f.Controls.Find("lblTesto", True)(0).Text)
+            Assert.Equal("Mostra caratteri", f.Controls.Find("chkMostraCaratteri", True)(0).Text)
+        End Using
     End Sub
 
     <Fact>

@@ -226,7 +226,7 @@ Public Class WeighingTests
         Assert.EndsWith(";125;kg;LOT7;", File.ReadAllLines(a.NomeSalvataggioFile)(1))
 
         Assert.Null(a.ManageActivity(a.ActivityScale, "", "125;;LOT7", Nothing, Nothing))
-        Assert.Contains("Data Missing: 125;;LOT7", _Errors)
+        Assert.Contains("Dati Mancanti: 125;;LOT7", _Errors)
         Assert.Null(a.ManageActivity(a.ActivityScale, "", "ERR05;LOT7", Nothing, Nothing))
         Assert.Equal(2, File.ReadAllLines(a.NomeSalvataggioFile).Length)
 

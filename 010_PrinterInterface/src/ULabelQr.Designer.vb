@@ -80,7 +80,7 @@ Partial Class ULabelQr
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(34, 13)
         Me.Label3.TabIndex = 23
-        Me.Label3.Tag = "PRI044"
+        Me.Label3.Tag = "PRI038"
         Me.Label3.Text = "Testo"
         '
         'nudY

@@ -408,7 +408,6 @@ Partial Class frmAnagBase
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.Name = "frmAnagBase"
-        Me.Tag = "PRI069"
         Me.Text = "Etichette"
         Me.pnlButtons.ResumeLayout(False)
         Me.pnlOkCancel.ResumeLayout(False)

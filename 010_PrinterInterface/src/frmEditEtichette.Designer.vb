@@ -413,7 +413,6 @@ Partial Class frmEditEtichette
         Me.ToolStripButtonQrCode.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButtonQrCode.Name = "ToolStripButtonQrCode"
         Me.ToolStripButtonQrCode.Size = New System.Drawing.Size(23, 20)
-        Me.ToolStripButtonQrCode.Tag = "PRI026"
         Me.ToolStripButtonQrCode.Text = "ToolStripButton4"
         Me.ToolStripButtonQrCode.ToolTipText = "Inserisci QR Code"
         '

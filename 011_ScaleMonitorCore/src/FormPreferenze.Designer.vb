@@ -354,7 +354,6 @@ Partial Class FormPreferenze
         Me.chkPasswordChiusura.Name = "chkPasswordChiusura"
         Me.chkPasswordChiusura.Size = New System.Drawing.Size(322, 26)
         Me.chkPasswordChiusura.TabIndex = 3
-        Me.chkPasswordChiusura.Tag = "0540"
         Me.chkPasswordChiusura.Text = "Password Chiusura"
         Me.chkPasswordChiusura.UseVisualStyleBackColor = False
         '
