@@ -37,8 +37,8 @@ Public Class MDIParentMain
     End Sub
 
     Private Sub RefreshText()
-        UcScales.RefreshText()
         Languages.SelectedLanguage.CercaControlli(Me)
+        UcScales.TranslateAll()
         For Each f As FormScale In _Forms.Values
             f.RefreshText()
         Next
