@@ -52,19 +52,21 @@ Public Class ClassLicenseTests
 
     <Fact>
     Public Sub RegisterTakesACodeAndReportsTheServersRefusal()
-        Dim listener As New HttpListener()
+        ' The licence pages go through the system proxy (http_proxy under Mono): a proxy on loopback answers
+        ' in the server's place, so the first commit's host is never called.
         Dim port As Integer = LiveUpdateTests.FreePort()
-        listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
+        Dim listener As New Sockets.TcpListener(IPAddress.Loopback, port)
         listener.Start()
         Dim request As String = Nothing
-        listener.BeginGetContext(Sub(ar)
-                                     Dim ctx As HttpListenerContext = listener.EndGetContext(ar)
-                                     request = ctx.Request.Url.AbsolutePath & ctx.Request.Url.Query
-                                     Dim body() As Byte = Text.Encoding.ASCII.GetBytes("[ERR:16;token not valid]")
-                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
-                                     ctx.Response.Close()
-                                 End Sub, Nothing)
-        Common.LicenseServer = "localhost:" & port
+        listener.BeginAcceptTcpClient(Sub(ar)
+                                          Using client As Sockets.TcpClient = listener.EndAcceptTcpClient(ar)
+                                              Dim head As String = New StreamReader(client.GetStream()).ReadLine()
+                                              request = head.Split(" "c)(1)
+                                              Dim body() As Byte = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 24" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & "[ERR:16;token not valid]")
+                                              client.GetStream().Write(body, 0, body.Length)
+                                          End Using
+                                      End Sub, Nothing)
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
         Dim results As New List(Of String)
         Try
             WhenShown(Of FormStartup)(Sub(f)
@@ -85,12 +87,12 @@ Public Class ClassLicenseTests
                                       End Sub)
             Assert.False(ModuleCheck.CheckLicense("WeiMonitor", "1.2.3", PRODUCT_CODE))
         Finally
-            listener.Close()
-            Common.LicenseServer = "localhost"
+            listener.Stop()
+            Environment.SetEnvironmentVariable("http_proxy", Nothing)
         End Try
         Assert.Equal("Il codice di registrazione deve essere di 20 caratteri.", results(0))
         Assert.Equal("Attivazione non riuscita." & vbNewLine & "Codice errore: 16", results(1))
-        Assert.StartsWith("/LicenseActivation.aspx?d=", request)
+        Assert.StartsWith("http://license.example/LicenseActivation.aspx?d=", request)
         Assert.Contains("&k=", request)
     End Sub
 

@@ -54,19 +54,6 @@ Public Module Common
             _EMailAddress = value
         End Set
     End Property
-    ''' <summary>
-    ''' Host of the licence server (log, activation and revoke pages). It names this machine; a real
-    ''' installation sets the licence server's host here.
-    ''' </summary>
-    Private _LicenseServer As String = "localhost"
-    Public Property LicenseServer() As String
-        Get
-            Return _LicenseServer
-        End Get
-        Set(ByVal value As String)
-            _LicenseServer = value
-        End Set
-    End Property
     Private _AskDemo As Boolean = True
     Public Property AskDemo() As Boolean
         Get

@@ -67,7 +67,7 @@ Public Class FormRegistra
     Private Function ActivateLicense(ByVal _NumReg As String, ByVal _RequestCode As String) As String
         LastErrorCode = 0
         Dim data As String = Base32Encode(String.Format("{0};{1};{2};{3}", _NumReg, Application_ProductName, Application_ProductVersion, Now.ToString("s")))
-        Dim URL As String = String.Format("http://{0}/LicenseActivation.aspx?d={1}&k={2}&r={3}", Common.LicenseServer, data, GenerateLicenseToken(_NumReg, Application_ProductCode), _RequestCode)
+        Dim URL As String = String.Format("http://license.example/LicenseActivation.aspx?d={0}&k={1}&r={2}", data, GenerateLicenseToken(_NumReg, Application_ProductCode), _RequestCode)
         Dim Response As String = ModuleCheck.GetHTTPResponse(URL, 10000)
         If LastErrorCode = 0 And String.IsNullOrEmpty(Response) Then LastErrorCode = eActivationErrorCodes.RESPONSE_NULL
         If LastErrorCode = 0 AndAlso Not CheckLicenseString(Response, Application_ProductCode) Then LastErrorCode = eActivationErrorCodes.RESPONSE_INVALID_REQUEST_CODE

@@ -104,7 +104,7 @@ Public Class FormRevoke
             Try
                 ' The revoke stops here when the server host cannot be resolved, before any
                 ' fingerprint is computed or request sent.
-                dns_impronta = System.Net.Dns.GetHostEntry(Common.LicenseServer)
+                dns_impronta = System.Net.Dns.GetHostEntry("license.example")
             Catch ex As Exception
                 LastErrorCode += ModuleLicense.eRevokeErrorCodes.CANNOT_RESOLVE_HOST
 
@@ -122,7 +122,7 @@ Public Class FormRevoke
             Dim Impronta = Base32Encode(GetMask(Nothing, False))
             ProgressbarValueChangeThreadSafeProc(2)
 
-            Dim URL As String = String.Format("http://" & Common.LicenseServer & "/LicenseRevoke.aspx?lid={0}&cf={1}&sw={2}&m={3}", LicenseInfo.ID, LicenseInfo.CFCode, LicenseInfo.SW, Impronta)
+            Dim URL As String = String.Format("http://license.example/LicenseRevoke.aspx?lid={0}&cf={1}&sw={2}&m={3}", LicenseInfo.ID, LicenseInfo.CFCode, LicenseInfo.SW, Impronta)
             Dim Response As String = ModuleCheck.GetHTTPResponse(URL, 10000)
             ' An empty response ends the revoke without adding an error code, so LastErrorCode
             ' keeps its value.

@@ -468,12 +468,12 @@ Public Module ModuleCheck
         Dim res As String
         Dim retval As Boolean
         Dim chgtype As Integer = CInt(IIf(m_DoneFirstCheck, 4, 1))
-        res = GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
+        res = GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
                                             LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
                                             Date.Now.ToString("s")), 2000)
         If Not ModuleLicense.IsRealmachine() And res Is Nothing Then
             'Try again only if not in real time but in backup time
-            res = GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
+            res = GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s={0}&lid={1}&m={2}&d={3}", chgtype.ToString,
                                                 LicenseInfo.ID, Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))),
                                                 Date.Now.ToString("s")), 5000)
         End If
@@ -497,7 +497,7 @@ Public Module ModuleCheck
     Public Sub CloseLog()
         ' Where the fingerprint cannot be read (no WMI, no system folder) nothing is logged.
         Try
-        GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s=2&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
+        GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s=2&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
                                             Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
                                             Date.Now.ToString("s")), 1000)
         Catch ex As Exception
@@ -509,12 +509,9 @@ Public Module ModuleCheck
     End Sub
 
     Private Sub ErrorLogThreadProc(ByVal e As Threading.ThreadExceptionEventArgs)
-        Try
-        GetHTTPResponse(String.Format("http://" & Common.LicenseServer & "/Log.aspx?s=3&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
+        GetHTTPResponse(String.Format("http://license.vendor.example/Log.aspx?s=3&lid={0}&m={1}&d={2}", LicenseInfo.ID, _
                                             Base32Encode(GetMask(Math.Abs(CInt(ModuleLicense.IsRealmachine)), 0, GetMACAddress.Replace(":", ""), GetVolumeSerial(Environment.GetFolderPath(Environment.SpecialFolder.System)(0)), GetPCName(False))), _
                                             Date.Now.ToString("s")), 1000)
-        Catch ex As Exception
-        End Try
     End Sub
 
     Public Function GetHTTPResponse(ByVal _httpurl As String, ByVal _timeout As Integer) As String
