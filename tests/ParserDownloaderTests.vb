@@ -5,20 +5,24 @@ Imports ParserDownloader
 Imports Xunit
 
 ''' <summary>
-''' Runs the parser server stand-in (stubs/ParserServer) on loopback over a folder of its own.
+''' Runs the parser server stand-in (stubs/ParserServer) over a folder of its own, at the address that
+''' the setting Common.ServerPath of tests/App.config names (loopback).
 ''' </summary>
 Public Class ParserServerFixture
     Implements IDisposable
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-    Public ReadOnly Url As String = String.Format("http://127.0.0.1:{0}", LiveUpdateTests.FreePort())
-    Private ReadOnly Server As StandInProcess
+    Friend Server As StandInProcess
 
     Public Sub New()
         Directory.CreateDirectory(Root)
         File.WriteAllText(Path.Combine(Root, "ALPHA.xml"), New String("a"c, 600))
         File.WriteAllText(Path.Combine(Root, "BETA.xml"), "<Parser />")
-        Server = New StandInProcess("ParserServer.exe", String.Format("""{0}"" {1}", Root, Url.Split(":"c)(2)))
+        Start()
+    End Sub
+
+    Public Sub Start()
+        Server = New StandInProcess("ParserServer.exe", String.Format("""{0}"" {1}", Root, New Uri(ServerPath).Port))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -34,7 +38,6 @@ Public Class ParserDownloaderTests
 
     Public Sub New(ByVal fixture As ParserServerFixture)
         Server = fixture
-        ServerPath = Server.Url
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -79,17 +82,20 @@ Public Class ParserDownloaderTests
     <Fact>
     Public Sub ServerUpOrDown()
         Assert.True(CheckServerConnection())
-        ServerPath = String.Format("http://127.0.0.1:{0}", LiveUpdateTests.FreePort())
-        Assert.False(CheckServerConnection())
-        Assert.Empty(GetParserFileOnServer())
+        Server.Server.Dispose()
+        Try
+            Assert.False(CheckServerConnection())
+            Assert.Empty(GetParserFileOnServer())
+        Finally
+            Server.Start()
+        End Try
     End Sub
 
     <Fact>
     Public Sub PageLinesBecomeAbsoluteAddressesWithSizeAndDate()
-        ServerPath = "http://127.0.0.1:1"
         Dim Files As List(Of sParserFile) = ManageHttpResponsePage("Parsers/A.xml" & vbTab & "1234" & vbTab & "2025-03-04" & vbCrLf & vbCrLf &
                                                                    "http://127.0.0.1:2/x/B.xml" & vbTab & "5" & vbTab & "2024-12-31")
-        Assert.Equal({"http://127.0.0.1:1/Parsers/A.xml", "http://127.0.0.1:2/x/B.xml"}, Files.Select(Function(f) f.Filepath))
+        Assert.Equal({ServerPath & "/Parsers/A.xml", "http://127.0.0.1:2/x/B.xml"}, Files.Select(Function(f) f.Filepath))
         Assert.Equal({"A.xml", "B.xml"}, Files.Select(Function(f) f.Filename))
         Assert.Equal({1234, 5}, Files.Select(Function(f) f.Size_byte))
         Assert.Equal({New Date(2025, 3, 4), New Date(2024, 12, 31)}, Files.Select(Function(f) f.PubblicationDate))

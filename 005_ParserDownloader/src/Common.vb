@@ -10,17 +10,14 @@ Partial Public Module Common
         End Get
     End Property
     ''' <summary>
-    ''' Address of the parser server. It names this machine (the parser server stand-in's default
-    ''' address); a real installation sets the parser server's address here.
+    ''' The parser server; the setting Common.ServerPath of the program's .config file, where set, names another.
     ''' </summary>
-    Private _ServerPath As String = "http://127.0.0.1:8090"
-    Public Property ServerPath() As String
+    Public ReadOnly Property ServerPath() As String
         Get
-            Return _ServerPath
+            Dim sResult As String = "http://support.vendor.example"
+            If System.Configuration.ConfigurationManager.AppSettings("Common.ServerPath") IsNot Nothing Then sResult = System.Configuration.ConfigurationManager.AppSettings("Common.ServerPath")
+            Return sResult
         End Get
-        Set(ByVal value As String)
-            _ServerPath = value
-        End Set
     End Property
     Public ReadOnly Property LocalParserDirectory() As String
         Get
