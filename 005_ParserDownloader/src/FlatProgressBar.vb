@@ -1,1 +1,3 @@
-Public Class FlatProgressBar : Inherits SelraVio.FlatProgressBar : End Class
+Public Class FlatProgressBar
+    Inherits SelraVio.FlatProgressBar
+End Class

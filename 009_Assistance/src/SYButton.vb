@@ -1,1 +1,3 @@
-Public Class SYButton : Inherits SelraVio.SYButton : End Class
+Public Class SYButton
+    Inherits SelraVio.SYButton
+End Class
