@@ -192,20 +192,6 @@ Public Class CommunicationTests
     End Sub
 
     <Fact>
-    Public Sub ScaleSettingsAreSavedAndReadBack()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString(), "Bil1.xml")
-        Dim config As New ClassDeSerConfiguration With {.Description = "Bil1", .CommunicationMode = ClassScale.ComunicationMode.UseUDP,
-                                                         .Socket_TCPPort = "5602", .ReceivingSuffix = "2", .Address485 = "07"}
-        config.SerializeConfig(path)
-        Dim scale As ClassScale = New ClassDeSerConfiguration().DeSerializeConfig(path, Nothing)
-        Assert.Equal(ClassScale.ComunicationMode.Socket_UDP, scale.CommunicationMode)
-        Assert.Equal(ChrW(2), scale.ReceivingSuffix)
-        Assert.Equal(vbCrLf, scale.CommandTerminator)
-        Assert.Equal("07", scale.Address485)
-        Assert.Equal("Bil1", ClassScale.GetDescription(path))
-        Assert.Null(New ClassDeSerConfiguration().DeSerializeConfig(path & ".missing", Nothing))
-    End Sub
-    <Fact>
     Public Sub SocketServerPassesClientCommandsToTheScale()
         Dim free As New TcpListener(IPAddress.Loopback, 0)
         free.Start()

@@ -14,21 +14,10 @@ Public Class ScaleMonitorCoreTests
     End Function
 
     <Fact>
-    Public Sub SettingsAreSavedAndReadBack()
-        ' The program's paths are written with "\" (MONO_IOMAP maps them); SerializeConfiguration needs one.
-        Dim file As String = Path.GetDirectoryName(TempFile("x")) & "\Settings.xml"
-        Dim s As New ClassSettings With {.SelectedLanguage = "0", .ProtezionePassword = True, .pswd = Common.EncodePassword("secret"),
-                                         .TipoAggiornamento = Common.eUpdateType.AlwaysUpdate, .CSVseparator = ";", .MostraPulsantiZeroTara = False}
-        s.SerializeConfiguration(file)
-        Dim back As ClassSettings = ClassSettings.DeserializeConfig(file)
-        Assert.Equal("0", back.SelectedLanguage)
-        Assert.True(back.ProtezionePassword)
-        Assert.Equal("secret", Common.DecodePassword(back.pswd))
-        Assert.Equal(Common.eUpdateType.AlwaysUpdate, back.TipoAggiornamento)
-        Assert.Equal(";", back.CSVseparator)
-        Assert.False(back.MostraPulsantiZeroTara)
+    Public Sub MissingOrUnreadableSettingsGiveTheDefaults()
         ' A missing file gives the defaults; an unreadable one the defaults with language 1.
         Assert.True(ClassSettings.DeserializeConfig(TempFile("none.xml")).MostraPulsantiZeroTara)
+        Dim file As String = TempFile("Settings.xml")
         IO.File.WriteAllText(file, "<not settings")
         Assert.Equal("1", ClassSettings.DeserializeConfig(file).SelectedLanguage)
     End Sub

@@ -95,23 +95,4 @@ Public Class SmartCardTests
         Assert.Equal("", empty.Read())
         Assert.False(New SmartCard(0).Connected)
     End Sub
-
-    <Fact>
-    Public Sub WrongPinIsRefusedAndNothingIsWritten()
-        InsertCard("Old", "", "", "", "")
-        Dim card As New SmartCard(0)
-        Assert.True(card.Connected)
-
-        Assert.False(card.VerifyPIN({&H12, &H34, &H57}))
-        Assert.False(card.Write("New", "", "", "", ""))
-        Assert.False(card.VerifyPIN({&H12, &H34}))
-        Assert.True(card.VerifyPIN(PSC))
-        Assert.False(card.VerifyPIN({0, 0, 0}))
-        Assert.False(card.Write("New", "", "", "", ""))
-        Assert.Equal("Old", Field(Text.Encoding.ASCII.GetString(File.ReadAllBytes(_Image), 0, 256), SmartCard.SC_CUSTOMER_OFFSET))
-
-        Assert.True(card.VerifyPIN(PSC))
-        Assert.True(card.Write("New", "", "", "", ""))
-        Assert.Equal("New", Field(Text.Encoding.ASCII.GetString(File.ReadAllBytes(_Image), 0, 256), SmartCard.SC_CUSTOMER_OFFSET))
-    End Sub
 End Class

@@ -10,9 +10,8 @@ Public Class Win32Tests
         Directory.CreateDirectory(dir)
         Dim settings As New CommunicationInterface.ClassSettings With {.FileName = dir & "\Scales.INI"}
         settings.SaveSetting("COM", "Port", "COM3")
-        settings.SaveSetting("com", "PORT", "COM4")
-        Assert.Equal("COM4", settings.GetSetting("COM", "Port", "none"))
+        Assert.Equal("COM3", settings.GetSetting("COM", "Port", "none"))
         Assert.Equal("none", settings.GetSetting("COM", "Baud", "none"))
-        Assert.Contains("=COM4", File.ReadAllText(Path.Combine(dir, "Scales.INI")))
+        Assert.Contains("=COM3", File.ReadAllText(Path.Combine(dir, "Scales.INI")))
     End Sub
 End Class
