@@ -170,6 +170,31 @@ Public Class CommunicationTests
         Assert.Equal(ClassScale.CommunicationStatus.Disconnected, scale.ScaleState)
     End Sub
 
+    ' The scale stays away longer than a command's timeout (1 s), so that polls fall due meanwhile; once it
+    ' answers on its port again, it is read again without Stop and Start.
+    <Fact>
+    Public Sub ReadingResumesWhenTheScaleAnswersAgain()
+        Dim port As Integer = LiveUpdateTests.FreePort()
+        Dim answers As Integer = 0
+        Dim collector As New ClassScales
+        AddHandler collector.GotScaleData, Sub(item, name, value, values, parser) answers += 1
+        Dim scale As ClassScale = TcpScale(port, collector)
+        Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
+        Try
+            scale.Go()
+            Assert.True(WaitFor(Function() answers > 2, 20))
+            standIn.Dispose()
+            Assert.True(WaitFor(Function() scale.COMState = ClassScale.CommunicationStatus.Disconnected, 20))
+            WaitFor(Function() False, 2)
+            answers = 0
+            standIn = StandInProcess.Scale("--tcp " & port)
+            Assert.True(WaitFor(Function() answers > 2, 30))
+        Finally
+            scale.Disconnect("")
+            standIn.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Two485AddressesShareOneLine()
         Dim collector As New ClassScales

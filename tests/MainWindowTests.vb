@@ -63,10 +63,10 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' The main window as the start opens it, with one TCP scale configured on the scale stand-in's port: the
-    ''' scale is read at once and, after the stand-in stopped and came back, read again.
+    ''' scale is connected and read without Stop and Start.
     ''' </summary>
     <Fact>
-    Public Sub ConfiguredScaleIsReadFromTheStartAndAgainWhenItAnswersAgain()
+    Public Sub ConfiguredScaleIsReadFromTheStart()
         Dim info As ClassLicense.ModuleLicense.stLicData = ClassLicense.ModuleLicense.LicenseInfo
         info.Scales = 1
         ClassLicense.ModuleLicense.LicenseInfo = info
@@ -75,26 +75,15 @@ Public Class MainWindowTests
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         Call New CommunicationInterface.ClassDeSerConfiguration With {.Description = "MainRead", .CommunicationMode = CommunicationInterface.ClassScale.ComunicationMode.UseTCP,
                                                .Socket_IPAddress = "127.0.0.1", .Socket_TCPPort = CStr(port)}.SerializeConfig(file)
-        Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
         Dim answers As Integer = 0
         Try
             LanguageInterface.InitializeLanguages(Common.LanguageFileName, 0)
-            Using main As New MDIParentMain
+            Using standIn As StandInProcess = StandInProcess.Scale("--tcp " & port), main As New MDIParentMain
                 main.Show()
-                Dim scale As CommunicationInterface.ClassScale = main.MdiChildren.OfType(Of FormScale)().Single().MonitoringScale
-                AddHandler scale.GotAnswer, Sub() answers += 1
-                Assert.True(CommunicationTests.WaitFor(Function() answers > 2, 20), "not read at the start")
-                standIn.Dispose()
-                ' the port has found the scale gone; the scale stays away longer than a command's timeout (1 s),
-                ' so that polls fall due meanwhile
-                Assert.True(CommunicationTests.WaitFor(Function() scale.COMState = CommunicationInterface.ClassScale.CommunicationStatus.Disconnected, 20))
-                CommunicationTests.WaitFor(Function() False, 2)
-                answers = 0
-                standIn = StandInProcess.Scale("--tcp " & port)
-                Assert.True(CommunicationTests.WaitFor(Function() answers > 2, 30), "not read again")
+                AddHandler main.MdiChildren.OfType(Of FormScale)().Single().MonitoringScale.GotAnswer, Sub() answers += 1
+                Assert.True(CommunicationTests.WaitFor(Function() answers > 2, 20))
             End Using
         Finally
-            standIn.Dispose()
             IO.File.Delete(file)
             ClassLicense.ModuleLicense.LicenseInfo = New ClassLicense.ModuleLicense.stLicData()
         End Try
