@@ -5,7 +5,7 @@ Imports Xunit
 
 Public Class DatabaseTests
 
-    ' An empty file, as CreaDatabase writes it from the template, named by the program's own kind of
+    ' An empty database file, named by the program's own kind of
     ' connection string (backslash path); alerts off so that a failure cannot stop the run with a message box.
     Private Shared Function NewDatabase() As DataManager.DataManager
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())

@@ -137,11 +137,6 @@ Public Class FormConfiguration
     End Sub
 
     ''' <summary>
-    ''' Refuses an empty description, a description already saved (unless the scale is being
-    ''' configured again), no enabled platform when platforms are required, and settings that do
-    ''' not validate.
-    ''' </summary>
-    ''' <summary>
     ''' The outcome of Test Connection (COM and TCP panels), told with the scale texts of 003's ClassScales.
     ''' </summary>
     Private Sub UCCommunication_GotSuccess() Handles UCCommunication.GotSuccess
@@ -152,6 +147,11 @@ Public Class FormConfiguration
         MessageBox.Show(_Text_NotConnectedToScale & vbNewLine & ErrorMessage, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
+    ''' <summary>
+    ''' Refuses an empty description, a description already saved (unless the scale is being
+    ''' configured again), no enabled platform when platforms are required, and settings that do
+    ''' not validate.
+    ''' </summary>
     Private Sub _ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles _ButtonOK.Click
         Dim _Description As String = _TextDescription.Text.Trim
         If _Description = "" Then
