@@ -134,10 +134,10 @@ Public Class ConfigurationScreensTests
         Dim port As Integer = LiveUpdateTests.FreePort()
         Dim standIn As StandInProcess = StandInProcess.Scale("--tcp " & port)
         Dim shown As New List(Of String)
-        ' Mono's message box keeps its text in a field of its own; OK closes it.
+        ' OK closes the message box.
         Dim readMessage As Func(Of Form, Boolean) = Function(top)
                                                         If top.GetType.Name <> "MessageBoxForm" Then Return False
-                                                        shown.Add(String.Join("|", top.GetType.GetFields(Hidden).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(top)))))
+                                                        shown.Add(PreferencesTests.MessageText(top))
                                                         top.DialogResult = DialogResult.OK
                                                         Return True
                                                     End Function

@@ -43,6 +43,11 @@ Public Class PreferencesTests
         Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Mono's message box draws its text, which it keeps in a field of its own.</summary>
+    Friend Shared Function MessageText(ByVal f As Form) As String
+        Return String.Join("|", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))
+    End Function
+
     ''' <summary>
     ''' Plays the user while a modal window runs: answers message boxes No, closes
     ''' FormUpdate once its update is done, leaves the first-use wizard and closes the main window.
@@ -50,8 +55,7 @@ Public Class PreferencesTests
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType.Name = "MessageBoxForm" Then
-                ' Mono's message box draws its text, which it keeps in a field of its own.
-                Messages.Add(String.Join("|", f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
+                Messages.Add(MessageText(f))
                 f.DialogResult = DialogResult.No
             ElseIf TypeOf f Is FormUpdate AndAlso Find(Of Button)(f, "btnChiudi").Enabled Then
                 Dim bar As FlatProgressBar = Find(Of FlatProgressBar)(f, "prgProgress")
