@@ -16,12 +16,35 @@ export MONO_IOMAP=all
 export LD_PRELOAD=$PWD/build/libttyshim.so
 # The runner is copied beside the program: the code's AppPath (the running program's folder) is then build/.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* build/
-(cd build && timeout 1800 mono xunit.console.exe Tests.dll -noshadow) 2>&1 | tee build/test-output.txt
-rc=$?
+# Each test class runs in a mono of its own, in a fixed order: no class meets the state (windows, timers, threads,
+# settings) that another left behind. Each test's start and end go to build/test-output.txt; a class that has not
+# ended after 300 s (the slowest takes about 40 s) has its threads' stacks written there (Mono's SIGQUIT) and is
+# ended; a class without a summary names the test it was in.
+: > build/test-output.txt
+passed=0; failed=0
+for class in $(grep -l "<Fact" tests/*.vb | xargs grep -ho "^Public Class \w*Tests\b" | awk '{print $3}' | sort); do
+  (cd build && exec mono xunit.console.exe Tests.dll -noshadow -verbose -class "Tests.$class") > build/test-class.txt 2>&1 &
+  pid=$!
+  for i in $(seq 300); do kill -0 $pid 2>/dev/null || break; sleep 1; done
+  if kill -0 $pid 2>/dev/null; then
+    kill -QUIT $pid; sleep 10; kill -9 $pid
+  fi
+  wait $pid
+  rc=$?
+  cat build/test-class.txt >> build/test-output.txt
+  sed '/Full thread dump/,$d' build/test-class.txt | grep -av "\[STARTING\]\|\[FINISHED\]\|xUnit.net Console\|Discover\|Starting: \|Finished: \|TEST EXECUTION\|Total: \|^\s*$"
+  line=$(grep -ao "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" build/test-class.txt | tail -1)
+  if [ -z "$line" ]; then
+    awk -v RS= '/ at Tests\./' build/test-class.txt | head -25
+    echo "$class: no summary; the last test started:$(grep -a "\[STARTING\]" build/test-class.txt | tail -1)"
+    failed=$((failed + 1))
+    continue
+  fi
+  read total errors fails <<< "$(echo "$line" | tr -cs '0-9' ' ')"
+  echo "$class: $((total - fails)) passed, $((fails + errors)) failed"
+  passed=$((passed + total - fails)); failed=$((failed + fails + errors))
+  [ "$rc" -eq 0 ] || [ "$fails" -gt 0 ] || [ "$errors" -gt 0 ] || failed=$((failed + 1))
+done
 [ -n "$XVFB" ] && kill $XVFB 2>/dev/null
-line=$(grep -ao "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" build/test-output.txt | tail -1)
-total=$(echo "$line" | sed 's/Total: \([0-9]*\).*/\1/'); errors=$(echo "$line" | sed 's/.*Errors: \([0-9]*\).*/\1/')
-failed=$(echo "$line" | sed 's/.*Failed: \([0-9]*\)/\1/')
-[ -z "$line" ] && { echo "0 passed, 1 failed"; exit 1; }
-echo "$((total - failed)) passed, $((failed + errors)) failed"
-[ "$rc" -eq 0 ] && [ "$failed" -eq 0 ] && [ "$errors" -eq 0 ]
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
