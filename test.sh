@@ -16,6 +16,10 @@ export MONO_IOMAP=all
 export LD_PRELOAD=$PWD/build/libttyshim.so
 # The runner is copied beside the program: the code's AppPath (the running program's folder) is then build/.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* build/
+# The tests run in the runner's own AppDomain (-noappdomain): Mono can hang for ever unloading a test AppDomain
+# (seen here: its Timer-Scheduler thread aborted mid-unload, then the runner's Environment.Exit waited on the
+# unload). The tests' settings (App.config) are then the runner's.
+cp build/Tests.dll.config build/xunit.console.exe.config
 # Each test class runs in a mono of its own, in a fixed order: no class meets the state (windows, timers, threads,
 # settings) that another left behind. Each test's start and end go to build/test-output.txt; a class that has not
 # ended after 300 s (the slowest takes about 40 s) has its threads' stacks written there (Mono's SIGQUIT) and is
@@ -23,14 +27,19 @@ cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* build/
 : > build/test-output.txt
 passed=0; failed=0
 for class in $(grep -l "<Fact" tests/*.vb | xargs grep -ho "^Public Class \w*Tests\b" | awk '{print $3}' | sort); do
-  (cd build && exec mono xunit.console.exe Tests.dll -noshadow -verbose -class "Tests.$class") > build/test-class.txt 2>&1 &
+  (cd build && exec mono xunit.console.exe Tests.dll -noshadow -noappdomain -verbose -class "Tests.$class") > build/test-class.txt 2>&1 &
   pid=$!
-  for i in $(seq 300); do kill -0 $pid 2>/dev/null || break; sleep 1; done
+  for i in $(seq 300); do
+    kill -0 $pid 2>/dev/null || break
+    # Once the summary is out, the end of the process may still wait on threads that the tests left running.
+    grep -q "Total: " build/test-class.txt && { for j in $(seq 10); do kill -0 $pid 2>/dev/null && sleep 1; done; break; }
+    sleep 1
+  done
   if kill -0 $pid 2>/dev/null; then
-    kill -QUIT $pid; sleep 10; kill -9 $pid
+    grep -q "Total: " build/test-class.txt || { kill -QUIT $pid; sleep 10; }
+    kill -9 $pid
   fi
-  wait $pid
-  rc=$?
+  wait $pid 2>/dev/null
   cat build/test-class.txt >> build/test-output.txt
   sed '/Full thread dump/,$d' build/test-class.txt | grep -av "\[STARTING\]\|\[FINISHED\]\|xUnit.net Console\|Discover\|Starting: \|Finished: \|TEST EXECUTION\|Total: \|^\s*$"
   line=$(grep -ao "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*" build/test-class.txt | tail -1)
@@ -43,7 +52,6 @@ for class in $(grep -l "<Fact" tests/*.vb | xargs grep -ho "^Public Class \w*Tes
   read total errors fails <<< "$(echo "$line" | tr -cs '0-9' ' ')"
   echo "$class: $((total - fails)) passed, $((fails + errors)) failed"
   passed=$((passed + total - fails)); failed=$((failed + fails + errors))
-  [ "$rc" -eq 0 ] || [ "$fails" -gt 0 ] || [ "$errors" -gt 0 ] || failed=$((failed + 1))
 done
 [ -n "$XVFB" ] && kill $XVFB 2>/dev/null
 echo "$passed passed, $failed failed"
