@@ -29,15 +29,9 @@ passed=0; failed=0
 for class in $(grep -l "<Fact" tests/*.vb | xargs grep -ho "^Public Class \w*Tests\b" | awk '{print $3}' | sort); do
   (cd build && exec mono xunit.console.exe Tests.dll -noshadow -noappdomain -verbose -class "Tests.$class") > build/test-class.txt 2>&1 &
   pid=$!
-  for i in $(seq 300); do
-    kill -0 $pid 2>/dev/null || break
-    # Once the summary is out, the end of the process may still wait on threads that the tests left running.
-    grep -q "Total: " build/test-class.txt && { for j in $(seq 10); do kill -0 $pid 2>/dev/null && sleep 1; done; break; }
-    sleep 1
-  done
+  for i in $(seq 300); do kill -0 $pid 2>/dev/null || break; sleep 1; done
   if kill -0 $pid 2>/dev/null; then
-    grep -q "Total: " build/test-class.txt || { kill -QUIT $pid; sleep 10; }
-    kill -9 $pid
+    kill -QUIT $pid; sleep 10; kill -9 $pid
   fi
   wait $pid 2>/dev/null
   cat build/test-class.txt >> build/test-output.txt
