@@ -83,6 +83,7 @@ Public Class LanguageTests
             panel.Controls.Add(untagged)
             Dim menu As New MenuStrip()
             Dim top As New ToolStripMenuItem("Archivio") With {.Tag = "MNU1"}
+            top.DropDownItems.Add(New ToolStripSeparator())
             top.DropDownItems.Add(New ToolStripMenuItem("Apri") With {.Tag = "SUB1"})
             menu.Items.Add(top)
             f.Controls.Add(panel)
@@ -92,6 +93,7 @@ Public Class LanguageTests
             Assert.Equal("Peso", untagged.Text)
             Assert.Equal("File", top.Text)
             Assert.Equal("File", top.ToolTipText)
+            Assert.Equal("Open", top.DropDownItems(1).Text)
         End Using
     End Sub
 End Class

@@ -108,7 +108,7 @@ Public Class CLanguage
     ''' fallback. Untagged controls keep their design-time text.
     ''' </summary>
     Public Sub CercaControlli(ByRef myCtl As Control)
-        If TypeOf myCtl Is ToolStrip Then
+        If TypeOf myCtl Is ToolStrip AndAlso Not TypeOf myCtl Is MenuStrip Then
             Dim myToolStrip As ToolStrip = CType(myCtl, ToolStrip)
             Dim subToolStripMenuItem As ToolStripItem = Nothing
             For Each subToolStripMenuItem In myToolStrip.Items
@@ -173,7 +173,7 @@ Public Class CLanguage
 
         Dim subToolStripMenuItem As ToolStripMenuItem = Nothing
 
-        For Each subToolStripMenuItem In myCtl.DropDownItems
+        For Each subToolStripMenuItem In myCtl.DropDownItems.OfType(Of ToolStripMenuItem)()
             Me.CercaControlliToolStripMenuItem(subToolStripMenuItem)
         Next
 

@@ -52,16 +52,19 @@ Partial Class MDIParentMain
         'mnuNewScale
         '
         Me.mnuNewScale.Name = "mnuNewScale"
+        Me.mnuNewScale.Tag = "0544"
         Me.mnuNewScale.Text = "Nuova bilancia..."
         '
         'mnuPreferences
         '
         Me.mnuPreferences.Name = "mnuPreferences"
+        Me.mnuPreferences.Tag = "0545"
         Me.mnuPreferences.Text = "Preferenze..."
         '
         'mnuLabels
         '
         Me.mnuLabels.Name = "mnuLabels"
+        Me.mnuLabels.Tag = "0546"
         Me.mnuLabels.Text = "Etichette..."
         '
         'mnuSeparator
@@ -71,12 +74,14 @@ Partial Class MDIParentMain
         'mnuExit
         '
         Me.mnuExit.Name = "mnuExit"
+        Me.mnuExit.Tag = "0547"
         Me.mnuExit.Text = "Esci"
         '
         'mnuWindows
         '
         Me.mnuWindows.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuScaleList})
         Me.mnuWindows.Name = "mnuWindows"
+        Me.mnuWindows.Tag = "0548"
         Me.mnuWindows.Text = "Finestre"
         '
         'mnuScaleList
@@ -84,6 +89,7 @@ Partial Class MDIParentMain
         Me.mnuScaleList.Checked = True
         Me.mnuScaleList.CheckOnClick = True
         Me.mnuScaleList.Name = "mnuScaleList"
+        Me.mnuScaleList.Tag = "0549"
         Me.mnuScaleList.Text = "Elenco bilance"
         '
         'mnuHelp
@@ -95,6 +101,7 @@ Partial Class MDIParentMain
         'mnuAbout
         '
         Me.mnuAbout.Name = "mnuAbout"
+        Me.mnuAbout.Tag = "0550"
         Me.mnuAbout.Text = "Informazioni..."
         '
         'pnlScales
