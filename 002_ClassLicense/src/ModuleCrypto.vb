@@ -332,7 +332,7 @@ Public Module ModuleCrypto
             If X > 0 Then TempStr &= "-" & TempGrp Else TempStr &= TempGrp
         Next
 
-        If FirstChar > 0 Then TempStr &= "-" & Right$(StrIn, FirstChar)
+        If FirstChar > 0 Then TempStr &= If(GrpCount > 0, "-", "") & Right$(StrIn, FirstChar)
 
         Return TempStr
 
