@@ -101,8 +101,10 @@ Public Class PipeServer
             Return
         End If
 
-        _clients.ForEach(AddressOf DestroyClient)
-        _clients.Clear()
+        SyncLock _clients
+            _clients.ForEach(AddressOf DestroyClient)
+            _clients.Clear()
+        End SyncLock
 
         _running = False
     End Sub
@@ -149,6 +151,8 @@ Public Class PipeServer
             Dim clientHandle = CreateNamedPipe(_pipeName, DUPLEX + FILE_FLAG_OVERLAPPED, 0, 255, BUFFER_SIZE, BUFFER_SIZE, 0, nullPtr)
 
             If clientHandle.IsInvalid Then
+                Marshal.FreeHGlobal(saAttributes.lpSecurityDescriptor)
+                Marshal.FreeHGlobal(nullPtr)
                 MsgBox("clientHandle.IsInvalid ,esco ")
                 Return
             End If
@@ -156,6 +160,9 @@ Public Class PipeServer
             Dim result As Integer = ConnectNamedPipe(clientHandle, IntPtr.Zero)    ' wait for someone to connect
 
             If result = 0 Then
+                clientHandle.Close()
+                Marshal.FreeHGlobal(saAttributes.lpSecurityDescriptor)
+                Marshal.FreeHGlobal(nullPtr)
                 MsgBox("ConnectNamedPipe=0 ,esco ")
                 Return
             End If
@@ -197,11 +204,11 @@ Public Class PipeServer
             Try
                 bytesRead = currentClient.stream.Read(buffer, 0, BUFFER_SIZE)
             Catch
-                Return
+                Exit While
             End Try
 
             If bytesRead = 0 Then
-                Return
+                Exit While
             End If
 
             'E' stato ricevuto un nuovo messaggio
@@ -210,10 +217,8 @@ Public Class PipeServer
             End If
         End While
 
-        currentClient.stream.Close()
-        currentClient.handle.Close()
-
         SyncLock _clients
+            DestroyClient(currentClient)
             _clients.Remove(currentClient)
         End SyncLock
 
@@ -229,8 +234,13 @@ Public Class PipeServer
             Dim connectedClient As Client
             For Each connectedClient In _clients
                 'Verifica se esistono client connessi e scrive il messagio nel rispettivo stream
-                connectedClient.stream.Write(messageBuffer, 0, messageBuffer.Length)
-                connectedClient.stream.Flush()
+                If Not connectedClient.stream Is Nothing Then
+                    Try
+                        connectedClient.stream.Write(messageBuffer, 0, messageBuffer.Length)
+                        connectedClient.stream.Flush()
+                    Catch ex As IOException
+                    End Try
+                End If
             Next connectedClient
         End SyncLock
     End Sub
