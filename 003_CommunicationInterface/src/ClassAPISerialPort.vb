@@ -31,12 +31,17 @@ Public Class ClassAPISerialPort
     End Sub
 
     ''' <summary>
-    ''' Only BufferSize is set on the given port. The stored _Port, _Baudrate and other fields keep
-    ''' their defaults, and Connect rebuilds the port from those fields.
+    ''' Only BufferSize is set on the given port. Its port settings are copied into _Port, _Baudrate
+    ''' and the other fields, and Connect rebuilds the port from those fields.
     ''' </summary>
     Public Sub New(ByRef RS232 As ClassAPIRS232)
         ' Imposta le caratteristiche della porta seriale
         _RS232 = RS232
+        _Port = RS232.Port
+        _Baudrate = RS232.BaudRate
+        _DataBit = RS232.DataBit
+        _Parity = RS232.Parity
+        _StopBit = RS232.StopBit
         _RS232.BufferSize = BUFSIZE
     End Sub
 
@@ -134,11 +139,12 @@ Public Class ClassAPISerialPort
 
     ''' <summary>
     ''' Connect always discards the current ClassAPIRS232 and opens a new one from the stored
-    ''' fields. Values set only on the old instance, such as SetBaudRate, BufferSize and the
-    ''' timeouts, are not carried over.
+    ''' fields. Values set only on the old instance, such as SetBaudRate and BufferSize, are not
+    ''' carried over; the timeout is.
     ''' </summary>
     Public Overloads Function Connect(ByRef ErrorMessage As String) As Boolean Implements InterfacePort.Connect
         Try
+            Dim previous As ClassAPIRS232 = _RS232
             If Not _RS232 Is Nothing Then
                 ' The old handle is closed first so that the same port number can be opened again
                 ' below.
@@ -153,7 +159,7 @@ Public Class ClassAPISerialPort
             _RS232.Parity = _Parity
             _RS232.StopBit = _StopBit
             _RS232.BufferSize = BUFSIZE
-            _RS232.Timeout = ReadTimeOut
+            _RS232.Timeout = If(previous Is Nothing, _RS232.Timeout, previous.Timeout)
 
             _RS232.Open()
 
