@@ -121,6 +121,7 @@ Public Class ClassCOMCommunication
     ''' </summary>
     Public Sub SetComPort(ByVal PortName As String, ByVal BaudRate As Integer, ByVal Parity As IO.Ports.Parity, ByVal DataBits As Integer, ByVal StopBits As IO.Ports.StopBits)
         Try
+            If _SerialPort IsNot Nothing AndAlso _SerialPort.IsOpen Then _SerialPort.Close()
             _SerialPort = New IO.Ports.SerialPort
             _SerialPort.PortName = PortName
             _SerialPort.BaudRate = BaudRate
@@ -128,7 +129,8 @@ Public Class ClassCOMCommunication
             _SerialPort.Parity = Parity
             _SerialPort.StopBits = StopBits
         Catch ex As Exception
-
+            _SerialPort = Nothing
+            OnGotConnectionError(ex.Message)
         End Try
     End Sub
 
