@@ -181,20 +181,22 @@ Public Class ClassConfigurableDisplay
                                     ' decimal separator.
                                     Dim Val1 As Double = CDbl(PCommand.GetParameter(_Field.Value).Value.Replace("PT", ""))
                                     Dim Val2 As Double = CDbl(PCommand.GetParameter(_Field.Value2).Value.Replace("PT", ""))
+                                    Dim Fmt As String = If(_Field.Precision >= 0, "F" & _Field.Precision.ToString(), "F3")
                                     Select Case _Field.Operation
                                         Case "+"
-                                            ' F3 gives three decimals without grouping, so only
-                                            ' the decimal comma is turned into a dot. Example: 1.5
-                                            ' + 2 gives "3.500" in every culture.
-                                            GeneratedAnswer &= CDbl(Val1 + Val2).ToString("F3").Replace(",", ".")
+                                            ' The F format gives the configured decimals (three by
+                                            ' default) without grouping, so only the decimal comma
+                                            ' is turned into a dot. Example: 1.5 + 2 gives "3.500"
+                                            ' in every culture.
+                                            GeneratedAnswer &= CDbl(Val1 + Val2).ToString(Fmt).Replace(",", ".")
                                         Case "-"
-                                            GeneratedAnswer &= CDbl(Val1 - Val2).ToString("F3").Replace(",", ".")
+                                            GeneratedAnswer &= CDbl(Val1 - Val2).ToString(Fmt).Replace(",", ".")
                                         Case "*"
-                                            GeneratedAnswer &= CDbl(Val1 * Val2).ToString("F3").Replace(",", ".")
+                                            GeneratedAnswer &= CDbl(Val1 * Val2).ToString(Fmt).Replace(",", ".")
                                         Case "/"
                                             ' Double division by zero does not throw. The
                                             ' culture's infinity or NaN text is appended instead.
-                                            GeneratedAnswer &= CDbl(Val1 / Val2).ToString("F3").Replace(",", ".")
+                                            GeneratedAnswer &= CDbl(Val1 / Val2).ToString(Fmt).Replace(",", ".")
                                         Case Else
                                             Return ""
                                     End Select
