@@ -177,7 +177,9 @@ Public Class ClassParser
             PN = Me.GetParameter(_Name)
             ' Returns -1 when no parameter has that name, because IndexOf of Nothing finds no
             ' entry.
-            PX = _ParametersList.IndexOf(PN)
+            If Not _ParametersList Is Nothing Then
+                PX = _ParametersList.IndexOf(PN)
+            End If
             Return PX
         End Function
 
@@ -722,10 +724,13 @@ Public Class ClassParser
         Try
             _FIN = New System.IO.FileInfo(_StrFilePath)
             If _FIN.Exists Then
-                Dim _OPEN_FILE As New System.IO.FileStream(_StrFilePath, IO.FileMode.Open)
-                _Result = CType(TY.Deserialize(_OPEN_FILE), ClassParser)
-                _OPEN_FILE.Close()
-                _OPEN_FILE.Dispose()
+                Dim _OPEN_FILE As New System.IO.FileStream(_StrFilePath, IO.FileMode.Open, IO.FileAccess.Read)
+                Try
+                    _Result = CType(TY.Deserialize(_OPEN_FILE), ClassParser)
+                Finally
+                    _OPEN_FILE.Close()
+                    _OPEN_FILE.Dispose()
+                End Try
                 _OPEN_FILE = Nothing
             End If
             _FIN = Nothing
