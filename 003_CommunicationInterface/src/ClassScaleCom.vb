@@ -101,16 +101,19 @@ Public Class Class485Communication
     Public Function Connect(ByRef ErrorMessage As String) As Boolean Implements InterfacePort.Connect
         ' Manager is used below without a check, so the call before it has to leave it set.
         Module485Manager.ConnectScale(Me)
-        ' The state is set to Connected before the result of Manager.Connect is known.
-        Me._State = ClassScale.CommunicationStatus.Connected
-        Return Manager.Connect(Me)
+        ' The state is set to Connected only when Manager.Connect succeeds.
+        Dim esito As Boolean = Manager.Connect(Me)
+        If esito Then
+            Me._State = ClassScale.CommunicationStatus.Connected
+        End If
+        Return esito
     End Function
 
     ' Funzione di disconnessione della interface
     Public Function Disconnect(ByRef ErrorMessage As String) As Boolean Implements InterfacePort.Disconnect
-        ' Boolean Nothing is False, so Disconnect always returns False. The shared port is not
+        ' Disconnect returns True. The shared port is not
         ' closed here; the manager closes it.
-        Dim myResult As Boolean = Nothing
+        Dim myResult As Boolean = True
 
         RaiseEvent GotDisconnection(Me)
 
@@ -142,10 +145,11 @@ Public Class Class485Communication
 
     ' Funzione di scrittura di un valore sulla interface
     Public Function Write(ByVal Value As String) As Boolean Implements InterfacePort.Write
-        ' The command is only queued and may go out later; the return value is always False.
-        ' Without a manager the command is dropped.
+        ' The command is only queued and may go out later; the return value is True when it was
+        ' handed to the manager. Without a manager the command is dropped.
         If (Not (Manager Is Nothing)) Then
             Manager.AddCommand(New Class485QueuedCommand(Me, Value))
+            Return True
         End If
 
         Return Nothing
@@ -154,6 +158,7 @@ Public Class Class485Communication
     Public Function WriteBytes(ByVal Value() As Byte) As Boolean Implements InterfacePort.WriteBytes
         If (Not (Manager Is Nothing)) Then
             Manager.AddCommand(New Class485QueuedCommand(Me, Value))
+            Return True
         End If
 
         Return Nothing
