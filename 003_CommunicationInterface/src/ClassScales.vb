@@ -275,7 +275,7 @@ Public Class ClassScales
                     _NewScale = New ClassScale
                     RaiseEvent GotNewScale(_NewScale, FileName)
                     SetText(_NewScale)
-                    Add(_NewScale)
+                    If Not _NewScale Is Nothing Then Add(_NewScale)
                 End If
             Catch ex As Exception
             Finally
