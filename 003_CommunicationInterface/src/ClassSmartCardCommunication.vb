@@ -40,7 +40,11 @@ Public Event GotDisconnection As InterfaceReader.GotDisconnectionEventHandler Im
              mCard = New SmartCard(0)
              _Status = ClassScale.CommunicationStatus.Connected
              ret = True
+         Else
+             _ErrMsg = "No smart card reader found"
          End If
+     Else
+         _ErrMsg = "Smart card reader initialization failed"
      End If
      If ret Then
          RaiseEvent GotConnection(Me)
