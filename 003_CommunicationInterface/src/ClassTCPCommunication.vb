@@ -158,10 +158,10 @@ Public Class ClassTCPCommunication
        End Sub
 
        ''' <summary>
-       ''' Shared by every instance because the Shared callback has to reach it. Each Connect
-       ''' replaces it.
+       ''' Owned by this instance and handed to the Shared callback in the connect state. Each
+       ''' Connect replaces it.
        ''' </summary>
-       Private Shared connectDone As System.Threading.ManualResetEvent = Nothing
+       Private connectDone As System.Threading.ManualResetEvent = Nothing
        ''' <summary>
        ''' Try to connect to remote host
        ''' </summary>
@@ -179,14 +179,21 @@ Public Class ClassTCPCommunication
                    If System.Net.IPAddress.TryParse(_RemoteHostAddress, selectedIPAddress) Then
                        selectedIPAddress = System.Net.IPAddress.Parse(_RemoteHostAddress)
                    Else
-                       ' The socket is created for IPv4, so a host name must resolve first to an
-                       ' IPv4 address for the connect to succeed.
-                       selectedIPAddress = System.Net.Dns.GetHostEntry(_RemoteHostAddress).AddressList(0)
+                       ' The socket is created for IPv4, so the first IPv4 address of the host
+                       ' is used.
+                       selectedIPAddress = Nothing
+                       For Each candidate As System.Net.IPAddress In System.Net.Dns.GetHostEntry(_RemoteHostAddress).AddressList
+                           If candidate.AddressFamily = Net.Sockets.AddressFamily.InterNetwork Then
+                               selectedIPAddress = candidate
+                               Exit For
+                           End If
+                       Next
                    End If
 
                    _EndPoint = New System.Net.IPEndPoint(selectedIPAddress, CInt(_RemoteHostPort))
 
                    If _Socket IsNot Nothing Then
+                       _Socket.Close()
                        _Socket = Nothing
                    End If
                    _Socket = New System.Net.Sockets.Socket(Net.Sockets.AddressFamily.InterNetwork, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
@@ -203,12 +210,13 @@ Public Class ClassTCPCommunication
                    ' A fresh unsignalled event for each attempt, so a signal left over from an
                    ' earlier attempt cannot end this wait.
                    connectDone = New System.Threading.ManualResetEvent(False)
-                   _Socket.BeginConnect(_EndPoint, AddressOf ConnectCallback, _Socket)
+                   _Socket.BeginConnect(_EndPoint, AddressOf ConnectCallback, New Object() {_Socket, connectDone})
 
                    ' The wait ends on the callback signal or after ConnectionTimeOut ms. The
                    ' callback also fires when the connect fails, so only Connected decides the
                    ' result.
                    connectDone.WaitOne(ConnectionTimeOut, False)
+                   connectDone.Close()
 
                    If Not _Socket.Connected Then
                        Throw New Exception("Cannot connect")
@@ -264,14 +272,19 @@ Public Class ClassTCPCommunication
        End Function
 
        ''' <summary>
-       ''' Shared so that connectDone can be reached from the callback. It signals completion
-       ''' whether the connect succeeded or failed.
+       ''' Shared; the socket and its wait handle arrive in AsyncState. It completes the connect
+       ''' and signals completion whether the connect succeeded or failed.
        ''' </summary>
        Private Shared Sub ConnectCallback(ByVal ar As System.IAsyncResult)
+           Dim state As Object() = DirectCast(ar.AsyncState, Object())
+           Try
+               DirectCast(state(0), System.Net.Sockets.Socket).EndConnect(ar)
+           Catch ex As Exception
+           End Try
            Try
                ' Signal that the connection has been made.
                If ar.IsCompleted Then
-                   connectDone.Set()
+                   DirectCast(state(1), System.Threading.ManualResetEvent).Set()
                End If
            Catch ex As Exception
            End Try
@@ -283,10 +296,9 @@ Public Class ClassTCPCommunication
        Public Function Disconnect(ByRef ErrorMessage As String) As Boolean Implements InterfacePort.Disconnect, InterfaceReader.Disconnect
            If _Socket IsNot Nothing Then
                Try
-                   ' Close is called only when both endpoints are set. Otherwise the socket is
-                   ' just released below.
+                   ' Shutdown is attempted only when both endpoints are set. The socket is
+                   ' closed below in every case.
                    If Not (_Socket.RemoteEndPoint Is Nothing Or _Socket.LocalEndPoint Is Nothing) Then
-                       _Socket.Close()
                        If _Socket.Connected Then
                            _Socket.Shutdown(Net.Sockets.SocketShutdown.Both)
                        End If
@@ -303,6 +315,7 @@ Public Class ClassTCPCommunication
                Finally
                    ' Always released, so Write, WriteBytes, Read and ReadByte see no socket until
                    ' the next Connect.
+                   _Socket.Close()
                    _Socket = Nothing
                End Try
            End If
@@ -326,11 +339,6 @@ Public Class ClassTCPCommunication
                            RaiseEvent GotDisconnection(Me)
                            RaiseEvent GotReaderDisconnection(Me)
                            Return False
-                       Else
-                           ' A successful Connect has already raised both connection events, so
-                           ' handlers receive them twice here.
-                           RaiseEvent GotConnection(Me)
-                           RaiseEvent GotReaderConnection(Me)
                        End If
                    End If
                    ' ASCII encoding sends '?' for any character outside 0-127.
@@ -399,9 +407,6 @@ Public Class ClassTCPCommunication
                            RaiseEvent GotDisconnection(Me)
                            RaiseEvent GotReaderDisconnection(Me)
                            Return False
-                       Else
-                           RaiseEvent GotConnection(Me)
-                           RaiseEvent GotReaderConnection(Me)
                        End If
                    End If
                    Dim bytes As Integer = _Socket.Send(data)
