@@ -57,6 +57,10 @@ Public Class ClassUDPReceiver
 
     Public Sub Connect()
         _ConnectionEx = Nothing
+        SyncLock _SyncObj
+            _StopReceiveFlag = False
+        End SyncLock
+        _AsyncFlag.Reset()
         Dim _ListenerThread As New System.Threading.Thread(AddressOf CicleListener)
         _ListenerThread.Start()
         ' Blocks until the listener thread has tried to bind, so a bind error is rethrown here.
@@ -120,6 +124,10 @@ Public Class ClassUDPReceiver
             End If
 
         Catch Ex As System.Exception
+            If (_Listener IsNot Nothing) Then
+                _Listener.Close()
+                _Listener = Nothing
+            End If
             ' Errors are kept only when a stop was requested. Otherwise they are dropped.
             If (_StopReceiveFlag) Then
                 _DisconnectionEx = Ex
