@@ -80,7 +80,7 @@ Public Class ClassUMs
             AddUM("kg", 1000)                       'kilogrammi
             AddUM("g", 1)                           'grammi
             AddUM("mg", 0.001)                      'milligrammi
-            AddUM("lb", 373.242)                    'libbra
+            AddUM("lb", 453.59237)                  'libbra
 
             'seleziona la unità di misura di riferimento
             If _UMs IsNot Nothing Then
@@ -181,6 +181,13 @@ Public Class ClassTCPListener
     Private _Command As String = String.Empty
     Private _Answer As String = String.Empty
     Private _Accept As Boolean = False
+
+    ' buffers of one connected client
+    Private Class ClientState
+        Public Client As Socket = Nothing
+        Public Buffer As Byte() = New Byte(BUFF_SIZE) {}
+        Public ReceivedStringBuffer As String = String.Empty
+    End Class
 #End Region
 
 #Region "Public Properties"
@@ -307,11 +314,14 @@ Public Class ClassTCPListener
             While _Accept
 
                 Client = New Socket(_Listener.AddressFamily, _Listener.SocketType, _Listener.ProtocolType)
+                Client.Close()
                 Client = _Listener.Accept
                 RaiseEvent ClientConnected(Client)
 
                 ' begin receiving
-                Client.BeginReceive(_Buffer, 0, _Buffer.Length, SocketFlags.None, AddressOf ReceiveCallBack, Client)
+                Dim State As New ClientState
+                State.Client = Client
+                Client.BeginReceive(State.Buffer, 0, State.Buffer.Length, SocketFlags.None, AddressOf ReceiveCallBack, State)
 
             End While
 
@@ -322,7 +332,9 @@ Public Class ClassTCPListener
 
     Private Sub ReceiveCallBack(ByVal InterfaceAsyncResult As IAsyncResult)
         Dim BLResend As Boolean = False
-        Dim Client As Socket
+        Dim Client As Socket = Nothing
+        Dim State As ClientState
+        Dim Command As String
         Dim read As Integer
         Dim dtTime As DateTime
 
@@ -336,7 +348,8 @@ Public Class ClassTCPListener
         Try
 
             ' get socket And read buffer
-            Client = CType(InterfaceAsyncResult.AsyncState, Socket)
+            State = CType(InterfaceAsyncResult.AsyncState, ClientState)
+            Client = State.Client
 
             ' get received bytes
             read = Client.EndReceive(InterfaceAsyncResult)
@@ -355,40 +368,48 @@ Public Class ClassTCPListener
             port = (CType(Client.RemoteEndPoint, Net.IPEndPoint).Port).ToString
 
             ' read data
-            If _ReceivedStringBuffer.Length > 255 Then
+            If State.ReceivedStringBuffer.Length > 255 Then
                 ' When the buffer passes 255 characters, everything before the last suffix is
-                ' dropped, which bounds the buffer's growth.
-                _ReceivedStringBuffer = _ReceivedStringBuffer.Substring(_ReceivedStringBuffer.LastIndexOf(_ReceivingSuffix))
+                ' dropped, or the whole buffer when it holds no suffix, which bounds the buffer's growth.
+                idx = State.ReceivedStringBuffer.LastIndexOf(_ReceivingSuffix)
+                If idx <> -1 Then
+                    State.ReceivedStringBuffer = State.ReceivedStringBuffer.Substring(idx)
+                Else
+                    State.ReceivedStringBuffer = String.Empty
+                End If
             End If
 
             ' Zero bytes means the remote side closed the connection. No new BeginReceive is
             ' posted, so the receive loop for this client ends.
             If read > 0 Then
 
-                _ReceivedStringBuffer &= Encoding.ASCII.GetString(_Buffer, 0, read)
+                State.ReceivedStringBuffer &= Encoding.ASCII.GetString(State.Buffer, 0, read)
 
-                If _ReceivingSuffix IsNot Nothing AndAlso _ReceivedStringBuffer.IndexOf(_ReceivingSuffix) <> -1 Then
+                If _ReceivingSuffix IsNot Nothing AndAlso State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix) <> -1 Then
                     dtTime = Now
                     ' Only the first command is taken from each received chunk, and the text
                     ' after the suffix stays buffered. With suffix "#" and buffer "W1#W2", the
                     ' command is "W1" and "W2" is kept for the next receive.
-                    _Command = _ReceivedStringBuffer.Substring(0, _ReceivedStringBuffer.IndexOf(_ReceivingSuffix))
-                    _ReceivedStringBuffer = _ReceivedStringBuffer.Substring(_ReceivedStringBuffer.IndexOf(_ReceivingSuffix) + _ReceivingSuffix.Length)
+                    Command = State.ReceivedStringBuffer.Substring(0, State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix))
+                    State.ReceivedStringBuffer = State.ReceivedStringBuffer.Substring(State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix) + _ReceivingSuffix.Length)
 
-                    RaiseEvent GotCommand(Client, _Command)
+                    RaiseEvent GotCommand(Client, Command)
 
                 End If
                 ' Receiving continues only while the listener accepts. After StopListen, the
                 ' next chunk from this client disconnects it.
                 If _Accept = True Then
-                    Client.BeginReceive(_Buffer, 0, _Buffer.Length, SocketFlags.None, AddressOf ReceiveCallBack, Client)
+                    Client.BeginReceive(State.Buffer, 0, State.Buffer.Length, SocketFlags.None, AddressOf ReceiveCallBack, State)
                 Else
                     Client.Disconnect(False)
+                    Client.Close()
                     Client = Nothing
                 End If
+            Else
+                Client.Close()
             End If
         Catch Ex As Exception
-
+            If Client IsNot Nothing Then Client.Close()
         End Try
 
     End Sub
