@@ -111,7 +111,7 @@ Public Class FormAutomaticSearch
                             For Each nameCOM As String In My.Computer.Ports.SerialPortNames
                                 ' Throwing leaves all five loops at once, and Finally then resets
                                 ' the state for the next search.
-                                If _TryStopSearchCOM = True Then Throw New Exception("Stopped")
+                                If _TryStopSearchCOM = True OrElse thrSearchCOM IsNot Thread.CurrentThread Then Throw New Exception("Stopped")
 
                                 If _ListCOMUsed Is Nothing Then _ListCOMUsed = New List(Of String)
 
@@ -143,9 +143,11 @@ Public Class FormAutomaticSearch
         Catch ex As Exception
         Finally
             ' Resetting the flag keeps the next search from stopping at once.
-            _TryStopSearchCOM = False
-            _ListCOMUsed = Nothing
-            thrSearchCOM = Nothing
+            If thrSearchCOM Is Thread.CurrentThread Then
+                _TryStopSearchCOM = False
+                _ListCOMUsed = Nothing
+                thrSearchCOM = Nothing
+            End If
         End Try
     End Sub
 
@@ -283,6 +285,13 @@ Public Class FormAutomaticSearch
     End Sub
 
     Private Sub sd_SearchCompleted(ByVal DeviceNumberFounded As Integer) Handles sd.SearchCompleted
+        If Me.InvokeRequired Then
+            Try
+                Me.Invoke(New Action(Of Integer)(AddressOf sd_SearchCompleted), DeviceNumberFounded)
+            Catch ex As Exception
+            End Try
+            Return
+        End If
         lblTitle.Text = LanguageSearchFinish
         imgLoading.Visible = False
         btnSearch.Enabled = True
