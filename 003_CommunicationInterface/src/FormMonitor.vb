@@ -99,7 +99,8 @@ Public Class FormMonitor
 
     Private Sub EliminaControlli()
         Dim uc As UCParametro = Nothing
-        For Each uc In Me.FlowLayoutPanelParametri.Controls
+        For i As Integer = Me.FlowLayoutPanelParametri.Controls.Count - 1 To 0 Step -1
+            uc = CType(Me.FlowLayoutPanelParametri.Controls(i), UCParametro)
             uc.Dispose()
             uc = Nothing
         Next
