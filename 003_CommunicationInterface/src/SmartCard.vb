@@ -36,7 +36,7 @@ Public Class SmartCard
     ' Common Functions
     Private Shared hContext As Integer = 0
     ''' <summary>
-    ''' Only eight names fit. GetReaders writes one slot for each name found.
+    ''' Only eight names fit. GetReaders writes one slot for each name found, up to eight.
     ''' </summary>
     Public Shared sReaders(7) As String
     Public Shared iNumReaders As Integer
@@ -360,11 +360,11 @@ Public Class SmartCard
             If (ucBuffer(iCounter) = 0) Then
                 ' Names of one character or less are dropped. sTemp restarts as Nothing, which the
                 ' concatenation below treats as empty.
-                If (sTemp IsNot Nothing) AndAlso (sTemp.Length > 1) Then
+                If (sTemp IsNot Nothing) AndAlso (sTemp.Length > 1) AndAlso (iIndex < ucReaders.Length) Then
                     ucReaders(iIndex) = sTemp
                     iIndex += 1
-                    sTemp = Nothing
                 End If
+                sTemp = Nothing
             Else
                 sTemp = sTemp & Chr(ucBuffer(iCounter))
             End If
