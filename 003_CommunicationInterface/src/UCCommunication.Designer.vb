@@ -1039,7 +1039,7 @@ Partial Class UCCommunication
         '
         Me.NumericUpDown1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.NumericUpDown1.Location = New System.Drawing.Point(117, 78)
-        Me.NumericUpDown1.Maximum = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.NumericUpDown1.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.NumericUpDown1.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(122, 20)
