@@ -6,6 +6,7 @@ Partial Class UCGradientBar
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            If disposing Then Disable()
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

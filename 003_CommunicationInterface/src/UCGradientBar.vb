@@ -49,6 +49,7 @@ Public Class UCGradientBar
         If Not (_Timer Is Nothing) Then
             _Timer.Stop()
             _Timer.Enabled = False
+            _Timer.Dispose()
             _Timer = Nothing
         End If
     End Sub
@@ -69,10 +70,12 @@ Public Class UCGradientBar
         Dim DestinationRectangle = New Rectangle(_Position - (_GradientLenght + 1), 0, _GradientLenght + 1, Me.Height)
         Dim GradientBrushSX = New Drawing2D.LinearGradientBrush(DestinationRectangle, Color.Transparent, GradientForeColor, Drawing2D.LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(GradientBrushSX, New Rectangle(_Position - _GradientLenght, 0, _GradientLenght, Me.Height))
+        GradientBrushSX.Dispose()
 
         DestinationRectangle = New Rectangle(_Position - 1, 0, _GradientLenght + 1, Me.Height)
         Dim GradientBrushDX = New Drawing2D.LinearGradientBrush(DestinationRectangle, GradientForeColor, Color.Transparent, Drawing2D.LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(GradientBrushDX, New Rectangle(_Position, 0, _GradientLenght, Me.Height))
+        GradientBrushDX.Dispose()
     End Sub
 
     Private Sub RefreshControl()
