@@ -33,7 +33,7 @@ Public Class UCIPAddress
             Dim ipText As String = cA(0) & "." & cA(1) & "." & cA(2) & "." & cA(3)
             MaskEdBox1.Text = ipText
             MaskEdBox1.SelectionStart = j
-            keyAscii = 0
+            e.Handled = True
         End If
     End Sub
 
@@ -51,9 +51,9 @@ Public Class UCIPAddress
             ' pass; earlier passes test the octet before each part.
             If (cA(i) = "" Or i = UBound(cA)) AndAlso (Val(Trim(cA(i - 1))) > 255 Or i = UBound(cA) And Val(Trim(cA(i))) > 255) Then
                 MsgBox("Invalid value")
-                ' When the fourth octet has a value, the cleared part and the caret move one octet
+                ' When only the last octet is out of range, the cleared part and the caret move one octet
                 ' right; a last octet of 300 gives i = 4, clears it and puts the caret at 12.
-                If Val(cA(3)) > 0 Then i += 1   ' fix for invalid delete of period
+                If Val(Trim(cA(i - 1))) <= 255 Then i += 1   ' fix for invalid delete of period
                 cA(i - 1) = ""
                 Dim ipText As String = cA(0) & "." & cA(1) & "." & cA(2) & "." & cA(3)
                 MaskEdBox1.Text = ipText
