@@ -128,9 +128,10 @@ Public Class UCParametro
                             If .DefaultValuesList.Count > 0 Then
                                 Dim FoundDefault As ClassParser.ClassParameterDefaultValue = .GetDefaultValueByValue(.Value)
                                 If Not (FoundDefault Is Nothing) Then
-                                    ' When defaults exist but none matches, the previous name
-                                    ' stays.
+                                    ' When defaults exist but none matches, the name is cleared.
                                     _DefaultValue = FoundDefault.Name
+                                Else
+                                    _DefaultValue = ""
                                 End If
                             Else
                                 _DefaultValue = ""
@@ -165,8 +166,8 @@ Public Class UCParametro
             End If
         End If
         ' Keeps the counter bounded.
-        If _NRx = HISTORY_DEPTH Then
-            _NRx = 1
+        If _NRx >= HISTORY_DEPTH AndAlso _NRx Mod _InterceptionFactor = 0 Then
+            _NRx = 0
         End If
     End Sub
 
@@ -182,6 +183,7 @@ Public Class UCParametro
         _InPause = False
         ' The view stays on the stepped entry until the next accepted reply.
         lblValore.BackColor = Color.White
+        Label1.BackColor = Color.White
     End Sub
 
     Private Sub ParentPressedPause(ByVal sender As FormMonitor) Handles _FormFather.PressedPause
