@@ -22,13 +22,13 @@ Public Class UCPiattaforma
 
             oRet.Enabled = chkEnable.Checked
             oRet.Number = m_number
-            ' Dots become commas before the parse, which follows the current culture; empty or
+            ' Commas become dots before the parse, which uses the invariant culture; empty or
             ' unparsable text leaves the value at 0.
-            Dim szValue As String = txtMax.Text.Replace(".", ",")
-            Decimal.TryParse(szValue, oRet.Capacity)
+            Dim szValue As String = txtMax.Text.Replace(",", ".")
+            Decimal.TryParse(szValue, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, oRet.Capacity)
 
-            szValue = txtE.Text.Replace(".", ",")
-            Decimal.TryParse(szValue, oRet.Division)
+            szValue = txtE.Text.Replace(",", ".")
+            Decimal.TryParse(szValue, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, oRet.Division)
 
             szValue = txtDec.Text
             ' Invalid or empty text gives 0 decimals.
