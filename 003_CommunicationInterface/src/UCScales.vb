@@ -367,6 +367,7 @@ Public Class UCScales
                 End If
                 ' The touch screen item follows TouchScreenCompatible as it stands when this
                 ' property is set.
+                Me.ToolStripMenuItemAdd.Visible = True
                 Me.ToolStripMenuItemAddTS.Visible = Me._TouchScreenCompatible
                 Me.ToolStripMenuItemConfigure.Visible = True
                 Me.ToolStripMenuItemDelete.Visible = True
@@ -1364,7 +1365,7 @@ Public Class UCScales
                                 End If
                                 _Item.BackColor = Color.White
                             End If
-                        Else
+                        ElseIf e.Item.Checked Then
                             If Not Me._SelectedScales Is Nothing Then
                                 If Me._SelectedScales.Contains(_Item.Tag) Then
                                     Me._SelectedScales.Remove(_Item.Tag)
@@ -1606,7 +1607,7 @@ Public Class UCScales
     ''' <summary>
     ''' Rebuilds the whole list from the saved scale files, passing _MAXScales as the load limit. A
     ''' new ClassScales replaces Scales. Because Scales is WithEvents, the handlers below now listen
-    ''' to the new collection only. Scales of the previous collection are not disconnected here.
+    ''' to the new collection only. Scales of the previous collection are disconnected first.
     ''' </summary>
     Public Sub LoadScales(Optional ByVal _AutoConnectScales As Boolean = True)
         Dim _Item As ListViewItem = Nothing
@@ -1617,6 +1618,19 @@ Public Class UCScales
         ' -1 means "not set" and falls back to the default of 255.
         If Me._MAXScales = -1 Then
             Me._MAXScales = 255
+        End If
+
+        If Not Me.Scales Is Nothing Then
+            For Each _Scale In Me.Scales
+                Try
+                    If Not _Scale Is Nothing Then
+                        _Scale.Disconnect()
+                    End If
+                Catch ex As Exception
+
+                End Try
+            Next
+            _Scale = Nothing
         End If
 
         Me.Scales = New ClassScales()
