@@ -56,6 +56,7 @@ Partial Public Module Common
         End If
         ' With no Address set, this WebProxy sends requests directly, so a disabled or unreadable
         ' proxy setting still yields a usable object.
+        If oKey IsNot Nothing Then oKey.Close()
         Return oWebProxy
     End Function
     Public Function CheckServerConnection() As Boolean
@@ -67,9 +68,9 @@ Partial Public Module Common
             ' Timeout is in milliseconds, so an unresponsive server fails after two seconds.
             reqFile.Timeout = 2000
             Using reqResponse As HttpWebResponse = CType(reqFile.GetResponse(), HttpWebResponse)
-                ' The server counts as reachable only when it declares a positive ContentLength;
+                ' The server counts as reachable unless it declares an empty body (ContentLength 0);
                 ' any exception leaves False.
-                If reqResponse.ContentLength > 0 Then
+                If reqResponse.ContentLength <> 0 Then
                     bResult = True
                 End If
             End Using
@@ -91,7 +92,7 @@ Partial Public Module Common
                 reqFile.Proxy = getProxy()
                 reqFile.Timeout = 2000
                 Using reqResponse As HttpWebResponse = CType(reqFile.GetResponse(), HttpWebResponse)
-                    If reqResponse.ContentLength > 0 Then
+                    If reqResponse.ContentLength <> 0 Then
                         Using reader As New StreamReader(reqResponse.GetResponseStream, System.Text.Encoding.UTF8)
                             Dim sPage As String = reader.ReadToEnd().Trim()
                             oResult = ManageHttpResponsePage(sPage)
