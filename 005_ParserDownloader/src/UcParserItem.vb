@@ -96,6 +96,7 @@ Public Class UcParserItem
 
         Me._downloading = True
         ManageImage()
+        prgDownload.MaximumValue = 100D
         prgDownload.Value = 0
         prgDownload.Visible = True
         bwDownload.RunWorkerAsync()
@@ -139,12 +140,13 @@ Public Class UcParserItem
     Private Sub bwDownload_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwDownload.DoWork
         _downloading = True
 
-        If System.IO.Directory.Exists(LocalParserDirectory) = False Then
-            System.IO.Directory.CreateDirectory(LocalParserDirectory)
-        End If
-
         Dim request As HttpWebRequest = Nothing
+        Dim partialPath As String = Nothing
         Try
+            If System.IO.Directory.Exists(LocalParserDirectory) = False Then
+                System.IO.Directory.CreateDirectory(LocalParserDirectory)
+            End If
+
             Dim localPath As String = LocalParserFilePath()
             If localPath Is Nothing Then
                 Throw New InvalidOperationException("Invalid file name.")
@@ -154,21 +156,23 @@ Public Class UcParserItem
             request.Proxy = getProxy()
 
             Using response As HttpWebResponse = request.GetResponse()
-                ' With an unknown (-1) or zero length nothing is written and no file is created.
-                If response.ContentLength > 0 Then
-                    prgDownload.MaximumValue = 100D
-                    prgDownload.Value = 0D
-
+                ' With a zero length nothing is written and no file is created; an unknown (-1)
+                ' length is read to the end without progress updates.
+                If response.ContentLength <> 0 Then
                     Using reader As System.IO.Stream = response.GetResponseStream()
 
                         Using Fs As New IO.FileStream(localPath, IO.FileMode.Create)
+                            partialPath = localPath
 
                             Dim bytesDone As Integer = 0
                             Do While Not bwDownload.CancellationPending
                                 ' VB bounds are inclusive, so each read takes up to 257 bytes.
                                 Dim buffer(256) As Byte
                                 Dim len As Integer = reader.Read(buffer, 0, buffer.Length)
-                                If len = 0 Then Exit Do
+                                If len = 0 Then
+                                    partialPath = Nothing
+                                    Exit Do
+                                End If
 
                                 bytesDone += len
 
@@ -177,7 +181,9 @@ Public Class UcParserItem
 
                                 ' Long math keeps bytes*100 from overflowing Integer; 512 of 1000
                                 ' bytes gives 51.2, passed on as 51.
-                                bwDownload.ReportProgress(CLng(bytesDone) * 100 / response.ContentLength)
+                                If response.ContentLength > 0 Then
+                                    bwDownload.ReportProgress(CLng(bytesDone) * 100 / response.ContentLength)
+                                End If
 
                                 ' With 257-byte chunks this pause caps throughput near 10 KB/s.
                                 System.Threading.Thread.Sleep(25)
@@ -196,6 +202,13 @@ Public Class UcParserItem
             ' error.
             MsgBox("Download cancelled: " + _parserFile.Filename + vbNewLine + ex.Message, MsgBoxStyle.Critical)
         End Try
+
+        If partialPath IsNot Nothing Then
+            Try
+                System.IO.File.Delete(partialPath)
+            Catch ex As Exception
+            End Try
+        End If
 
         _downloading = False
     End Sub
