@@ -100,6 +100,7 @@ Imports System.Xml.Serialization
         Dim oFileStream As FileStream = Nothing
         Dim oXmlSerialize As XmlSerializer = Nothing
         Dim oFileInfo As FileInfo = Nothing
+        Dim sFooter As String = _Footer
         Try
             Dim chrAscii As Char = String.Empty
             Dim sData As String = String.Empty
@@ -115,8 +116,8 @@ Imports System.Xml.Serialization
                 If sData.EndsWith("+") And sData.Length > 1 Then
                     sData = sData.Substring(0, sData.LastIndexOf("+"))
                 End If
-                ' The encoded text replaces the footer itself, so after saving, Footer holds
-                ' "65+66" rather than "AB".
+                ' The encoded text replaces the footer while it is written, and the original
+                ' footer is put back once saving is done.
                 _Footer = sData
             Catch ex As Exception
             End Try
@@ -132,6 +133,7 @@ Imports System.Xml.Serialization
         Catch ex As Exception
         Finally
             oFileInfo = Nothing
+            _Footer = sFooter
             ' Runs even when serializing failed, so a half-written file is still closed.
             If Not oFileStream Is Nothing Then
                 oFileStream.Flush()
@@ -153,7 +155,7 @@ Imports System.Xml.Serialization
         Try
             oFileInfo = New FileInfo(FileName)
             If oFileInfo.Exists Then
-                oFileStream = New FileStream(FileName, FileMode.Open)
+                oFileStream = New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 oTempConfig = CType(oSerializer.Deserialize(oFileStream), ClassDeSerConfiguration)
             End If
         Catch ex As Exception
