@@ -429,8 +429,8 @@ Partial Public Class UserControlConfiguration
                 _CurrentItem = Nothing
             End If
 
-            ' A modifier of Keys.None skips this block, so the radio buttons keep their current
-            ' state rather than switching to None.
+            ' A modifier of Keys.None skips the Select, and the Else branch checks the None
+            ' button.
             If Not (Me.KeyModifier = Keys.None) Then
                 Select Case Me.KeyModifier
                     Case Keys.None
@@ -444,10 +444,12 @@ Partial Public Class UserControlConfiguration
                     Case Keys.LWin
                         Me.RadioButtonWin.Checked = True
                 End Select
+            Else
+                Me.RadioButtonNone.Checked = True
             End If
 
-            ' Visual Basic treats Nothing and "" as equal here, so an empty footer skips this
-            ' block and the footer buttons keep their current state. Reload has no such guard.
+            ' Visual Basic treats Nothing and "" as equal here, so an empty footer skips the
+            ' Select, and the Else branch checks the NONE button.
             If Not (Me.Footer = Nothing) Then
                 Select Case Me.Footer
                     Case vbCr
@@ -459,6 +461,8 @@ Partial Public Class UserControlConfiguration
                     Case ""
                         Me.RadioButtonNoFooter.Checked = True
                 End Select
+            Else
+                Me.RadioButtonNoFooter.Checked = True
             End If
 
             Me.CheckBoxUM.Checked = Me.UseUM
@@ -503,8 +507,7 @@ Partial Public Class UserControlConfiguration
 
             ' Reloading current KeyModifier
             Select Case Me.KeyModifier
-                ' Unlike SetParameters, Keys.None is applied here too, so the None button is
-                ' checked.
+                ' Keys.None is applied here too, so the None button is checked.
                 Case Keys.None
                     Me.RadioButtonNone.Checked = True
                 Case Keys.Alt
