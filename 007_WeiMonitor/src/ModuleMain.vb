@@ -40,6 +40,7 @@ Module ModuleMain
     Else
       ' Language index 0 is used when the settings file yields no object.
       InitializeLanguages(ScaleMonitorCore.Common.LanguageFileName, 0)
+      _Settings = New ScaleMonitorCore.ClassSettings
     End If
   End Sub
 
