@@ -203,8 +203,12 @@ Public Class BoxElement
         Set(value As Color)
             _penColor = value
             ' Changes the existing pen in place, so every holder of the same Pen sees the new
-            ' colour. _pen must not be Nothing here.
-            _pen.Color = _penColor
+            ' colour. A missing pen is created with this colour.
+            If _pen Is Nothing Then
+                _pen = New Drawing.Pen(_penColor)
+            Else
+                _pen.Color = _penColor
+            End If
         End Set
     End Property
 
@@ -279,6 +283,9 @@ Public Class BoxElement
         _height = Height
         _filled = Filled
         _fillerBrush = FillerBrush
+        If TypeOf FillerBrush Is SolidBrush Then
+            _brushColor = DirectCast(FillerBrush, SolidBrush).Color
+        End If
     End Sub
 
     ''' <summary>
