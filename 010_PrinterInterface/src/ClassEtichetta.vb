@@ -230,6 +230,7 @@ Public Class ClassEtichetta
 
     Public Function PrintToString(ByVal _Interface As ClassPrinterInterface, ByVal MacrosVal As List(Of Common.stMacro), ByVal Copies As Integer, ByVal _Mode As enPrintMode) As String
         Dim content() As Byte = PrintToByte(_Interface, MacrosVal, Copies, _Mode)
+        If content Is Nothing Then Return Nothing
         Dim outBuilder As StringBuilder = New StringBuilder
 
         For Each b In content
@@ -328,9 +329,9 @@ Public Class ClassEtichetta
                 fileName = l_LabelImage.Macro
             End If
 
-            _Interface.SendUploadPicture(l_LabelImage.FileName, True)
-            If l_LabelImage.FileName.LastIndexOf("\") > -1 Then
-                _Interface.SendPutPicture(l_LabelImage.X, l_LabelImage.Y, fileName.Substring(l_LabelImage.FileName.LastIndexOf("\") + 1))
+            _Interface.SendUploadPicture(fileName, True)
+            If fileName.LastIndexOf("\") > -1 Then
+                _Interface.SendPutPicture(l_LabelImage.X, l_LabelImage.Y, fileName.Substring(fileName.LastIndexOf("\") + 1))
             Else
                 _Interface.SendPutPicture(l_LabelImage.X, l_LabelImage.Y, fileName)
             End If
@@ -365,6 +366,19 @@ Public Class ClassEtichetta
         End If
 
         Dim testoSerial As String = UTF8Encoding.UTF8.GetString(_SerialTextOutput)
+        For Each l_Text As LabelText In LabelTextList
+            If String.IsNullOrEmpty(l_Text.Macro) And Not String.IsNullOrEmpty(l_Text.MacroStructure) Then
+                l_Text.Text = l_Text.MacroStructure
+            End If
+        Next
+        For Each l_Barcode As LabelBarcode In LabelBarcodeList
+            If String.IsNullOrEmpty(l_Barcode.Macro) And Not String.IsNullOrEmpty(l_Barcode.BarcodeStructure) Then
+                l_Barcode.Content = l_Barcode.BarcodeStructure.Replace("^", "!102")
+                If Not l_Barcode.TextLabel Is Nothing Then
+                    l_Barcode.TextLabel.Text = l_Barcode.TextLabel.MacroStructure
+                End If
+            End If
+        Next
         Dim l_stMacro As Common.stMacro = Nothing
         For Each l_stMacro In MacrosVal
             'Testo su interfaccia seriale
@@ -376,12 +390,11 @@ Public Class ClassEtichetta
                 ' in the structure replaced. Otherwise its whole Text is set only when Macro
                 ' equals the macro name exactly.
                 If String.IsNullOrEmpty(l_LabelText.Macro) And Not String.IsNullOrEmpty(l_LabelText.MacroStructure) Then
-                    If l_LabelText.MacroStructure.Contains(l_stMacro.Name) Then
-                        ' The replaced value is written back into MacroStructure, so later macros
+                    If l_LabelText.Text.Contains(l_stMacro.Name) Then
+                        ' The replaced value is written into Text, so later macros
                         ' in the same call work on the partly filled structure.
-                        l_LabelText.MacroStructure = l_LabelText.MacroStructure.Replace(l_stMacro.Name, l_stMacro.Value)
+                        l_LabelText.Text = l_LabelText.Text.Replace(l_stMacro.Name, l_stMacro.Value)
                     End If
-                    l_LabelText.Text = l_LabelText.MacroStructure
                 Else : If l_LabelText.Macro = l_stMacro.Name Then
                         l_LabelText.Text = l_stMacro.Value
                     End If
@@ -395,19 +408,13 @@ Public Class ClassEtichetta
                 ' replacement contains no "^".
                 l_LabelBarcode.BarcodeStructure = l_LabelBarcode.BarcodeStructure.Replace("^", "!102")
                 If String.IsNullOrEmpty(l_LabelBarcode.Macro) And Not String.IsNullOrEmpty(l_LabelBarcode.BarcodeStructure) Then
-                    If l_LabelBarcode.BarcodeStructure.Contains(l_stMacro.Name) Then
-                        l_LabelBarcode.BarcodeStructure = l_LabelBarcode.BarcodeStructure.Replace(l_stMacro.Name, l_stMacro.Value)
+                    If l_LabelBarcode.Content.Contains(l_stMacro.Name) Then
+                        l_LabelBarcode.Content = l_LabelBarcode.Content.Replace(l_stMacro.Name, l_stMacro.Value)
                         If Not l_LabelBarcode.TextLabel Is Nothing Then
                             ' The barcode's caption is updated only for macros that also appear in
                             ' the barcode structure.
-                            l_LabelBarcode.TextLabel.MacroStructure = l_LabelBarcode.TextLabel.MacroStructure.Replace(l_stMacro.Name, l_stMacro.Value)
+                            l_LabelBarcode.TextLabel.Text = l_LabelBarcode.TextLabel.Text.Replace(l_stMacro.Name, l_stMacro.Value)
                         End If
-                    End If
-                    ' Parentheses are dropped from the encoded content only, so "(01)123" is
-                    ' encoded as "01123".
-                    l_LabelBarcode.Content = l_LabelBarcode.BarcodeStructure.Replace("(", "").Replace(")", "")
-                    If Not l_LabelBarcode.TextLabel Is Nothing Then
-                        l_LabelBarcode.TextLabel.Text = l_LabelBarcode.TextLabel.MacroStructure
                     End If
                 Else : If l_LabelBarcode.Macro = l_stMacro.Name Then
                         l_LabelBarcode.Content = l_stMacro.Value
@@ -445,7 +452,12 @@ Public Class ClassEtichetta
                             If img.Macro = l_stMacro.Name Then
                                 ' Image files that cannot be loaded leave the previous image in
                                 ' place.
-                                img.Image = Image.FromFile(l_stMacro.Value)
+                                Dim nuovaImmagine As Image
+                                Using caricata As Image = Image.FromFile(l_stMacro.Value)
+                                    nuovaImmagine = New Bitmap(caricata)
+                                End Using
+                                If img.Image IsNot Nothing Then img.Image.Dispose()
+                                img.Image = nuovaImmagine
                             End If
                         Catch ex As Exception
                             'non fare niente
@@ -463,6 +475,14 @@ Public Class ClassEtichetta
             End If
         Next
         l_stMacro = Nothing
+
+        ' Parentheses are dropped from the encoded content only, so "(01)123" is
+        ' encoded as "01123".
+        For Each l_Barcode As LabelBarcode In LabelBarcodeList
+            If String.IsNullOrEmpty(l_Barcode.Macro) And Not String.IsNullOrEmpty(l_Barcode.BarcodeStructure) Then
+                l_Barcode.Content = l_Barcode.Content.Replace("(", "").Replace(")", "")
+            End If
+        Next
 
         ' Escapes of the form @[nnn] (six characters, exactly three digits, value up to 255)
         ' become the single character with that code, so "@[027]" becomes character 27. Text of
