@@ -644,7 +644,7 @@ Public Class ClassPrinterInterface
 			Dim FirstPartOfCommandByte() As Byte = ConvertToByte(FirstPartOfCommand)
 			Dim SecondPartOfCommandByte() As Byte = ConvertToByte(SecondPartOfCommand)
 
-			Dim UploadOutput(FirstPartOfCommandByte.Length + PictureStream.Length + SecondPartOfCommandByte.Length) As Byte
+			Dim UploadOutput(FirstPartOfCommandByte.Length + PictureStream.Length + SecondPartOfCommandByte.Length - 1) As Byte
 			Dim index As Long = 0
 			For Each b As Byte In FirstPartOfCommandByte
 				UploadOutput(index) = b
@@ -1152,13 +1152,15 @@ Public Class ClassPrinterInterface
 						' cannot leave a stale file to be read as the new one.
 						If File.Exists(FileNamePicture) Then File.Delete(FileNamePicture)
 						NewBMP.Save(FileNamePicture, ImageFormat.Bmp)
+						NewBMP.Dispose()
+						OldBMP.Dispose()
 						Dim FileNamePicturePCX As String = FileNamePicture.Replace(".bmp", ".pcx")
 						If File.Exists(FileNamePicturePCX) Then File.Delete(FileNamePicturePCX)
 						Dim ConverterFileName As String = Common.AppPath() & "PrinterInterface\convert.exe"
 						' The converter is unpacked from the resources only when it is
 						' missing, then reused.
 						If Not File.Exists(ConverterFileName) Then File.WriteAllBytes(ConverterFileName, My.Resources.convert)
-						Dim P As Process = Process.Start(ConverterFileName, FileNamePicture)
+						Dim P As Process = Process.Start(ConverterFileName, """" & FileNamePicture & """")
 						' Waits at most 20 seconds. If the converter has not written the .pcx
 						' by then, opening it below fails with a file-not-found error.
 						P.WaitForExit(20000)
@@ -1171,8 +1173,9 @@ Public Class ClassPrinterInterface
 
 			'Load Bitmap Stream
 			Dim fs As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-			Dim BMPdata(fs.Length - 1) As Byte
+			Dim BMPdata(fs.Length) As Byte
 			fs.Read(BMPdata, 0, fs.Length)
+			fs.Close()
 			If BMPdata(BMPdata.Length - 1) = 0 Then ReDim Preserve BMPdata(BMPdata.Length - 2)
 			Return BMPdata
 
