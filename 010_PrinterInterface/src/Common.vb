@@ -380,7 +380,8 @@ Public Module Common
         Dim n As Integer
         Dim i As Integer
         ' The bitmap exists only to give a Graphics object for measuring text.
-        Dim g As Graphics = Graphics.FromImage(New Bitmap(100, 100))
+        Dim _bmp As New Bitmap(100, 100)
+        Dim g As Graphics = Graphics.FromImage(_bmp)
         Dim _Font As New Font(_Text.GetRenderFont, _Text.GetRenderSize, FontStyle.Regular, GraphicsUnit.Pixel)
         ' "Qq" includes both a tall and a descending letter, so its height covers a full line.
         Dim _sizeX As SizeF = g.MeasureString("Qq", _Font)
@@ -464,6 +465,7 @@ Public Module Common
         Next
 
         g.Dispose()
+        _bmp.Dispose()
         _Font.Dispose()
         Return l
     End Function
