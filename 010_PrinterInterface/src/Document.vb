@@ -108,6 +108,7 @@ Public Class Document
         Catch ex As Exception
             Exception = ex
         Finally
+            If FS IsNot Nothing Then FS.Close()
             FS = Nothing
         End Try
     End Function
@@ -142,6 +143,7 @@ Public Class Document
         Catch ex As Exception
             Exception = ex
         Finally
+            If sr IsNot Nothing Then sr.Close()
             sr = Nothing
         End Try
     End Function
@@ -184,7 +186,7 @@ Public Class Document
                 SR = New System.Xml.Serialization.XmlSerializer(GetType(Document))
                 ' FileMode.Open throws if the file is missing, and the error reaches the caller
                 ' through Exception.
-                FS = New System.IO.FileStream(FileName, System.IO.FileMode.Open)
+                FS = New System.IO.FileStream(FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 Doc = SR.Deserialize(FS)
                 ' Values are copied into this instance, so existing references to it stay valid.
                 ' The Elements list itself becomes the one just loaded.
@@ -201,6 +203,7 @@ Public Class Document
         Catch ex As Exception
             Exception = ex
         Finally
+            If FS IsNot Nothing Then FS.Close()
             FS = Nothing
         End Try
     End Function
@@ -232,7 +235,7 @@ Public Class Document
                 Do
                     s = sr.ReadLine()
                     ' ReadLine strips the line break, so it is appended again to each stored line.
-                    _elements.AddElement(s + vbCrLf)
+                    If s IsNot Nothing Then _elements.AddElement(s + vbCrLf)
                 Loop While (s IsNot Nothing)
 
                 sr.Close()
@@ -241,6 +244,7 @@ Public Class Document
         Catch ex As Exception
             Exception = ex
         Finally
+            If sr IsNot Nothing Then sr.Close()
             sr = Nothing
         End Try
     End Function
