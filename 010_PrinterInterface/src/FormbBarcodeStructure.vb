@@ -55,8 +55,10 @@ Public Class FormbBarcodeStructure
         ' Looked up by the name as listed, before the "y" substitution, because the typed value
         ' would not match any entry.
         Dim VariableLength As Boolean = IsAIVariabileLength(lstAI.SelectedItem.ToString)
-        If VariableLength Then
+        If VariableLength AndAlso LanguageInterface.ModuleLanguage.Languages IsNot Nothing Then
             MsgBox(LanguageInterface.ModuleLanguage.Languages.SelectedLanguage.GetValue("PRI023", "L' AI scelto ha lunghezza variabile, sopo aver impostato il valore, premere il pulsante '|' per aggiungere un terminatore."), MsgBoxStyle.Information, LanguageInterface.ModuleLanguage.Languages.SelectedLanguage.GetValue("PRI099", "Attenzione"))
+        ElseIf VariableLength Then
+            MsgBox("L' AI scelto ha lunghezza variabile, sopo aver impostato il valore, premere il pulsante '|' per aggiungere un terminatore.", MsgBoxStyle.Information, "Attenzione")
         End If
     End Sub
 
