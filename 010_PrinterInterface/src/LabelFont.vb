@@ -30,7 +30,7 @@ Public Class LabelFont
     ''' <returns></returns>
     ''' <remarks></remarks>
     <Description("Select font")> _
-    <DefaultValue("")> _
+    <DefaultValue("GenericSerif")> _
     <Category("Font")> _
     <TypeConverterAttribute(GetType(AvailableFonts))> _
     Public Property Family As String
