@@ -36,8 +36,9 @@ Public Class LabelQrcode
   Private m_EditorSize As Integer = 50
   Public ReadOnly Property EditorSize() As Integer
     Get
-      ' Image width * CellSize / 8, e.g. a 200-pixel image with CellSize 5 gives 125. Reading this
-      ' before Testo or CellSize is set fails, because m_Image is Nothing.
+      ' Image width * CellSize / 8, e.g. a 200-pixel image with CellSize 5 gives 125. Before Testo
+      ' or CellSize is set, m_Image is Nothing and the default m_EditorSize is returned.
+      If m_Image Is Nothing Then Return m_EditorSize
       Return CInt(m_Image.Width * 0.125 * m_CellSize)
     End Get
   End Property
