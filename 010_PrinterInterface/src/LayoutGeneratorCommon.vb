@@ -36,7 +36,9 @@ Public Module LayoutGeneratorCommon
                                 If _t Is Nothing Then
                                     Throw New Exception("TextElement is nothing")
                                 End If
-                                e.Graphics.DrawString(_t.Text, _t.GetFont, _t.Brush, CSng(_t.X), CSng(_t.Y))
+                                Using _textBrush As Brush = _t.Brush
+                                    e.Graphics.DrawString(_t.Text, _t.GetFont, _textBrush, CSng(_t.X), CSng(_t.Y))
+                                End Using
                                 If SelectedElement IsNot Nothing Then
                                     If SelectedElement.Tag Is o Then
                                         ' Pads the text's measured size by 5 units on each side.
@@ -101,9 +103,13 @@ Public Module LayoutGeneratorCommon
                             If _i.Image IsNot Nothing Then
                                 e.Graphics.DrawImage(_i.Image, _i.X, _i.Y, _i.Width, _i.Height)
                             ElseIf _i.Image Is Nothing And (Not ForCompilation) Then
-                                e.Graphics.DrawImage(My.Resources.ImgNoImage, _i.X, _i.Y, _i.Width, _i.Height)
+                                Using _noImg As Image = My.Resources.ImgNoImage
+                                    e.Graphics.DrawImage(_noImg, _i.X, _i.Y, _i.Width, _i.Height)
+                                End Using
                             ElseIf _i.Macro <> "" Then
-                                e.Graphics.DrawImage(My.Resources.ImgMacro, _i.X, _i.Y, _i.Width, _i.Height)
+                                Using _macroImg As Image = My.Resources.ImgMacro
+                                    e.Graphics.DrawImage(_macroImg, _i.X, _i.Y, _i.Width, _i.Height)
+                                End Using
                             End If
                             If SelectedElement IsNot Nothing Then
                                 If SelectedElement.Tag Is o Then
@@ -131,12 +137,16 @@ Public Module LayoutGeneratorCommon
                     If RectSelectedElement <> Nothing Then
                         ' The yellow fill is translucent (alpha 120), so the selected element
                         ' stays visible under it.
-                        e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(120, 255, 255, 0)), RectSelectedElement)
-                        e.Graphics.DrawRectangle(New Pen(Color.Red, 2), RectSelectedElement)
+                        Using _selBrush As New SolidBrush(Color.FromArgb(120, 255, 255, 0)), _selPen As New Pen(Color.Red, 2)
+                            e.Graphics.FillRectangle(_selBrush, RectSelectedElement)
+                            e.Graphics.DrawRectangle(_selPen, RectSelectedElement)
+                        End Using
                         RectSelectedElement = Nothing
                     End If
                     If RectSelectedElementEditable <> Nothing Then
-                        e.Graphics.DrawRectangle(New Pen(Color.Blue, 1), RectSelectedElementEditable)
+                        Using _editPen As New Pen(Color.Blue, 1)
+                            e.Graphics.DrawRectangle(_editPen, RectSelectedElementEditable)
+                        End Using
                         RectSelectedElementEditable = Nothing
                     End If
 
