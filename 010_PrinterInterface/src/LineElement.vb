@@ -57,6 +57,7 @@ Public Class LineElement
         End Get
         Set(value As Pen)
             _pen = value
+            If value IsNot Nothing Then _penColor = value.Color
         End Set
     End Property
 
