@@ -60,7 +60,10 @@ Friend Class NetworkPrinter
             ExceptionCatched(ex)
         Finally
             ' Clearing these makes every Print build a new endpoint and socket.
-            If _socket IsNot Nothing Then _socket = Nothing
+            If _socket IsNot Nothing Then
+                _socket.Close()
+                _socket = Nothing
+            End If
             If _remoteIP IsNot Nothing Then _remoteIP = Nothing
             If _endPoint IsNot Nothing Then _endPoint = Nothing
         End Try
