@@ -50,7 +50,10 @@ Friend Class SerialPrinter
         Catch ex As Exception
             ExceptionCatched(ex)
         Finally
-            If _serialPort IsNot Nothing Then _serialPort = Nothing
+            If _serialPort IsNot Nothing Then
+                If _serialPort.IsOpen Then _serialPort.Close()
+                RemoveHandler _serialPort.DataReceived, AddressOf OnDataReceived
+            End If
             _inBuffer = String.Empty
             _outBuffer = String.Empty
         End Try
