@@ -73,7 +73,9 @@ Friend Class SpoolerPrinter
                                     If _textElement Is Nothing Then Throw New Exception("TextElement is nothing")
                                     ' The brush is the solid colour brush, and drawingFont
                                     ' falls back to a default font when none is set.
-                                    ev.Graphics.DrawString(_textElement.Text, _textElement.drawingFont, _textElement.Brush, _textElement.X, _textElement.Y, New StringFormat())
+                                    Using _stringFormat As New StringFormat(), _textBrush As Brush = _textElement.Brush
+                                        ev.Graphics.DrawString(_textElement.Text, _textElement.drawingFont, _textBrush, _textElement.X, _textElement.Y, _stringFormat)
+                                    End Using
 
                                 Case TypeOf (_element) Is LineElement
                                     Dim _lineElement As LineElement = CType(_element, LineElement)
