@@ -73,13 +73,13 @@ Public Class TextElement
     End Sub
 
     ''' <summary>
-    ''' These key names are the contract for the serialized form. Brush is written as the brush
-    ''' the getter builds from the colour.
+    ''' These key names are the contract for the serialized form. Brush is written as Nothing,
+    ''' since a brush cannot be serialized; the colour that the getter builds it from is BrushColor.
     ''' </summary>
     Public Sub GetObjectData(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializable.GetObjectData
         info.AddValue("Text", Me.Text)
         info.AddValue("Font", Me.Font)
-        info.AddValue("Brush", Me.Brush)
+        info.AddValue("Brush", Nothing, GetType(Brush))
         info.AddValue("BrushColor", Me.Color)
         info.AddValue("X", Me.X)
         info.AddValue("Y", Me.Y)
