@@ -82,7 +82,7 @@ Partial Class UBox
         '
         Me.NumUpDownX.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.NumUpDownX.Location = New System.Drawing.Point(105, 182)
-        Me.NumUpDownX.Maximum = New Decimal(New Integer() {50000, 0, 0, 0})
+        Me.NumUpDownX.Maximum = New Decimal(New Integer() {500000, 0, 0, 0})
         Me.NumUpDownX.Name = "NumUpDownX"
         Me.NumUpDownX.Size = New System.Drawing.Size(49, 20)
         Me.NumUpDownX.TabIndex = 3

@@ -76,8 +76,8 @@ Public Class UBox
     End Sub
 
     Private Sub RicaricaValori()
-        ' Setting Value outside Minimum 0 and Maximum (50000 for X, 500000 for the others) throws
-        ' ArgumentOutOfRangeException, so an out-of-range box value stops the reload part way.
+        ' Setting Value outside Minimum 0 and Maximum 500000 throws ArgumentOutOfRangeException, so
+        ' an out-of-range box value stops the reload part way.
         NumUpDownHeight.Value() = _box.Height()
         NumUpDownWidth.Value() = _box.Width()
         NumUpDownX.Value() = _box.X()
