@@ -28,8 +28,12 @@ Public Class UImage
             If o.ShowDialog = DialogResult.OK Then
                 ' Two FromFile calls give the element and the preview separate Image objects; the
                 ' file stays locked while either lives.
+                Dim vecchiaImmagine As System.Drawing.Image = _image.Image
+                Dim vecchiaAnteprima As System.Drawing.Image = pbxAnteprima.Image
                 _image.Image = System.Drawing.Image.FromFile(o.FileName)
                 pbxAnteprima.Image = System.Drawing.Image.FromFile(o.FileName)
+                If vecchiaImmagine IsNot Nothing Then vecchiaImmagine.Dispose()
+                If vecchiaAnteprima IsNot Nothing AndAlso vecchiaAnteprima IsNot vecchiaImmagine Then vecchiaAnteprima.Dispose()
                 pbxAnteprima.SizeMode = PictureBoxSizeMode.Zoom
                 RaiseEvent PropertyChanged(_image, New EventArgs)
             End If
@@ -64,6 +68,7 @@ Public Class UImage
         NumUpDownWidth.Value = _image.Width
         NumUpDownX.Value = _image.X
         NumUpDownY.Value = _image.Y
+        txtMacro.Text = _image.Macro
         pbxAnteprima.Image = _image.Image
     End Sub
 
