@@ -60,11 +60,12 @@ Public Class ULabelBarcode
         CaricaMacro()
         If Not String.IsNullOrEmpty(MyBarcode.Macro) Then cbMacro.SelectedItem = MyBarcode.Macro
 
+        GestisciLabelText()
+
         ' Spaces stay unchecked whenever the text-line controls are disabled, even if the stored
         ' flag is set.
         chkUseSpaces.Checked = chkUseSpaces.Enabled And MyBarcode.UseSpaces
 
-        GestisciLabelText()
         Loading = False
 
     End Sub
@@ -83,6 +84,7 @@ Public Class ULabelBarcode
         If Not EnableCtrls Then
             Me.MyBarcode.TextLabelPosition = LabelBarcode.eTextLabelPosition.DOWN
             Me.MyBarcode.TextLabel = Nothing
+            cbLabelPos.SelectedItem = LabelBarcode.eTextLabelPosition.DOWN
         Else
             If Me.MyBarcode.TextLabel Is Nothing Then
                 ' A new text line starts at font size 1.
@@ -220,6 +222,7 @@ Public Class ULabelBarcode
             Me.MyBarcode.BarcodeStructure = frmStructure.BarcodeStructure
             GestisciLabelText()
         End If
+        frmStructure.Dispose()
     End Sub
 
     Private Sub nudDensity_ValueChanged(sender As Object, e As System.EventArgs) Handles nudDensity.ValueChanged
