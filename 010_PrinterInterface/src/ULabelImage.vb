@@ -27,8 +27,14 @@ Public Class ULabelImage
             End If
             fd.Dispose()
             fd = Nothing
-            ' Runs even on Cancel, rewriting the current text; typed edits reach the element only
-            ' here.
+            ' Runs even on Cancel, rewriting the current text; typed edits reach the element
+            ' through txtFile_TextChanged.
+            MyImage.FileName = txtFile.Text
+        End If
+    End Sub
+
+    Private Sub txtFile_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFile.TextChanged
+        If Not Loading Then
             MyImage.FileName = txtFile.Text
         End If
     End Sub
