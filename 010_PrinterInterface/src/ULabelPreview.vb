@@ -19,6 +19,7 @@ Public Class ULabelPreview
     Private OldMouseX As Integer = 0
     Private OldMouseY As Integer = 0
     Private Moving As Boolean = False
+    Private Dragged As Boolean = False
     ''' <summary>
     ''' Multipliers on an image's pixel size before scaling. They stay at 1 within this class.
     ''' </summary>
@@ -166,6 +167,7 @@ Public Class ULabelPreview
                 ' From here Paint stops recalculating the selection, and MouseMove shifts it by
                 ' the mouse delta.
                 Moving = True
+                Dragged = False
                 OldMouseX = e.X
                 OldMouseY = e.Y
 
@@ -260,7 +262,10 @@ Public Class ULabelPreview
                 End If
 
                 If AlreadySelected Then
-                    ULabelPreview_MouseDown(Me, New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
+                    Recursiving = False
+                    If (e.X >= SelectionX1) And (e.X <= SelectionX2) And (e.Y >= SelectionY1) And (e.Y <= SelectionY2) And Not (SelectedElement Is Nothing) Then
+                        ULabelPreview_MouseDown(Me, New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
+                    End If
                 Else
                     ' A click on empty space clears the selection.
                     SelectedElement = Nothing
@@ -342,6 +347,7 @@ Public Class ULabelPreview
                 _TEXT.ParentX2 = ScaledValue(_TEXT.X + _TEXT.MultilineWidth)
                 _TEXT.ParentY1 = ScaledValue(_TEXT.Y)
                 _TEXT.ParentY2 = _MiniText1.ParentY1 + (e.Graphics.MeasureString(_MiniText1.DisplayText, _fnt1).Height * _MiniText1.FinalStretchY)
+                _fnt1.Dispose()
             Else
 
                 e.Graphics.ScaleTransform(_TEXT.FinalStretchX, _TEXT.FinalStretchY)
@@ -401,7 +407,7 @@ Public Class ULabelPreview
                 If _TEXT.GetReverse Then
                     _Height = e.Graphics.MeasureString(_TEXT.DisplayText, fnt).Height
                     _Width = e.Graphics.MeasureString(_TEXT.DisplayText, fnt).Width
-                    e.Graphics.FillRectangle(Brushes.Black, ScaledValue(_TEXT.X + 10) / _TEXT.FinalStretchX, ScaledValue(_TEXT.Y + 9) / _TEXT.FinalStretchY, _Width, _Height)
+                    e.Graphics.FillRectangle(Brushes.Black, ScaledValue(_TEXT.X + 10) / _TEXT.FinalStretchX, ScaledValue(_TEXT.Y + IIf(_BAR.TextLabelPosition = LabelBarcode.eTextLabelPosition.DOWN, 11, 0)) / _TEXT.FinalStretchY, _Width, _Height)
                 End If
                 ' Text offsets are added in label units before scaling, and the vertical one
                 ' depends on TextLabelPosition.
@@ -539,6 +545,11 @@ Public Class ULabelPreview
                     SelectionY1 = ScaledValue(_Immagine.Y)
                     SelectionY2 = SelectionY1 + ScaledValue(ImgThumb_Bmp.Height * _FattoreH_Img)
 
+                    If Not (ImgThumb_Bmp Is Nothing) Then
+                        ImgThumb_Bmp.Dispose()
+                    End If
+                    ImgThumb_Bmp = Nothing
+
                     _Immagine = Nothing
                 ElseIf (TypeOf SelectedElement Is LabelQrcode) Then
                     Dim _Qrcode As LabelQrcode = SelectedElement
@@ -564,8 +575,10 @@ Public Class ULabelPreview
         ' Drawn only when the rectangle has both width and height: a translucent yellow fill with
         ' a 2 px red border.
         If SelectionX1 <> SelectionX2 And SelectionY1 <> SelectionY2 And Not (SelectedElement Is Nothing) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(120, 255, 255, 0)), SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
-            e.Graphics.DrawRectangle(New Pen(Color.Red, 2), SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+            Using _SelBrush As New SolidBrush(Color.FromArgb(120, 255, 255, 0)), _SelPen As New Pen(Color.Red, 2)
+                e.Graphics.FillRectangle(_SelBrush, SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+                e.Graphics.DrawRectangle(_SelPen, SelectionX1, SelectionY1, SelectionX2 - SelectionX1, SelectionY2 - SelectionY1)
+            End Using
         End If
 
         If BarCodeList.Count > 0 Then
@@ -614,6 +627,7 @@ Public Class ULabelPreview
 
         Else
             ' Shifts by the change since the last event, so the rectangle keeps the grab offset.
+            If e.X <> OldMouseX Or e.Y <> OldMouseY Then Dragged = True
             SelectionX1 += e.X - OldMouseX
             SelectionX2 += e.X - OldMouseX
             SelectionY1 += e.Y - OldMouseY
@@ -629,8 +643,8 @@ Public Class ULabelPreview
     End Sub
 
     Private Sub ULabelPreview_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
-        ' A release at or past the right or bottom edge commits nothing.
-        If Moving And (e.X < Me.Width) And (e.Y < Me.Height) Then
+        ' A release without a move, or at or past the right or bottom edge, commits nothing.
+        If Moving And Dragged And (e.X < Me.Width) And (e.Y < Me.Height) Then
             If TypeOf SelectedElement Is LabelLine Then
                 Dim _Line As LabelLine = SelectedElement
                 ' Adds back the 4 px padding before converting pixels to units. SelectionX1 86 at
@@ -667,6 +681,12 @@ Public Class ULabelPreview
 
             ' Raised only after the new position has been written to the element.
             RaiseEvent EndMoving(Me, New System.EventArgs())
+        End If
+
+        If Moving Then
+            Moving = False
+            Me.Cursor = Cursors.Arrow
+            Me.Invalidate()
         End If
     End Sub
 
