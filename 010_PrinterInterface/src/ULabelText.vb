@@ -151,12 +151,13 @@ Public Class ULabelText
     End Sub
 
     Private Sub btnStrutturaEAN_Click(sender As Object, e As EventArgs) Handles btnStrutturaEAN.Click
-        Dim f As New FormbBarcodeStructure
-        f.BarcodeStructure = MyText.MacroStructure
+        Using f As New FormbBarcodeStructure
+            f.BarcodeStructure = MyText.MacroStructure
 
-        If f.ShowDialog = DialogResult.OK Then
-            MyText.MacroStructure = f.BarcodeStructure
-        End If
+            If f.ShowDialog = DialogResult.OK Then
+                MyText.MacroStructure = f.BarcodeStructure
+            End If
+        End Using
     End Sub
 
 
