@@ -149,6 +149,7 @@ Partial Class ULine
         Me.NumUpDownX2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.NumUpDownX2.Location = New System.Drawing.Point(97, 170)
         Me.NumUpDownX2.Maximum = New Decimal(New Integer() {50000000, 0, 0, 0})
+        Me.NumUpDownX2.Minimum = New Decimal(New Integer() {50000000, 0, 0, -2147483648})
         Me.NumUpDownX2.Name = "NumUpDownX2"
         Me.NumUpDownX2.Size = New System.Drawing.Size(51, 20)
         Me.NumUpDownX2.TabIndex = 10
