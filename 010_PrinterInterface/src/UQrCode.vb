@@ -50,7 +50,7 @@ Public Class UQrCode
     ''' </summary>
     Private Function GenerateQRCode() As Image
         Dim img As Image
-        img = New Bitmap(New Bitmap(QrCodeControl1.Size.Width, QrCodeControl1.Size.Height))
+        img = New Bitmap(QrCodeControl1.Size.Width, QrCodeControl1.Size.Height)
         QrCodeControl1.DrawToBitmap(CType(img, Bitmap), New Rectangle(New Point(0, 0), img.Size))
         Return img
     End Function
