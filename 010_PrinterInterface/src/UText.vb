@@ -148,6 +148,7 @@ Public Class UText
                 i = cmbFamily.Items.Count - 1
             End If
         Next
+        installedFonts.Dispose()
         ' Setting the index fires cmbFamily_SelectedIndexChanged, which already rebuilds the font
         ' before the next line does.
         cmbFamily.SelectedIndex = i
@@ -233,7 +234,7 @@ Public Class UText
         CaricaGraphicsUnit(_testo.Font.Unit)
         btnColorText.BackColor = _testo.Color
         NumUpDownEditWidth.Value = _testo.EditWidth
-        If NumUpDownFontSize.Value > 0 Then NumUpDownFontSize.Value = _testo.EditFontSize
+        If _testo.EditFontSize > 0 Then NumUpDownFontSize.Value = _testo.EditFontSize
         NumUpDownMultilineHeight.Value = _testo.EditMultilineHeight
         NumUpDownSize.Value = _testo.Font.Size
         ' Assigning a value outside the control's range throws. X accepts -50000 to 50000.
