@@ -173,7 +173,8 @@ Public Class frmAnagBase
 
     Protected Property ListSource() As DataTable
         Get
-            Return dgLista.DataSource
+            If dvDati Is Nothing Then Return Nothing
+            Return dvDati.Table
         End Get
         Set(ByVal value As DataTable)
 
@@ -647,7 +648,13 @@ Public Class frmAnagBase
         b.Factors = Increment
 
         e.Graphics.FillPath(BRUSH_BACK, myPath)
-        e.Graphics.DrawPath(New Pen(COLOR_BORDER), myPath)
+        Using borderPen As New Pen(COLOR_BORDER)
+            e.Graphics.DrawPath(borderPen, myPath)
+        End Using
+        BRUSH_BACK.Dispose()
+        BRUSH_BACK = Nothing
+        myPath.Dispose()
+        ShadowPath.Dispose()
     End Sub
 
     Private Function GetButtonsPanelShape(ByVal rect As Rectangle, ByVal ToTop As Boolean) As GraphicsPath
