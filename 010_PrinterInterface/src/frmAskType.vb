@@ -33,6 +33,13 @@ Public Class frmAskType
         rdbEtiSerial.Visible = (Common.AvailableLabelTypes And Common.enUsedLabels.Serial) <> 0
         rdbEtiSerialeTesto.Visible = (Common.AvailableLabelTypes And Common.enUsedLabels.Text) <> 0
         rdbEtiWin.Visible = (Common.AvailableLabelTypes And Common.enUsedLabels.Windows) <> 0
+        If rdbEtiWin.Checked AndAlso Not rdbEtiWin.Visible Then
+            If rdbEtiSerial.Visible Then
+                rdbEtiSerial.Checked = True
+            ElseIf rdbEtiSerialeTesto.Visible Then
+                rdbEtiSerialeTesto.Checked = True
+            End If
+        End If
     End Sub
 
     ''' <summary>
