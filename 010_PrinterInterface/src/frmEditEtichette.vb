@@ -62,6 +62,9 @@ Partial Public Class frmEditEtichette
                 For Each tmpImage In _Label.LabelImageList
                     RemoveHandler tmpImage.Changed, AddressOf ElementChanged
                 Next
+                For Each tmpQrCode In _Label.LabelQrList
+                    RemoveHandler tmpQrCode.Changed, AddressOf ElementChanged
+                Next
             End If
 
             ' From here on _Label is a new instance. Anything that kept a reference to the old one
@@ -133,7 +136,8 @@ Partial Public Class frmEditEtichette
         Dim tmpCtrl As Object
         ' The old editor controls are disposed before Clear. Clear on its own only removes them
         ' from the group box.
-        For Each tmpCtrl In gbElementData.Controls
+        For i As Integer = gbElementData.Controls.Count - 1 To 0 Step -1
+            tmpCtrl = gbElementData.Controls(i)
             CType(tmpCtrl, Control).Dispose()
             tmpCtrl = Nothing
         Next
@@ -214,6 +218,7 @@ Partial Public Class frmEditEtichette
                 Dim NewTXT As LabelText = CType(CType(_ElementoCopiato, LabelText).Clone, LabelText)
                 NewTXT.X = 10
                 NewTXT.Y = 10
+                AddHandler NewTXT.Changed, AddressOf ElementChanged
                 _Label.LabelTextList.Add(NewTXT)
                 CaricaDatiElemento(NewTXT)
                 NewTXT = Nothing
@@ -221,6 +226,7 @@ Partial Public Class frmEditEtichette
                 Dim NewBar As LabelBarcode = CType(CType(_ElementoCopiato, LabelBarcode).Clone, LabelBarcode)
                 NewBar.X = 10
                 NewBar.Y = 10
+                AddHandler NewBar.Changed, AddressOf ElementChanged
                 _Label.LabelBarcodeList.Add(NewBar)
                 CaricaDatiElemento(NewBar)
                 NewBar = Nothing
@@ -228,6 +234,7 @@ Partial Public Class frmEditEtichette
                 Dim NewLine As LabelLine = CType(CType(_ElementoCopiato, LabelLine).Clone, LabelLine)
                 NewLine.X = 10
                 NewLine.Y = 10
+                AddHandler NewLine.Changed, AddressOf ElementChanged
                 _Label.LabelLineList.Add(NewLine)
                 CaricaDatiElemento(NewLine)
                 NewLine = Nothing
@@ -235,6 +242,7 @@ Partial Public Class frmEditEtichette
                 Dim NewImage As LabelImage = CType(CType(_ElementoCopiato, LabelImage).Clone, LabelImage)
                 NewImage.X = 10
                 NewImage.Y = 10
+                AddHandler NewImage.Changed, AddressOf ElementChanged
                 _Label.LabelImageList.Add(NewImage)
                 CaricaDatiElemento(NewImage)
                 NewImage = Nothing
@@ -242,10 +250,12 @@ Partial Public Class frmEditEtichette
                 Dim NewQRCode As LabelQrcode = CType(CType(_ElementoCopiato, LabelQrcode).Clone, LabelQrcode)
                 NewQRCode.X = 10
                 NewQRCode.Y = 10
+                AddHandler NewQRCode.Changed, AddressOf ElementChanged
                 _Label.LabelQrList.Add(NewQRCode)
                 CaricaDatiElemento(NewQRCode)
                 NewQRCode = Nothing
             End If
+            ULabelPreview1.Redraw(_Label)
             ' Clearing the buffer also turns Paste off the next time the context menu opens.
             _ElementoCopiato = Nothing
         End If
@@ -586,6 +596,7 @@ Partial Public Class frmEditEtichette
         ' dialog.
         If frmAskLabelType.ShowDialog = Windows.Forms.DialogResult.Abort Then
             Cancel = True
+            frmAskLabelType.Dispose()
             Exit Sub
         End If
         _Label.LabelType = frmAskLabelType.TipoEtichetta
@@ -615,6 +626,7 @@ Partial Public Class frmEditEtichette
                 ' Closing the model dialog without OK cancels the new record.
                 Cancel = True
             End If
+            frmAskModel.Dispose()
         End If
 
         LoadFields()
@@ -637,6 +649,7 @@ Partial Public Class frmEditEtichette
             frmNewName.SelectedName = strNome.Trim & "_CLONE"
 
             If frmNewName.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                frmNewName.Dispose()
                 Exit While
             End If
 
@@ -722,6 +735,9 @@ Partial Public Class frmEditEtichette
         Select Case Common.Source
             Case Common.enSource.File
                 System.IO.File.WriteAllBytes(AppPath() & "Configuration\Labels\" & txtNome.Text & ".XML", GetLabel)
+                If Not String.Equals(strOldName, txtNome.Text, StringComparison.OrdinalIgnoreCase) AndAlso System.IO.File.Exists(AppPath() & "Configuration\Labels\" & strOldName & ".XML") Then
+                    System.IO.File.Delete(AppPath() & "Configuration\Labels\" & strOldName & ".XML")
+                End If
             Case Common.enSource.DB
                 'Procedo con la registrazione 
                 If SelectedItem Is Nothing Then
