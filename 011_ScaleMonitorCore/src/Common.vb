@@ -302,9 +302,11 @@ Public Class ClassSettings
             If Not inf.Exists Then
                 inf.Create()
             End If
-            fout = New FileStream(FileName, FileMode.Create)
             xfs = New XmlSerializer(Me.GetType)
-            xfs.Serialize(fout, Me)
+            Dim ms As New MemoryStream()
+            xfs.Serialize(ms, Me)
+            fout = New FileStream(FileName, FileMode.Create)
+            ms.WriteTo(fout)
         Catch ex As Exception
         Finally
             If Not inf Is Nothing Then
@@ -326,7 +328,7 @@ Public Class ClassSettings
         Try
             Dim inf As New FileInfo(FileName)
             If inf.Exists Then
-                fin = New FileStream(FileName, FileMode.Open)
+                fin = New FileStream(FileName, FileMode.Open, FileAccess.Read)
                 ret = CType(xfs.Deserialize(fin), ClassSettings)
             End If
         Catch ex As Exception
