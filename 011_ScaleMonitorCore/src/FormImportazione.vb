@@ -307,6 +307,8 @@ Public Class FormImportazione
         Try
 
             Dim NomeFile As String = My.Application.Info.DirectoryPath + "\" + "Import.txt"
+            ' Starts from an empty file, so nothing left by an earlier transfer is read.
+            System.IO.File.Delete(NomeFile)
 
             Dim TestoRicevuto As String = String.Empty
             ' Handshake: BRIDGE1 with CR LF, then ESC #P without a terminator until the reply
@@ -595,27 +597,32 @@ Public Class FormImportazione
 
                 _port.WriteBytes(EncodeMessage(bytes))
                 Array.Resize(bytes, 0)
+                Dim idle As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
 
-                ' Keeps reading until the collected bytes end with ETX (0x03).
+                ' Keeps reading until the collected bytes end with ETX (0x03). Fails when no byte
+                ' arrives for as long as SendMotorolaCommand waits for its reply (200 + 3 x 100 ms).
                 Do
                     Threading.Thread.Sleep(1)
 
                     Dim bytes1 As Byte() = _port.ReadByte()
 
                     If bytes1 IsNot Nothing AndAlso bytes1.Length > 0 Then
+                        idle.Reset()
+                        idle.Start()
                         Dim oldLen As Integer = bytes.Length
                         Array.Resize(bytes, bytes.Length + bytes1.Length)
                         For count As Integer = 0 To bytes1.Length - 1
                             bytes(oldLen + count) = bytes1(count)
                         Next
+                    ElseIf idle.ElapsedMilliseconds > 500 Then
+                        Throw New TimeoutException()
                     End If
                 Loop Until bytes.Length > 0 AndAlso bytes(bytes.Length - 1) = &H3
 
                 returnBytes = bytes
 
-                ' The decoded reply is written back only when the caller passed in a non-empty
-                ' string.
-                If ToString <> "" Then ToString = BytesToStr(bytes)
+                ' The decoded reply is always written back to the passed string.
+                ToString = BytesToStr(bytes)
 
                 _CommandCounter += 1
                 If _CommandCounter > 9 Then _CommandCounter = 1
@@ -679,9 +686,11 @@ Public Class FormImportazione
                     txtWaitImport.Invalidate()
                     Application.DoEvents()
                     ' A reply whose byte 6 is 1 marks the last packet. A reply too short to trim
-                    ' or index skips straight to the next request.
+                    ' or index ends the transfer and discards the partial copy.
                     If bytes(6) = 1 Then Exit Do
                 Catch ex As Exception
+                    System.IO.File.Delete(dest)
+                    Exit Do
                 End Try
 
             Loop
