@@ -51,7 +51,7 @@ Public Class FormMonitoringConfiguration
             'abilitata soglia massima
             Try
                 'test valore
-                If CDec(txtSogliaMax.Text) <= CDec(txtSogliaMin.Text) Or CDec(txtSogliaMax.Text) > _Activity.ActivityScale.Capacities(0).Capacity Then
+                If (chkSogliaMin.Checked AndAlso CDec(txtSogliaMax.Text) <= CDec(txtSogliaMin.Text)) OrElse CDec(txtSogliaMax.Text) > _Activity.ActivityScale.Capacities(0).Capacity Then
                     'errore soglia massima
                     imgwarningMax.Visible = True
                 Else
@@ -59,7 +59,7 @@ Public Class FormMonitoringConfiguration
                     imgwarningMax.Visible = False
                 End If
             Catch ex As Exception
-                ' Any text CDec cannot parse, including an empty box in either field, lands here
+                ' Any text CDec cannot parse, including an empty box in a ticked field, lands here
                 ' and counts as invalid.
                 imgwarningMax.Visible = True
             End Try
@@ -72,7 +72,8 @@ Public Class FormMonitoringConfiguration
             'abilitata soglia minima
             Try
                 'test valore
-                If CDec(txtSogliaMin.Text) >= CDec(txtSogliaMax.Text) Then
+                Dim valMin As Decimal = CDec(txtSogliaMin.Text)
+                If chkSogliaMax.Checked AndAlso valMin >= CDec(txtSogliaMax.Text) Then
                     'errore soglia minima
                     imgWarningMin.Visible = True
                 Else
