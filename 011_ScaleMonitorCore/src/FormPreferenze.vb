@@ -286,14 +286,16 @@ Public Class FormPreferenze
     End Function
 
     Private Sub AddCurrentKey(ByVal name As String, ByVal path As String)
-        Dim cardiR As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-        cardiR.SetValue(name, path)
+        Using cardiR As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+            cardiR.SetValue(name, path)
+        End Using
     End Sub
 
     Private Sub RemoveCurrentKey(ByVal name As String)
-        Dim cardiR As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-        ' Passing False makes a missing value a no-op instead of an error.
-        cardiR.DeleteValue(name, False)
+        Using cardiR As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+            ' Passing False makes a missing value a no-op instead of an error.
+            cardiR.DeleteValue(name, False)
+        End Using
     End Sub
 
     ''' <summary>
@@ -366,7 +368,9 @@ Public Class FormPreferenze
 
 #Region "Paint Events"
     Private Sub FormPreferenze_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        e.Graphics.DrawLine(New Pen(Brushes.LightGray), lblTitolo.Location.X, lblTitolo.Location.Y + lblTitolo.Height + 2, lblTitolo.Location.X + lblTitolo.Width, lblTitolo.Location.Y + lblTitolo.Height + 2)
+        Using linePen As New Pen(Brushes.LightGray)
+            e.Graphics.DrawLine(linePen, lblTitolo.Location.X, lblTitolo.Location.Y + lblTitolo.Height + 2, lblTitolo.Location.X + lblTitolo.Width, lblTitolo.Location.Y + lblTitolo.Height + 2)
+        End Using
     End Sub
 #End Region
 
