@@ -176,6 +176,7 @@ Public Class FormScale
             CaricaAsseY()
             GestioneColonneEmulazione()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Common.NomeProgramma)
         End Try
 
     End Sub
@@ -453,6 +454,7 @@ Public Class FormScale
             If _Activity Is Nothing Then _Activity = New ClassActivity
             _Activity.ActivityScale = Item
             item2 = _Activity.ManageActivity(Item, CommandName, Value, XMLValue, Parser)
+            Result = True
 
         Catch ex As Exception
             Result = False
@@ -614,7 +616,7 @@ Public Class FormScale
         ' atom through it. If TastoRichiesta is not F2 to F11, _Key and _Modifier keep whatever
         ' they held before.
         If Not RegisterHotKey(Me.Handle, _Modifier, _KeyModifier, _Key) Then
-            MsgBox(LanguageInterface.ModuleLanguage.Languages.GetValue("0144", "Error registering hotkey ") & _SelectedKey.ToString, MsgBoxStyle.Critical, Common.NomeProgramma)
+            MsgBox(LanguageInterface.ModuleLanguage.Languages.GetValue("0144", "Error registering hotkey ") & _Activity.TastoRichiesta.ToString, MsgBoxStyle.Critical, Common.NomeProgramma)
         End If
     End Sub
     ''' <summary>
@@ -815,7 +817,8 @@ Public Class FormScale
     End Sub
 
     Private Sub ToolStrip1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ToolStrip1.Paint
-        Dim _pen As New Pen(New SolidBrush(Color.FromArgb(120, 0, 0, 0)))
+        Dim _penBrush As New SolidBrush(Color.FromArgb(120, 0, 0, 0))
+        Dim _pen As New Pen(_penBrush)
         ' The rectangle is 1/0.7 of the strip height, so the gradient is still partly opaque at
         ' the bottom edge. A height of 41 gives 58.57, converted to 59. Green means ScaleState 0,
         ' red means any other state.
@@ -833,6 +836,8 @@ Public Class FormScale
 
         gradientBrush.Dispose()
         gradientBrush = Nothing
+        _pen.Dispose()
+        _penBrush.Dispose()
     End Sub
     Private Sub ButtonStart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonStart.Click
         If _Scale IsNot Nothing AndAlso _Scale.COMState <> CommunicationInterface.ClassScale.CommunicationStatus.Connected Then
@@ -923,6 +928,7 @@ Public Class FormScale
             Dim f As New FormLogin()
             f.Password = cSettings.pswd
             If f.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                f.Dispose()
                 Exit Sub
             Else
                 cSettings.pswd = f.Password
@@ -1052,25 +1058,25 @@ Public Class FormScale
 
             If chkLineaGrafico1.Checked And txtLineaGrafico1.Text <> "" And IsNumeric(txtLineaGrafico1.Text) Then
                 m_pointsTolleranza.Clear()
-                ' CDec uses the current culture. The period is turned into a comma first, so
-                ' "12.5" is read as 12.5 where the comma is the decimal separator. The line runs
+                ' The comma is turned into a period and the text is read with the invariant
+                ' culture, so "12.5" and "12,5" are both read as 12.5. The line runs
                 ' horizontally from sample 0 to the last sample.
-                m_pointsTolleranza.Add(0, CDec(txtLineaGrafico1.Text.Replace(".", ",")))
-                m_pointsTolleranza.Add(m_points.Count - 1, CDec(txtLineaGrafico1.Text.Replace(".", ",")))
+                m_pointsTolleranza.Add(0, Decimal.Parse(txtLineaGrafico1.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
+                m_pointsTolleranza.Add(m_points.Count - 1, Decimal.Parse(txtLineaGrafico1.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
                 myPane.AddCurve("", m_pointsTolleranza, imgLineaGrafico1.BackColor, SymbolType.Default)
             End If
 
             If chkLineaGrafico2.Checked And txtLineaGrafico2.Text <> "" And IsNumeric(txtLineaGrafico2.Text) Then
                 m_pointsMedia.Clear()
-                m_pointsMedia.Add(0, CDec(txtLineaGrafico2.Text.Replace(".", ",")))
-                m_pointsMedia.Add(m_points.Count - 1, CDec(txtLineaGrafico2.Text.Replace(".", ",")))
+                m_pointsMedia.Add(0, Decimal.Parse(txtLineaGrafico2.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
+                m_pointsMedia.Add(m_points.Count - 1, Decimal.Parse(txtLineaGrafico2.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
                 myPane.AddCurve("", m_pointsMedia, imgLineaGrafico2.BackColor, SymbolType.Default)
             End If
 
             If chkLineaGrafico3.Checked And txtLineaGrafico3.Text <> "" And IsNumeric(txtLineaGrafico3.Text) Then
                 m_pointsInferiore.Clear()
-                m_pointsInferiore.Add(0, CDec(txtLineaGrafico3.Text.Replace(".", ",")))
-                m_pointsInferiore.Add(m_points.Count - 1, CDec(txtLineaGrafico3.Text.Replace(".", ",")))
+                m_pointsInferiore.Add(0, Decimal.Parse(txtLineaGrafico3.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
+                m_pointsInferiore.Add(m_points.Count - 1, Decimal.Parse(txtLineaGrafico3.Text.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
                 myPane.AddCurve("", m_pointsInferiore, imgLineaGrafico3.BackColor, SymbolType.Default)
             End If
             myPane.AddCurve(String.Empty, m_points, imgLineaGrafico.BackColor, IIf(chkPuntiGrafico.Checked, SymbolType.Circle, SymbolType.Default)).Symbol.Fill = New Fill(Color.White)
@@ -1174,6 +1180,7 @@ Public Class FormScale
             img.BackColor = dlgColor.Color
             OpzioniGrafico()
         End If
+        dlgColor.Dispose()
     End Sub
 
     ''' <summary>
@@ -1195,6 +1202,9 @@ Public Class FormScale
         Dim CheckBoxTemp As CheckBox
         ' This is rebuilt whenever the columns change. Each new checkbox saves the whole activity
         ' on every change.
+        For i As Integer = Me.flpEmulazione.Controls.Count - 1 To 0 Step -1
+            Me.flpEmulazione.Controls(i).Dispose()
+        Next
         Me.flpEmulazione.Controls.Clear()
         For i As Integer = 0 To _Activity.Colonne.Count - 1
             CheckBoxTemp = New CheckBox
@@ -1553,10 +1563,12 @@ Public Class FormScale
         ' The fill height is in proportion to capacity, converted to Integer with banker's
         ' rounding. With h = 498, capacity 1000 and net 250, this is 124.5, which becomes 124. The
         ' same scaling applies to both thresholds.
-        Dim distVal As Integer = _PesoNetto * h / _Scale.Capacities(0).Capacity
+        Dim distVal As Integer = 0
+        If _PesoNetto > Decimal.MinValue Then distVal = _PesoNetto * h / _Scale.Capacities(0).Capacity
         Dim sogliaMax As Integer = _Activity.MonitoringSogliaMax * h / _Scale.Capacities(0).Capacity
         Dim sogliaMin As Integer = _Activity.MonitoringSogliaMin * h / _Scale.Capacities(0).Capacity
         Dim _Font As New Font(btnDescrizione.Font.FontFamily, 8)
+        Dim _Pen As New Pen(Brushes.Black, 2)
         Select Case _Activity.MonitoringContenitore
             Case Common.eContenitore.Standard
                 g.FillRectangle(Brushes.White, topX, topY, w, h)
@@ -1568,15 +1580,15 @@ Public Class FormScale
                     g.FillRectangle(Brushes.Red, topX, topY, w, h)
                 End If
                 If _Activity.MonitoringAbilitaSogliaMin Then
-                    g.DrawLine(New Pen(Brushes.Black, 2), w + topX - 20, topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
+                    g.DrawLine(_Pen, w + topX - 20, topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
                     g.DrawString(CDec(CDbl(_Activity.MonitoringSogliaMin)) & " " & _NetUM, _Font, Brushes.Black, w + topX + 22, topY + h - sogliaMin - CInt(_Font.Height / 2))
                 End If
                 If _Activity.MonitoringAbilitaSogliaMax Then
-                    g.DrawLine(New Pen(Brushes.Black, 2), w + topX - 20, topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
+                    g.DrawLine(_Pen, w + topX - 20, topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
                     g.DrawString(CDec(CDbl(_Activity.MonitoringSogliaMax)) & " " & _NetUM, _Font, Brushes.Black, w + topX + 22, topY + h - sogliaMax - CInt(_Font.Height / 2))
                 End If
 
-                g.DrawRectangle(New Pen(Brushes.Black, 2), topX, topY, w, h)
+                g.DrawRectangle(_Pen, topX, topY, w, h)
             Case Common.eContenitore.Silos
                 ' This is the height of the bottom cone in pixels. Fill levels at or below it are
                 ' drawn as a rectangle, and then the two corners outside the cone are painted over
@@ -1612,7 +1624,9 @@ Public Class FormScale
                         rPath2.AddLine(w + topX, h + topY - sporgenza, w + topX, h + topY)
                         rPath2.AddLine(w + topX, h + topY, CInt(w / 2) + topX, h + topY)
                         rPath2.CloseFigure()
-                        g.FillPath(New SolidBrush(Me.BackColor), rPath2)
+                        Using _BackBrush As New SolidBrush(Me.BackColor)
+                            g.FillPath(_BackBrush, rPath2)
+                        End Using
                     End If
 
                 Else
@@ -1622,26 +1636,28 @@ Public Class FormScale
                     ' Thresholds that fall inside the cone get a longer tick that reaches the
                     ' centre line.
                     If sogliaMax < sporgenza Then
-                        g.DrawLine(New Pen(Brushes.Black, 2), w + topX - CInt(w / 2), topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
+                        g.DrawLine(_Pen, w + topX - CInt(w / 2), topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
                     Else
-                        g.DrawLine(New Pen(Brushes.Black, 2), w + topX - 20, topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
+                        g.DrawLine(_Pen, w + topX - 20, topY + h - sogliaMax, w + topX + 20, topY + h - sogliaMax)
                     End If
                     g.DrawString(CDec(CDbl(_Activity.MonitoringSogliaMax)) & " " & _NetUM, _Font, Brushes.Black, w + topX + 22, topY + h - sogliaMax - CInt(_Font.Height / 2))
                 End If
                 If _Activity.MonitoringAbilitaSogliaMin Then
                     If sogliaMin < sporgenza Then
-                        g.DrawLine(New Pen(Brushes.Black, 2), w + topX - CInt(w / 2), topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
+                        g.DrawLine(_Pen, w + topX - CInt(w / 2), topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
                     Else
-                        g.DrawLine(New Pen(Brushes.Black, 2), w + topX - 20, topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
+                        g.DrawLine(_Pen, w + topX - 20, topY + h - sogliaMin, w + topX + 20, topY + h - sogliaMin)
                     End If
                     g.DrawString(CDec(CDbl(_Activity.MonitoringSogliaMin)) & " " & _NetUM, _Font, Brushes.Black, w + topX + 22, topY + h - sogliaMin - CInt(_Font.Height / 2))
                 End If
-                g.DrawPath(New Pen(Brushes.Black, 2), rPath)
+                g.DrawPath(_Pen, rPath)
                 rPath.Dispose()
                 rPath2.Dispose()
                 rPath = Nothing
                 rPath2 = Nothing
         End Select
+        _Pen.Dispose()
+        _Font.Dispose()
     End Sub
 
     Protected Overrides Sub OnCreateControl()
@@ -1657,10 +1673,9 @@ Public Class FormScale
         Get
             Const TransparentWS As Integer = &H2000000
 
-            ' The extra style is applied only when the major version is at least 6 and the minor
-            ' version at least 1. For example, 6.1 qualifies and 6.0 does not.
-            If System.Environment.OSVersion.Version.Major >= 6 AndAlso _
-             System.Environment.OSVersion.Version.Minor >= 1 Then
+            ' The extra style is applied only from version 6.1 onwards. For example, 6.1 and 10.0
+            ' qualify and 6.0 does not.
+            If System.Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 cp.ExStyle = cp.ExStyle Or TransparentWS
                 Return cp
