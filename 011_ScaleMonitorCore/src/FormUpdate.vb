@@ -9,6 +9,8 @@ Public NotInheritable Class FormUpdate
 #Region " Dichiarazioni "
 
     Private Delegate Sub DelegateWriteToForm()
+    Private Delegate Sub DelegateUpdateFinished(ByVal sender As LiveUpdater, ByVal Result As Boolean, ByVal StartTime As Date, ByVal EndTime As Date, ByVal TotalSteps As Integer, ByVal StepsDone As Integer)
+    Private Delegate Sub DelegateStepDone(ByVal sender As LiveUpdater, ByVal e As LiveUpdateProgressEventArgs)
 
     ''' <summary>
     ''' Oggetto per la gestione della componente 
@@ -139,6 +141,10 @@ Public NotInheritable Class FormUpdate
                                     ByVal EndTime As Date, _
                                     ByVal TotalSteps As Integer, _
                                     ByVal StepsDone As Integer) Handles _upd.UpdateFinished
+        If Me.InvokeRequired Then
+            Me.Invoke(New DelegateUpdateFinished(AddressOf _upd_UpdateFinished), sender, Result, StartTime, EndTime, TotalSteps, StepsDone)
+            Return
+        End If
         Me._titleText = LanguageInterface.ModuleLanguage.Languages.GetValue("0513", "Aggiornamento Completato")
         Me._statusText = LanguageInterface.ModuleLanguage.Languages.GetValue("0511", "Necessario riavviare il programma per applicare l'aggiornamento.")
 
@@ -158,6 +164,10 @@ Public NotInheritable Class FormUpdate
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub _upd_StepDone(ByVal sender As LiveUpdater, ByVal e As LiveUpdateProgressEventArgs) Handles _upd.StepDone
+        If Me.InvokeRequired Then
+            Me.Invoke(New DelegateStepDone(AddressOf _upd_StepDone), sender, e)
+            Return
+        End If
         Me.prgProgress.MaximumValue = e.TotalSteps
         Me.prgProgress.Value = e.ProcessedStep
         Me.prgProgress.Invalidate()
