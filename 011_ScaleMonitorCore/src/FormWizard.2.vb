@@ -505,7 +505,7 @@ Partial Public Class FormWizard
         ' in "VER", and the third is the scale type.
         Dim dati As String() = Risp.Split(",")
 
-        If dati.Length = 3 Then
+        If dati.Length = 3 AndAlso (Not String.IsNullOrEmpty(Risp) And dati(0).EndsWith("VER")) AndAlso dati(1) <> "" AndAlso dati(2) <> "" Then
             If dati.Length >= 3 AndAlso (Not String.IsNullOrEmpty(Risp) And dati(0).EndsWith("VER")) AndAlso dati(1) <> "" AndAlso dati(2) <> "" Then
 
                 Me.Cursor = Cursors.Default
@@ -534,8 +534,7 @@ Partial Public Class FormWizard
                                 Label14.Text = Languages.GetValue("0320", "Bilancia Trovata") & " : " & _TipoBilancia
                                 _SoloLavoroBilancia = False
                                 btnNext.Enabled = True
-                                ' The serial settings are read back from the dropdowns only when
-                                ' the parser matches.
+                                ' The serial settings are read back from the dropdowns.
                                 COM = CStr(ddlCOM.SelectedItem)
                                 BAUDRATE = CInt(ddlCOMBaudrade.SelectedItem)
                                 PARITA = CInt(ddlCOMParita.SelectedItem)
@@ -550,6 +549,11 @@ Partial Public Class FormWizard
                                 Label14.Image = My.Resources.warning
                                 Label14.Text = Languages.GetValue("0320", "Bilancia Trovata") & " : " & _TipoBilancia
                                 btnNext.Enabled = True
+                                COM = CStr(ddlCOM.SelectedItem)
+                                BAUDRATE = CInt(ddlCOMBaudrade.SelectedItem)
+                                PARITA = CInt(ddlCOMParita.SelectedItem)
+                                DATABIT = CInt(ddlCOMBitDato.SelectedItem)
+                                STOPBIT = CInt(ddlCOMBitStop.SelectedItem)
                                 _NomeBilancia = _TipoBilancia
                             End If
                         End If
