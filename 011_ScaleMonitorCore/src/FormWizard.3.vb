@@ -76,6 +76,7 @@ Partial Public Class FormWizard
                 ' setta il file nella label ed in memoria
                 SetFileSalvataggio(Dialog.FileName)
             End If
+            Dialog.Dispose()
 
         End If
 
@@ -89,6 +90,7 @@ Partial Public Class FormWizard
                 ' setta il file nella label ed in memoria
                 SetFileSalvataggio(folderDialog.SelectedPath)
             End If
+            folderDialog.Dispose()
 
         End If
 
