@@ -88,12 +88,14 @@ Public Module ModuleMain
 
                                     preferenze.ShowDialog()
                                 End Using
+                                Setting = ClassSettings.DeserializeConfig(SettingsFileName)
+                                InitializeConnectionString(Setting.ConnectionStringDb)
                         End Select
                     End If
                 End Using
             End Using
-            ' Runs whatever the outcome of the check above, using the connection string read at
-            ' startup.
+            ' Runs whatever the outcome of the check above, using the connection string currently
+            ' saved in the settings.
             UpdateDatabase(Setting.ConnectionStringDb)
         End If
 
