@@ -115,6 +115,7 @@ Public Class UCHeaderColum
             ' A drag starts only if the press lands inside the resize zone found by the last mouse
             ' move.
             m_MouseDown = m_InResizeRect
+            If m_MouseDown Then m_diff_w = Me.Width - e.X
         End If
     End Sub
 
@@ -174,7 +175,7 @@ Public Class UCHeaderColum
     ' ridurre al minimo il flickering
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            If Environment.OSVersion.Version >= New Version(6, 1) Then
                 Dim cp As CreateParams = MyBase.CreateParams
                 ' WS_EX_COMPOSITED paints this control and its children double-buffered, bottom to
                 ' top.
