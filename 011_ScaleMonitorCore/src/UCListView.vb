@@ -158,7 +158,7 @@ Partial Public Class UCListView
                 End Try
             Next
         Else
-            For Each Ctr As UCHeaderColum In flpHeader.Controls
+            For Each Ctr As UCHeaderColum In HeaderColumns()
                 Try
                     With Ctr
                         If Not .ColumCheck Then
@@ -188,11 +188,21 @@ Partial Public Class UCListView
     ''' The function name serves as the counter, starting at 0. An empty header strip gives 0.
     ''' </summary>
     Private Function ColumnCheckedCount() As Integer
-        For Each Ctr As UCHeaderColum In flpHeader.Controls
+        For Each Ctr As UCHeaderColum In HeaderColumns()
             If Ctr.ColumCheck Then
                 ColumnCheckedCount += 1
             End If
         Next
+    End Function
+
+    Private Function HeaderColumns() As List(Of UCHeaderColum)
+        Dim headers As New List(Of UCHeaderColum)
+        For Each Ctl As Control In flpHeader.Controls
+            If TypeOf Ctl Is UCHeaderColum Then
+                headers.Add(CType(Ctl, UCHeaderColum))
+            End If
+        Next
+        Return headers
     End Function
 
     ''' <summary>
@@ -236,10 +246,10 @@ Partial Public Class UCListView
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            ' Only when the OS major version is 6 or more and the minor version is 1 or more,
+            ' Only when the OS version is 6.1 or later,
             ' WS_EX_COMPOSITED is added so the control and its children paint double-buffered,
             ' against flicker. Otherwise the base parameters are returned unchanged.
-            If (Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
+            If (Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1)) Then
                 Dim parms As CreateParams = MyBase.CreateParams
                 parms.ExStyle = parms.ExStyle Or &H2000000
                 Return parms
@@ -326,8 +336,10 @@ Partial Public Class UCListView
 
             ' A translucent orange box is drawn around the checkbox, with a 22x22 warning icon
             ' just to its right.
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(150, 253, 172, 31)), 0, 2, chkEditColums.Width + 4, chkEditColums.Height + 4)
-            e.Graphics.DrawRectangle(New Pen(Color.DarkOrange, 2), 1, 2, chkEditColums.Width + 2, chkEditColums.Height + 2)
+            Using fillBrush As New SolidBrush(Color.FromArgb(150, 253, 172, 31)), borderPen As New Pen(Color.DarkOrange, 2)
+                e.Graphics.FillRectangle(fillBrush, 0, 2, chkEditColums.Width + 4, chkEditColums.Height + 4)
+                e.Graphics.DrawRectangle(borderPen, 1, 2, chkEditColums.Width + 2, chkEditColums.Height + 2)
+            End Using
             e.Graphics.DrawImage(My.Resources.warning, chkEditColums.Width + 10, 2, 22, 22)
         End If
 
@@ -375,7 +387,7 @@ Partial Public Class UCListView
         ' next fits inside it.
         Dim scr As xListView.SCROLLINFO = ListViewData.ScrollInfoDetails
         flpHeader.HorizontalScroll.Minimum = scr.nMin
-        flpHeader.HorizontalScroll.Maximum = scr.nPage
+        flpHeader.HorizontalScroll.Maximum = scr.nMax
 
         flpHeader.HorizontalScroll.Value = scr.nPos
     End Sub
