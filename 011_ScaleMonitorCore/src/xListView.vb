@@ -23,7 +23,7 @@ Public Class xListView
     Private Const SIF_PAGE As Integer = &H2
     Private Const SIF_POS As Integer = &H4
     Private Const SIF_DISABLENOSCROLL As Integer = &H8
-    Private Const SIF_TRACKPOS As Integer = 10
+    Private Const SIF_TRACKPOS As Integer = &H10
     Private Const SIF_ALL As Integer = (SIF_RANGE Or SIF_PAGE Or SIF_POS Or SIF_TRACKPOS)
 
     ''' <summary>
@@ -330,16 +330,12 @@ Public Class xListView
 
                         Dim _ScrollValue As Integer = GetScrollPos(Me.Handle(), SBS_HORZ)
 
-                        RaiseEvent Scrolling(ScrollType.Horizontal, _ScrollValue)
-
                         'Scrolling Event:
                         RaiseEvent Scrolling(ScrollType.Horizontal, _ScrollValue)
 
                     Case ScrollBarActions.SB_ENDSCROLL
 
                         Dim _ScrollValue As Integer = GetScrollPos(Me.Handle(), SBS_HORZ)
-
-                        RaiseEvent Scrolled(ScrollType.Horizontal, _ScrollValue)
 
                         'Scrolled Event:
                         RaiseEvent Scrolled(ScrollType.Horizontal, _ScrollValue)
@@ -376,7 +372,7 @@ Public Class xListView
     ''' </summary>
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            If Environment.OSVersion.Version.Major >= 6 AndAlso Environment.OSVersion.Version.Minor >= 1 Then
+            If Environment.OSVersion.Version.Major > 6 OrElse (Environment.OSVersion.Version.Major = 6 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
                 Dim baseParams As CreateParams = MyBase.CreateParams
                 baseParams.ExStyle = baseParams.ExStyle Or &H2000000
                 Return baseParams
