@@ -531,7 +531,9 @@ Public Class FormAnagBase
         Dim ShRect As New Rectangle(rect.X + 3, rect.Y + 4, rect.Width, rect.Height)
         Dim ShPath As Drawing2D.GraphicsPath = GetButtonsPanelShape(ShRect, True)
         e.Graphics.FillPath(BRUSH_SHADOW, ShPath)
+        ShPath.Dispose()
         Dim path As Drawing2D.GraphicsPath = GetButtonsPanelShape(rect, False)  'Percorso della bolla
+        If BRUSH_BACK IsNot Nothing Then BRUSH_BACK.Dispose()
         BRUSH_BACK = GetButtonsPanelGradient(rect)  'Sfumatura lineare
         Dim Blnd As New System.Drawing.Drawing2D.Blend
         Dim fact() As Single = {0.0!, 0.2!, 0.6!, 0.8!, 1.0!, 1.0!}
@@ -540,7 +542,10 @@ Public Class FormAnagBase
         Blnd.Positions = pos
         Blnd.Factors = fact
         e.Graphics.FillPath(BRUSH_BACK, path)
-        e.Graphics.DrawPath(New Pen(COLOR_BORDER), path)
+        Using BorderPen As New Pen(COLOR_BORDER)
+            e.Graphics.DrawPath(BorderPen, path)
+        End Using
+        path.Dispose()
     End Sub
     Private Function GetButtonsPanelShape(ByVal rect As Rectangle, ByVal ToTop As Boolean) As Drawing2D.GraphicsPath
         Dim path As New Drawing2D.GraphicsPath
