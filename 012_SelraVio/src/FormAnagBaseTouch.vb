@@ -543,10 +543,12 @@ Public Class FormAnagBaseTouch
         Dim gpButtons As Drawing2D.GraphicsPath = GetButtonsPanelShape(RectShadow, True)
 
         e.Graphics.FillPath(BRUSH_SHADOW, gpButtons)
+        gpButtons.Dispose()
 
         Dim GpLayOut1 As Drawing2D.GraphicsPath = GetButtonsPanelShape(Rect, False)
 
 
+        If BRUSH_BACK IsNot Nothing Then BRUSH_BACK.Dispose()
         BRUSH_BACK = GetButtonsPanelGradient(Rect)
 
         Dim FocusScales() As Single = New Single() {0.0F, 0.2F, 0.6F, 0.8F, 1.0F, 1.0F}
@@ -563,7 +565,10 @@ Public Class FormAnagBaseTouch
 
         e.Graphics.FillPath(BRUSH_BACK, GpLayOut1)
 
-        e.Graphics.DrawPath(New Pen(COLOR_BORDER), GpLayOut1)
+        Using borderPen As New Pen(COLOR_BORDER)
+            e.Graphics.DrawPath(borderPen, GpLayOut1)
+        End Using
+        GpLayOut1.Dispose()
 
     End Sub
     Private Function GetButtonsPanelShape(ByVal rect As Rectangle, ByVal ToTop As Boolean) As Drawing2D.GraphicsPath
