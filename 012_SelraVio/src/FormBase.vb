@@ -65,7 +65,7 @@ Partial Public Class FormBase
         ' form is repainted so any highlight is cleared.
         If b_SelezionatoPulsanteEsci Then
             ' disegna solo il pulsante
-            Me.Invalidate(New Region(m_rect_Button))
+            Me.Invalidate(m_rect_Button)
         Else
             Me.Invalidate()
         End If
