@@ -70,7 +70,13 @@ Public Class FormComboBoxTouch
     End Sub
 
     Private Sub LoadItems(Optional search As String = "")
+        If bwLoad.IsBusy Then bwLoad.CancelAsync()
+        Dim oldItems(flpItems.Controls.Count - 1) As Control
+        flpItems.Controls.CopyTo(oldItems, 0)
         flpItems.Controls.Clear()
+        For Each oldItem As Control In oldItems
+            oldItem.Dispose()
+        Next
         Me.Refresh()
 
         ' Assigning the WithEvents field moves the DoWork handler to the new worker. A previous
@@ -89,16 +95,26 @@ Public Class FormComboBoxTouch
         Dim bmpSource As Bitmap = New Bitmap(Screen_Width, My.Computer.Screen.WorkingArea.Height + 35, PixelFormat.Format32bppArgb)
 
         Using bmpSource
-            Dim g As Graphics = Graphics.FromImage(bmpSource)
+            Using g As Graphics = Graphics.FromImage(bmpSource)
             With g
                 .SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                 .CompositingQuality = Drawing2D.CompositingQuality.HighQuality
                 .CopyFromScreen(New Point(0, 0), New Point(0, 0), New Size(My.Computer.Screen.WorkingArea.Width, My.Computer.Screen.WorkingArea.Height))
             End With
+            End Using
             ' FromHbitmap builds a separate image, so the source bitmap can be disposed when the
             ' Using block ends.
-            Return Image.FromHbitmap(bmpSource.GetHbitmap)
+            Dim hBmp As IntPtr = bmpSource.GetHbitmap
+            Try
+                Return Image.FromHbitmap(hBmp)
+            Finally
+                DeleteObject(hBmp)
+            End Try
         End Using
+    End Function
+
+    <System.Runtime.InteropServices.DllImport("gdi32.dll")>
+    Private Shared Function DeleteObject(hObject As IntPtr) As Boolean
     End Function
     Private Function DarkBrightness(_color As Color, factor As Decimal) As Color
         Dim c As Color = Color.FromArgb(CType(_color.A, Int32), Convert.ToInt32(CType(_color.R, Decimal) * factor), Convert.ToInt32(CType(_color.G, Decimal) * factor), Convert.ToInt32(CType(_color.B, Decimal) * factor))
@@ -184,9 +200,9 @@ Public Class FormComboBoxTouch
         flpItems.VerticalScroll.SmallChange = _itemHeight + (flpItems.Margin.Top * 2)
 
         Dim VerticalMinimum As Integer = 0
-        ' This counts all items, not only the filtered ones. For example, 10 items of 60 with a
-        ' margin of 1 give 610.
-        Dim VerticalMaximum As Integer = ((_itemHeight * _comboboxControl.Items.Count) + (flpItems.Margin.Top * _comboboxControl.Items.Count))
+        ' This counts all items, not only the filtered ones, so it is capped at the scroll maximum.
+        ' For example, 10 items of 60 with a margin of 1 give 610.
+        Dim VerticalMaximum As Integer = Math.Min(((_itemHeight * _comboboxControl.Items.Count) + (flpItems.Margin.Top * _comboboxControl.Items.Count)), flpItems.VerticalScroll.Maximum)
         Dim VerticalValue As Integer = 0
 
         If (_moveDown) Then
@@ -224,6 +240,7 @@ Public Class FormComboBoxTouch
 
         Dim item As Object
         Dim search As String = e.Argument
+        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         Dim ShowItem As Boolean
         Dim btn As SYButton
         ' The timers on the UI thread read this flag to disable input and show the loading image.
@@ -232,6 +249,10 @@ Public Class FormComboBoxTouch
         Dim aggiunti As Integer = 0
 
         For Each item In _comboboxControl.Items
+            If worker.CancellationPending Then
+                e.Cancel = True
+                Return
+            End If
             ShowItem = True
             If search.Trim.Length > 0 Then
                 ' Contains is case-sensitive. A blank or whitespace-only search shows every item.
@@ -261,6 +282,11 @@ Public Class FormComboBoxTouch
 
                 btn.Tag = item
                 AddItem(btn)
+                If worker.CancellationPending Then
+                    flpItems.Invoke(New MethodInvoker(AddressOf btn.Dispose))
+                    e.Cancel = True
+                    Return
+                End If
                 aggiunti += 1
                 AddHandler btn.Click, AddressOf btnItem_Click
                 AddHandler btn.DoubleClick, AddressOf btnItem_Click
@@ -274,7 +300,7 @@ Public Class FormComboBoxTouch
             RefreshLoading()
         Next
 
-        _loading = False
+        If Not worker.CancellationPending Then _loading = False
     End Sub
 
     Private Sub TLoading_Tick(sender As Object, e As EventArgs) Handles TLoading.Tick
