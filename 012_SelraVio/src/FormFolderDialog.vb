@@ -131,7 +131,13 @@ Public Class FormFolderDialog
     End Function
 
     Private Sub LoadSubFolders(folder As String)
-        For Each subFolder As String In Directory.GetDirectories(folder)
+        Dim subFolders As String() = {}
+        Try
+            subFolders = Directory.GetDirectories(folder)
+        Catch ex As Exception
+
+        End Try
+        For Each subFolder As String In subFolders
             Try
                 Dim dInfo As New DirectoryInfo(subFolder)
                 ' Equality is exact, so only folders whose attributes are exactly
@@ -242,16 +248,17 @@ Public Class FormFolderDialog
         NewFolderMode(False)
         Try
             ' For Tag "D:\Dati" and name "Foto" this gives "D:\Dati\Foto".
-            Dim NewFolder As String = CStr(Me.trwFolders.SelectedNode.Tag & "\" & txtNewFolderName.Text.Trim)
+            Dim NewFolder As String = CStr(Me.trwFolders.SelectedNode.Tag).TrimEnd("\"c) & "\" & txtNewFolderName.Text.Trim
 
             Dim nodeFolder As New TreeNode(New DirectoryInfo(NewFolder).Name)
             nodeFolder.Tag = NewFolder
 
             ' The node is added only if the folder was created. On an exception the tree is left
             ' unchanged and only the message is shown.
+            If txtNewFolderName.Text.Trim.Length = 0 Then Exit Try
             Directory.CreateDirectory(NewFolder)
 
-            Me.trwFolders.SelectedNode.Nodes.Add(nodeFolder)
+            If Not NodeExists(Me.trwFolders.SelectedNode, nodeFolder) Then Me.trwFolders.SelectedNode.Nodes.Add(nodeFolder)
             Me.trwFolders.SelectedNode.ExpandAll()
 
         Catch ex As Exception
