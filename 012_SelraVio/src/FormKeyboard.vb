@@ -256,7 +256,7 @@ Public Class FormKeyboard
 
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            MyBase.OnMouseDoubleClick(e)
+            MyBase.OnMouseDown(e)
 
 
             ' A second press before release is ignored; the flag also tells the repeat timer
@@ -883,6 +883,7 @@ Public Class FormKeyboard
 
 
         Dim myPath As GraphicsPath = GetButtonPath(rect)
+        brush.Dispose()
         brush = New LinearGradientBrush(rect, TextBoxBackColorFrom, TextBoxBackColorTo, LinearGradientMode.Vertical)
         g.FillPath(brush, myPath)
 
@@ -911,7 +912,11 @@ Public Class FormKeyboard
         Me.Controls.Remove(m_TargetObject)
         m_TargetObject.Size = m_Target_Original_Size
         m_TargetObject.Location = m_Target_Original_Location
+        Dim enlargedFont As Font = m_TargetObject.Font
         m_TargetObject.Font = Me.m_Target_Original_Font
+        If (TypeOf m_TargetObject Is SYTextBox OrElse TypeOf m_TargetObject Is SYMaskedTextBox) AndAlso enlargedFont IsNot Me.m_Target_Original_Font Then
+            enlargedFont.Dispose()
+        End If
         m_TargetObject.Dock = Me.m_Target_Original_Dock
 
         If TypeOf m_TargetObject Is SYTextBox Then
@@ -1110,7 +1115,9 @@ Public Class FormKeyboard
 
             Case "@[SPACE]"
 
-                PressKey(Keys.Space)
+                If virtualPress Then
+                    PressKey(Keys.Space)
+                End If
 
             ' Esc and Enter send nothing here; OnButtonUp restores the field and closes the
             ' form.
@@ -1167,6 +1174,11 @@ Public Class FormKeyboard
             Case "@[DEL]"
                 If virtualPress Then
                     ReleaseKey(Keys.Back)
+                End If
+
+            Case "@[SPACE]"
+                If virtualPress Then
+                    ReleaseKey(Keys.Space)
                 End If
 
             Case "@[ENTER]"
