@@ -13,6 +13,7 @@ Public Class MyCombo
     Private MyHeight As Integer = MyBase.Height
     Private AutoChangingFont As Boolean = False
     Private PreviousAutoCompleteMode As AutoCompleteMode = AutoCompleteMode.None
+    Private SubscribedParent As Control = Nothing
 
     Private _autoUpdateSearch As Boolean = False
 
@@ -52,10 +53,16 @@ Public Class MyCombo
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         MyBase.OnParentChanged(e)
 
+        If SubscribedParent IsNot Nothing Then
+            RemoveHandler SubscribedParent.SizeChanged, AddressOf OnParentResize
+            SubscribedParent = Nothing
+        End If
+
         If Me.Parent IsNot Nothing Then
             PrevParentHeight = Me.Parent.Height
             MyHeight = MyBase.Height
             AddHandler Me.Parent.SizeChanged, AddressOf OnParentResize
+            SubscribedParent = Me.Parent
         End If
     End Sub
     Protected Overrides Sub OnDockChanged(ByVal e As System.EventArgs)
@@ -158,7 +165,9 @@ Public Class MyCombo
 
         ' Autocomplete is switched off while the list is open. OnSelectedIndexChanged puts it back
         ' once the list is closed.
-        PreviousAutoCompleteMode = Me.AutoCompleteMode
+        If Me.AutoCompleteMode <> AutoCompleteMode.None Then
+            PreviousAutoCompleteMode = Me.AutoCompleteMode
+        End If
         Me.AutoCompleteMode = AutoCompleteMode.None
     End Sub
 
