@@ -289,7 +289,9 @@ Public Class SYButton
                         End Using
                     End If
                 Else
-                    e.Graphics.FillPath(New SolidBrush(Me._ButtonColor), CurvePath)
+                    Using FillBrush As New SolidBrush(Me._ButtonColor)
+                        e.Graphics.FillPath(FillBrush, CurvePath)
+                    End Using
                 End If
             End If
 
@@ -301,6 +303,7 @@ Public Class SYButton
 
 
             'Dessin d'un texte et / ou d'une image
+            Using TextBrush As New SolidBrush(Me.ForeColor)
             If Me._image IsNot Nothing Then
                 ' The image is always drawn square at the font height plus 10, whatever its own
                 ' size or aspect: Font.Height 15 gives 25x25.
@@ -312,43 +315,44 @@ Public Class SYButton
                                 ' Margin serves as inner padding from the left or right edge. A
                                 ' 5-pixel gap always separates the image from the text.
                                 e.Graphics.DrawImage(Me._image, Me.Margin.Left, (CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2)), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), Me.Margin.Left + ImageSize + 5, TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, Me.Margin.Left + ImageSize + 5, TextY)
                             Case eTextAlign.Center
                                 ' The image and text form one block of width ImageSize + TextX,
                                 ' centred as a unit. With a width of 200, an image of 25 and text
                                 ' 75 wide, the image is at 100 - 50 = 50 and the text at 50 + 25 +
                                 ' 5 = 80.
                                 e.Graphics.DrawImage(Me._image, (CInt(ButtonRectangle.Width / 2) - (CInt((ImageSize + TextX) / 2))), (CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2)), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(ButtonRectangle.Width / 2) - CInt((ImageSize + TextX) / 2) + ImageSize + 5, TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, CInt(ButtonRectangle.Width / 2) - CInt((ImageSize + TextX) / 2) + ImageSize + 5, TextY)
                             Case eTextAlign.Right
                                 ' The text ends Margin.Right from the right edge. The image sits 5
                                 ' pixels to the left of the text.
                                 e.Graphics.DrawImage(Me._image, ButtonRectangle.Width - Me.Margin.Right - TextX - 5 - ImageSize, (CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2)), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), ButtonRectangle.Width - Me.Margin.Right - TextX, TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, ButtonRectangle.Width - Me.Margin.Right - TextX, TextY)
                         End Select
                     Case eImagePosition.AfterText
                         Select Case Me._textAlign
                             Case eTextAlign.Left
                                 e.Graphics.DrawImage(Me._image, Me.Margin.Left + TextX + 5, CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), Me.Margin.Left, TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, Me.Margin.Left, TextY)
                             Case eTextAlign.Center
                                 e.Graphics.DrawImage(Me._image, (CInt(ButtonRectangle.Width / 2) - CInt((ImageSize - TextX - 5) / 2)), (CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2)), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(ButtonRectangle.Width / 2) - CInt((ImageSize + TextX + 5) / 2), TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, CInt(ButtonRectangle.Width / 2) - CInt((ImageSize + TextX + 5) / 2), TextY)
                             Case eTextAlign.Right
                                 e.Graphics.DrawImage(Me._image, ButtonRectangle.Width - Me.Margin.Right - ImageSize, CInt(ButtonRectangle.Height / 2) - CInt(ImageSize / 2), ImageSize, ImageSize)
-                                e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), ButtonRectangle.Width - Me.Margin.Right - TextX - ImageSize - 5, TextY)
+                                e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, ButtonRectangle.Width - Me.Margin.Right - TextX - ImageSize - 5, TextY)
                         End Select
                 End Select
             Else
                 Select Case Me._textAlign
                     Case eTextAlign.Left
-                        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), Me.Margin.Left, TextY)
+                        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, Me.Margin.Left, TextY)
                     Case eTextAlign.Center
-                        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CInt(ButtonRectangle.Width / 2) - CInt(e.Graphics.MeasureString(Me.Text, Me.Font).Width / 2), TextY)
+                        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, CInt(ButtonRectangle.Width / 2) - CInt(e.Graphics.MeasureString(Me.Text, Me.Font).Width / 2), TextY)
                     Case eTextAlign.Right
-                        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), ButtonRectangle.Width - e.Graphics.MeasureString(Me.Text, Me.Font).Width - Me.Margin.Right, TextY)
+                        e.Graphics.DrawString(Me.Text, Me.Font, TextBrush, ButtonRectangle.Width - e.Graphics.MeasureString(Me.Text, Me.Font).Width - Me.Margin.Right, TextY)
                 End Select
             End If
+            End Using
 
 
             ' The Paint event is raised here, so handlers draw over the fill and text but under
@@ -356,7 +360,7 @@ Public Class SYButton
             MyBase.OnPaint(e)
 
             If Me._ButtonBorderWidth > 0 Then
-                Using MyPen As New System.Drawing.Pen(New SolidBrush(Me._ButtonBorderColor), Me._ButtonBorderWidth)
+                Using MyPen As New System.Drawing.Pen(Me._ButtonBorderColor, Me._ButtonBorderWidth)
                     e.Graphics.DrawPath(MyPen, CurvePath)
                 End Using
             End If
@@ -365,7 +369,9 @@ Public Class SYButton
             ' including the border.
             If Me.Enabled = False Then
                 'Grise le bouton lorsque l'évènement Enabled = False
-                e.Graphics.FillPath(New SolidBrush(Color.FromArgb(50, 0, 0, 0)), CurvePath)
+                Using OverlayBrush As New SolidBrush(Color.FromArgb(50, 0, 0, 0))
+                    e.Graphics.FillPath(OverlayBrush, CurvePath)
+                End Using
             End If
 
         End Using
