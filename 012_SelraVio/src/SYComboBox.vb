@@ -267,13 +267,17 @@ Partial Public Class SYComboBox
         If Not m_isTouch Then Return
         ' This draws outside OnPaint on a new Graphics, so the next full paint replaces the
         ' highlight with the normal button.
-        Me.DrawButtonHilighted(Me.ButtonRect, Me.CreateGraphics)
+        Dim g As Graphics = Me.CreateGraphics
+        Me.DrawButtonHilighted(Me.ButtonRect, g)
+        g.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)
         MyBase.OnMouseLeave(e)
         If Not m_isTouch Then Return
-        Me.DrawButton(Me.ButtonRect, Me.CreateGraphics)
+        Dim g As Graphics = Me.CreateGraphics
+        Me.DrawButton(Me.ButtonRect, g)
+        g.Dispose()
     End Sub
 
     Private Sub UCombo_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -325,7 +329,7 @@ Partial Public Class SYComboBox
         Dim wSize As SizeF = g.MeasureString(txt, Me.m_combo.Font, 999)
         Dim tmpRect As Rectangle = Me.ButtonRect
         While wSize.Width > Me.Width - tmpRect.Width
-            If txt.Length <= 0 Then Return
+            If txt.Length <= 0 Then brush.Dispose() : Return
             txt = Mid(txt, 1, txt.Length - 1)
             wSize = g.MeasureString(txt, Me.m_combo.Font, 999)
         End While
@@ -345,10 +349,11 @@ Partial Public Class SYComboBox
         ' The top line is darker and the other three sides are lighter.
         Dim Pen1 As New Pen(Color.FromArgb(255, 171, 173, 179), 1)
         g.DrawLine(Pen1, New PointF(0, 0), New PointF(m_rect.Width, 0))
+        Pen1.Dispose()
         Pen1 = New Pen(Color.FromArgb(255, 226, 227, 234), 1)
         g.DrawLine(Pen1, New PointF(0, 0), New PointF(0, m_rect.Height))
         g.DrawLine(Pen1, New PointF(0, m_rect.Height - 1), New PointF(m_rect.Width, m_rect.Height - 1))
-        g.DrawLine(Pen1, New PointF(m_rect.Width, 0), New PointF(m_rect.Width, m_rect.Height))
+        g.DrawLine(Pen1, New PointF(m_rect.Width - 1, 0), New PointF(m_rect.Width - 1, m_rect.Height))
         Pen1.Dispose()
         Pen1 = Nothing
     End Sub
