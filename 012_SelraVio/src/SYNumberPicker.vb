@@ -76,7 +76,7 @@ Public Class SYNumberPicker
         Set(ByVal value As Integer)
             ' When the new maximum is below the current value, the value is pulled down to it and
             ' ValueChanged fires.
-            If m_Maximum >= m_minimum Then
+            If value >= m_minimum Then
                 m_Maximum = value
                 If m_Value > m_Maximum Then
                     Value = m_Maximum
@@ -91,7 +91,7 @@ Public Class SYNumberPicker
             Return m_minimum
         End Get
         Set(ByVal value As Integer)
-            If m_minimum <= m_Maximum Then
+            If value <= m_Maximum Then
                 m_minimum = value
                 If m_Value < m_minimum Then
                     Value = m_minimum
@@ -112,7 +112,7 @@ Public Class SYNumberPicker
                 If theValue >= m_minimum And theValue <= m_Maximum Then
                     m_Value = theValue
                     ' Only the number area is repainted.
-                    Invalidate(New Region(m_RectNum))
+                    Invalidate(m_RectNum)
                     RaiseEvent ValueChanged(Me, m_Value)
                 End If
             End If
@@ -366,8 +366,10 @@ Public Class SYNumberPicker
         ' GetItemPath reads the field, so the radius is halved only for the inner shape and
         ' restored right after. With 20 the inner radius is 10.
         m_ArcPixels = m_ArcPixels / 2
+        fboxpath.Dispose()
         fboxpath = GetItemPath(bounds, eItemPos.ALL)
         m_ArcPixels = myOldArc
+        myBrush.Dispose()
         myBrush = New Drawing2D.LinearGradientBrush(bounds, m_BackColorFrom, m_BackColorTo, Drawing2D.LinearGradientMode.Horizontal)
         myBlend = New Drawing2D.Blend
         With myBlend
@@ -384,6 +386,7 @@ Public Class SYNumberPicker
         myBrush = Nothing
 
         bounds = Nothing
+        fboxpath.Dispose()
         fboxpath = GetItemPath(m_RectAll, eItemPos.ALL)
 
 
@@ -448,9 +451,11 @@ Public Class SYNumberPicker
             newfont = New Font(_OrFont.FontFamily, myFontSize, FontStyle.Regular, GraphicsUnit.Point)
             size = g.MeasureString(New String(_Char, MaxChar), newfont)
             If size.Width > _Rect.Width * 0.8 Or size.Height > _Rect.Height * 0.8 Then
-                GetMaxFont = New Font(newfont.FontFamily, newfont.Size - 1, FontStyle.Regular, GraphicsUnit.Point)
+                GetMaxFont = New Font(newfont.FontFamily, Math.Max(1.0F, newfont.Size - 1), FontStyle.Regular, GraphicsUnit.Point)
+                newfont.Dispose()
                 Exit Do
             End If
+            newfont.Dispose()
             myFontSize += 1
         Loop
     End Function
@@ -524,7 +529,7 @@ Public Class SYNumberPicker
         ' A selection repaints only that button. No selection repaints everything, so an old
         ' highlight is cleared.
         If m_SelectedBtn <> Nothing Then
-            Invalidate(New Region(m_SelectedBtn))
+            Invalidate(m_SelectedBtn)
         Else
             Invalidate()
         End If
