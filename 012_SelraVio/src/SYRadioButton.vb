@@ -59,10 +59,14 @@ Public Class SYRadioButton
       If BorderSize < 1 Then BorderSize = 1
 
       'Draw Thin Black Border
-      g.DrawEllipse(New Pen(_Border1Color), _CheckRectangle)
+      Using p1 As New Pen(_Border1Color)
+        g.DrawEllipse(p1, _CheckRectangle)
+      End Using
 
       'Draw Solid White Interior
-      g.FillEllipse(New SolidBrush(_Border2Color), _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+      Using b2 As New SolidBrush(_Border2Color)
+        g.FillEllipse(b2, _CheckRectangle.X + 1, _CheckRectangle.Y + 1, _CheckRectangle.Width - 1, _CheckRectangle.Height - 1)
+      End Using
 
       Dim x, y, width, height As Integer
 
@@ -78,16 +82,20 @@ Public Class SYRadioButton
       ' The angle is in degrees, so the gradient is only tilted slightly.
       g3.RotateTransform(0.25)
       g.FillEllipse(g3, x, y, width, height)
+      g3.Dispose()
 
       'Draw Inner Cover of Button... an Inverse Blue/Gray Gradient
       Dim g4 As LinearGradientBrush = New LinearGradientBrush(New Point(x + 1, y + 1), New Point(x + width - 1, y + height - 1), _Border4Color1, _Border4Color2)
       g4.RotateTransform(0.25)
       g.FillEllipse(g4, x + 1, y + 1, width - 2, height - 2)
+      g4.Dispose()
 
       'Draw Selected Button
       If Me.Checked Then
         'Draw Inner Black Border of Button Dot
-        g.DrawEllipse(New Pen(Color.FromArgb(255, 24, 51, 72), 1), x + 2, y + 2, width - 4, height - 4)
+        Using p2 As New Pen(Color.FromArgb(255, 24, 51, 72), 1)
+          g.DrawEllipse(p2, x + 2, y + 2, width - 4, height - 4)
+        End Using
 
         'Draw Inner Blue Dot
         Dim center As New Point(x + 2, y + 2)
@@ -96,6 +104,7 @@ Public Class SYRadioButton
         Dim g2 As LinearGradientBrush = New LinearGradientBrush(center, center2, Color.FromArgb(255, 255, 255, 255), Color.DarkBlue)
         g2.RotateTransform(0.25)
         g.FillEllipse(g2, x + 2, y + 2, width - 4, height - 4)
+        g2.Dispose()
 
       End If
 
