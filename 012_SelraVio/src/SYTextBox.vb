@@ -154,10 +154,12 @@ Public Class SYTextBox
   End Sub
 
   Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+    MyBase.OnGotFocus(e)
     Me.AggiornaBackColor()
   End Sub
 
   Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
+    MyBase.OnLostFocus(e)
     Me.AggiornaBackColor()
   End Sub
 
