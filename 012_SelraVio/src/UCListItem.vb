@@ -36,8 +36,12 @@ Public Class UCListItem
     End Property
     Public ReadOnly Property Qta() As Integer
         Get
-            ' Empty, non-numeric or out-of-range text throws instead of returning a number.
-            Return CInt(Me.txtQta.Text)
+            ' Empty or non-numeric text returns 0; out-of-range text still throws.
+            Try
+                Return CInt(Me.txtQta.Text)
+            Catch ex As InvalidCastException
+                Return 0
+            End Try
         End Get
     End Property
     Public Property Abilitato() As Boolean
