@@ -354,6 +354,7 @@ Public Class UCScroll
         ' inset area and leaves a plain frame around it.
         myBrushBack = New SolidBrush(BACK_COLOR)
         g.FillRectangle(myBrushBack, rEntire)
+        myBrushBack.Dispose()
 
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             myBrushBack = New LinearGradientBrush(rEntire, _
@@ -365,7 +366,10 @@ Public Class UCScroll
 
         Dim pthSeparator As GraphicsPath = GetSeparatorPath(rEntire)
         ' The separator fades from SEPARATOR_COLOR into the background across the row.
-        g.FillPath(New LinearGradientBrush(rEntire, SEPARATOR_COLOR, BACK_COLOR, LinearGradientMode.Horizontal), pthSeparator)
+        Using brSeparator As New LinearGradientBrush(rEntire, SEPARATOR_COLOR, BACK_COLOR, LinearGradientMode.Horizontal)
+            g.FillPath(brSeparator, pthSeparator)
+        End Using
+        pthSeparator.Dispose()
 
         'Paint the text
         Dim stxt As String = lst.Items(e.Index).ToString
@@ -384,7 +388,7 @@ Public Class UCScroll
         ' Once a character has been cut, the width is measured with "..." attached, so the cut
         ' stops where text plus ellipsis fits. With ITM_WIDTH 255 and the defaults, that leaves
         ' 255 - 28 - 15 - 10 = 202 px before the circle.
-        While g.MeasureString(stxt & If(bHasBeenCut, "...", ""), Font).Width > e.Bounds.X + rEntire.Width - CIRCLE_DIAMETER - CIRCLE_RIGHT_MARGIN - (rEntire.X + ITEM_TEXT_X_OFFSET)
+        While Len(stxt) > 0 AndAlso g.MeasureString(stxt & If(bHasBeenCut, "...", ""), Font).Width > e.Bounds.X + rEntire.Width - CIRCLE_DIAMETER - CIRCLE_RIGHT_MARGIN - (rEntire.X + ITEM_TEXT_X_OFFSET)
             bHasBeenCut = True
             stxt = stxt.Remove(stxt.Length - 1)
         End While
@@ -407,6 +411,7 @@ Public Class UCScroll
         'Draw the circle
         Dim rCircle As New RectangleF(e.Bounds.X + rEntire.Width - CIRCLE_DIAMETER - CIRCLE_RIGHT_MARGIN, e.Bounds.Y + (rEntire.Height / 2) - (CIRCLE_DIAMETER / 2), CIRCLE_DIAMETER, CIRCLE_DIAMETER)
 
+        myBrushToDraw.Dispose()
         myBrushToDraw = New LinearGradientBrush(rCircle, CIRCLE_BACK_COLOR, BACK_COLOR, LinearGradientMode.ForwardDiagonal)
         g.FillEllipse(myBrushToDraw, rCircle)
         ' Inset by the border width on every side, so the second ring is drawn just inside the
@@ -450,8 +455,8 @@ Public Class UCScroll
     End Sub
 
     Private Sub pnlCont_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlCont.Paint
-        ' The rounded outline uses 20 px arcs on the clip rectangle of this paint.
-        Dim pthBorder As GraphicsPath = GetExternalPath(e.ClipRectangle, ARC_PIXELS)
+        ' The rounded outline uses 20 px arcs on the client area of the panel.
+        Dim pthBorder As GraphicsPath = GetExternalPath(pnlCont.ClientRectangle, ARC_PIXELS)
         Dim myBrush As SolidBrush = Nothing
         Dim pBorder As Pen = Nothing
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
