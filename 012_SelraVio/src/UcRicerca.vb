@@ -4,6 +4,7 @@ Public Class UcRicerca
     Private FieldsList As New List(Of cField)
     Private FilterList As New List(Of String)
     Private mBasicMode As Boolean = True
+    Private mClearingKeyword As Boolean = False
 
 
     Public Enum enFieldType As Byte
@@ -94,12 +95,14 @@ Public Class UcRicerca
                 Select Case dtg.Columns(i).ValueType.Name.ToString
                     Case "String"
                         FieldType = enFieldType.TextType
-                    Case "Numeric"
+                    Case "Numeric", "Byte", "Int16", "Int32", "Int64", "Single", "Double"
                         FieldType = enFieldType.NumberType
                     Case "Decimal"
                         FieldType = enFieldType.NumberType
                     Case "DateTime"
                         FieldType = enFieldType.DateType
+                    Case Else
+                        FieldType = enFieldType.TextType
                 End Select
 
                 FieldsList.Add(New cField(dtg.Columns(i).DataPropertyName.ToString(), _
@@ -170,7 +173,11 @@ Public Class UcRicerca
                 Case Else
                     strFiltro = " AND  (1=1) "
             End Select
-            If Not CmbKey Then RaiseEvent SearchChanged(Me, New EventArgs()) Else txtKeyword.Text = ""
+            If CmbKey AndAlso txtKeyword.Text = "" AndAlso Not mClearingKeyword Then
+                strFiltro = " AND  (1=1) "
+                CmbKey = False
+            End If
+            If Not CmbKey Then RaiseEvent SearchChanged(Me, New EventArgs()) Else mClearingKeyword = True : txtKeyword.Text = "" : mClearingKeyword = False
         End If
     End Sub
 
