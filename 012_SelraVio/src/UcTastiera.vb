@@ -116,10 +116,9 @@ Public Class UcTastiera
             ' The first repeat comes one interval after the press, and the Click on release adds
             ' one more key.
             KeyPressed(_CurrentButtonDown, Nothing)
-            ' DateDiff counts whole second boundaries crossed, so the 50 ms rate starts once that
-            ' count exceeds KeyboardSpeedPressSeconds; with 0.2 this means after at least one
-            ' boundary.
-            If DateDiff(DateInterval.Second, _ButtonDownTime, Now) > _KeyboardSpeedPressSeconds Then
+            ' The 50 ms rate starts once the time the key has been held exceeds
+            ' KeyboardSpeedPressSeconds.
+            If (Now - _ButtonDownTime).TotalSeconds > _KeyboardSpeedPressSeconds Then
                 TButtonPress.Interval = 50
             End If
         Else
