@@ -20,7 +20,7 @@ Friend Class User32
     Declare Function ReleaseDC Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal hdc As IntPtr) As Integer
 
     <DllImport("user32.dll", EntryPoint:="InvalidateRect")>
-    Public Shared Function InvalidateRect(ByVal hWnd As IntPtr, ByVal lpRect As RECT, ByVal bErase As Boolean) As Boolean
+    Public Shared Function InvalidateRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT, ByVal bErase As Boolean) As Boolean
     End Function
     ''' <summary>
     ''' Windows keeps a display counter that each call raises or lowers, and the cursor shows only
@@ -40,18 +40,18 @@ Friend Class User32
     End Enum
 
     Public Structure POINTAPI
-        Public x As Long
-        Public y As Long
+        Public x As Integer
+        Public y As Integer
 
         Public ReadOnly Property MOUSE_X() As Long
             Get
-                Return x And 65535L
+                Return x
             End Get
         End Property
 
         Public ReadOnly Property MOUSE_Y() As Long
             Get
-                Return (x And -65536L) >> 32
+                Return y
             End Get
         End Property
     End Structure
