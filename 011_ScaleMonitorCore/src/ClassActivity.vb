@@ -906,13 +906,15 @@ Public Class ClassActivity
             If F.Exists Then
 
                 Dim FS As FileStream
-                FS = New FileStream(FileName, FileMode.Open)
+                FS = New FileStream(FileName, FileMode.Open, FileAccess.Read)
 
                 Dim _trancode As ClassActivity = New ClassActivity
 
-                _trancode = Serial.Deserialize(FS)
-
-                FS.Close()
+                Try
+                    _trancode = Serial.Deserialize(FS)
+                Finally
+                    FS.Close()
+                End Try
 
                 Return _trancode
             Else
