@@ -467,8 +467,9 @@ Partial Public Class Form1
             ReadedBytes = 0
             TotalBytes = httpRes.ContentLength
             Dim bytesBuffer(511) As Byte
-            Do While ReadedBytes < TotalBytes
+            Do While ReadedBytes < TotalBytes OrElse TotalBytes < 0
                 chunk = allStream.Read(bytesBuffer, 0, bytesBuffer.Length)
+                If chunk = 0 AndAlso TotalBytes < 0 Then Exit Do
                 If chunk = 0 Then Throw New IOException("Connection closed before the whole file came")
                 strFile.Write(bytesBuffer, 0, chunk)
                 ReadedBytes += chunk
@@ -495,7 +496,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub bwTVDownload_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bwTVDownload.ProgressChanged
-        pbTV.Value = (ReadedBytes / TotalBytes) * 100
+        If TotalBytes > 0 Then pbTV.Value = (ReadedBytes / TotalBytes) * 100
         lblTVProgress.Text = "( " & Decimal.Round(CDec(ReadedBytes / (1024 * 1024)), 1).ToString & " MB / " & Decimal.Round(CDec(TotalBytes / (1024 * 1024)), 1).ToString & " MB )"
     End Sub
 
