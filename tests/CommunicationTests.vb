@@ -228,6 +228,10 @@ Public Class CommunicationTests
             scale.ListenerTCPPort = port
             scale.Go()
             Using client As New TcpClient("127.0.0.1", port)
+                ' A long text without a terminator is dropped, and the client is still served.
+                Dim noise As Byte() = Text.Encoding.ASCII.GetBytes(New String("X"c, 300))
+                client.GetStream().Write(noise, 0, noise.Length)
+                Threading.Thread.Sleep(300)
                 Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("ZERO" & vbCrLf)
                 client.GetStream().Write(bytes, 0, bytes.Length)
                 Dim answer As String = ""

@@ -186,9 +186,16 @@ Public Class ConfigurationScreensTests
                     Part(Of ComboBox)(dialog.UCCommunication, "ComboBoxRSuffix").SelectedItem = "CR"
                     Part(Of NumericUpDown)(dialog.UCCommunication, "NumericUpDownTimer").Value = 250
                     Dim capacities As List(Of ClassCapacity) = dialog.Capacities
-                    capacities(0) = New ClassCapacity(True, "1", 15, ClassCapacity.eUnitaDiMisura.Kg, 5, ClassCapacity.eUnitaDiMisura.g, 3)
-                    dialog.Capacities = capacities
-                    Return Click(top, "_ButtonOK")
+                    ' a capacity with decimals, in a culture whose decimal mark is the dot
+                    Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                    Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+                    Try
+                        capacities(0) = New ClassCapacity(True, "1", 1.5D, ClassCapacity.eUnitaDiMisura.Kg, 0.5D, ClassCapacity.eUnitaDiMisura.g, 3)
+                        dialog.Capacities = capacities
+                        Return Click(top, "_ButtonOK")
+                    Finally
+                        Threading.Thread.CurrentThread.CurrentCulture = culture
+                    End Try
                 End Function)
             Assert.Equal(3, done)
             Assert.True(IO.File.Exists(file))
@@ -202,7 +209,8 @@ Public Class ConfigurationScreensTests
             Assert.Equal(vbCrLf, scale.CommandTerminator)
             Assert.Equal(250, scale.TimerScaleInterval)
             Assert.True(scale.Capacities(0).Enabled)
-            Assert.Equal(15D, scale.Capacities(0).Capacity)
+            Assert.Equal(1.5D, scale.Capacities(0).Capacity)
+            Assert.Equal(0.5D, scale.Capacities(0).Division)
 
             ' configured again: the dialog shows what was saved; switched to TCP, the rest is kept
             Dim shown As String = ""

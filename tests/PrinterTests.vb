@@ -79,11 +79,13 @@ Public Class PrinterTests
                 Dim document As New Elements
                 document.AddElement(dpl)
                 Dim failure As Exception = Nothing
+                ' The same printer prints a second label too.
                 Using printer As IPrinter = New Printer(New IO.Ports.SerialPort(link))
+                    printer.Print(document, failure)
                     printer.Print(document, failure)
                 End Using
                 Assert.Null(failure)
-                Assert.True(CommunicationTests.WaitFor(Function() File.ReadAllText(link & ".prn", Encoding.ASCII) = dpl, 10))
+                Assert.True(CommunicationTests.WaitFor(Function() File.ReadAllText(link & ".prn", Encoding.ASCII) = dpl & dpl, 10))
             Finally
                 socat.Kill()
                 File.Delete(link & ".prn")

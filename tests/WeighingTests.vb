@@ -421,6 +421,8 @@ Public Class WeighingTests
         Dim content As String = String.Join(vbCrLf, Enumerable.Range(1, 40).Select(Function(i) "L" & i & ";" & (i * 10)))
         File.WriteAllText(Path.Combine(memory, "PRINTER.TXT"), content)
         Dim link As String = Path.Combine(_Folder, "ttyScale")
+        ' A file left by an earlier transfer is not read into this one.
+        File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Import.txt"), "OLD;1" & vbCrLf)
         Using standIn As StandInProcess = StandInProcess.Scale("--serial " & link & " --memory " & memory)
             Dim scale As New ClassScale With {.Description = "Weigh test", .CommunicationMode = ClassScale.ComunicationMode.Seriale, .COM_Port = link}
             Dim lines As List(Of String) = Import(NewActivity(4, ""), scale, Function(c) c.Items.Count - 2)
