@@ -27,7 +27,7 @@ Public Class FormComboBoxTouch
         Dim img As Image = GetScreenshot()
         ' The screenshot is taken in the constructor, before this form is shown, so the blurred
         ' background is the screen underneath it.
-        Me.BackgroundImage = ClassBitmapFilters.ClassBlur.BlurImage(img, 2, CType(1, ClassBitmapFilters.ClassBlur.eImageFilters))
+        Me.BackgroundImage = ClassBitmapFilters.ClassBlur.BlurImage(img, 2, ClassBitmapFilters.ClassBlur.eImageFilters.Darker)
         Me.BackgroundImageLayout = ImageLayout.Tile
         _comboboxControl = New MyCombo
     End Sub
@@ -42,7 +42,7 @@ Public Class FormComboBoxTouch
         Me.UpdateStyles()
         'image Blur
         Dim img As Image = GetScreenshot()
-        Me.BackgroundImage = ClassBitmapFilters.ClassBlur.BlurImage(img, 2, CType(1, ClassBitmapFilters.ClassBlur.eImageFilters))
+        Me.BackgroundImage = ClassBitmapFilters.ClassBlur.BlurImage(img, 2, ClassBitmapFilters.ClassBlur.eImageFilters.Darker)
         Me.BackgroundImageLayout = ImageLayout.Tile
         _comboboxControl = _combobox
     End Sub
