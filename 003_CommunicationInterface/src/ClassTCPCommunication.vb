@@ -38,8 +38,7 @@ Public Class ClassTCPCommunication
 
        Public Property RemoteHostAddress As String
            Get
-               Dim address As String = _RemoteHostAddress
-               Return address
+               Return _RemoteHostAddress
            End Get
            Set(ByVal Value As String)
                _RemoteHostAddress = Value
@@ -48,8 +47,7 @@ Public Class ClassTCPCommunication
 
        Public Property RemoteHostPort As String
            Get
-               Dim port As String = _RemoteHostPort
-               Return port
+               Return _RemoteHostPort
            End Get
            Set(ByVal Value As String)
                _RemoteHostPort = Value
@@ -57,8 +55,7 @@ Public Class ClassTCPCommunication
        End Property
        Public Property ProxyAddress As String
            Get
-               Dim address As String = _ProxyAddress
-               Return address
+               Return _ProxyAddress
            End Get
            Set(ByVal Value As String)
                _ProxyAddress = Value
@@ -67,8 +64,7 @@ Public Class ClassTCPCommunication
 
        Public Property ProxyPort As String
            Get
-               Dim port As String = _ProxyPort
-               Return port
+               Return _ProxyPort
            End Get
            Set(ByVal Value As String)
                _ProxyPort = Value

@@ -276,8 +276,7 @@ Public Class ClassSettings
 
     Public Property ErrorDataEnable() As Boolean
         Get
-            Dim r As Boolean = _errordataenable
-            Return r
+            Return _errordataenable
         End Get
         Set(ByVal value As Boolean)
             _errordataenable = value
@@ -500,8 +499,7 @@ Public Class DataManager
     Private _showMessage As Boolean = False
     Public Property ConnectionString() As String
         Get
-            Dim r As String = _connectionString
-            Return r
+            Return _connectionString
         End Get
         Set(ByVal value As String)
             _connectionString = value
@@ -509,8 +507,7 @@ Public Class DataManager
     End Property
     Public Property ShowMessage() As Boolean
         Get
-            Dim r As Boolean = _showMessage
-            Return r
+            Return _showMessage
         End Get
         Set(ByVal value As Boolean)
             _showMessage = value
