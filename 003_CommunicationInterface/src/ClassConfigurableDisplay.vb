@@ -188,15 +188,15 @@ Public Class ClassConfigurableDisplay
                                             ' default) without grouping, so only the decimal comma
                                             ' is turned into a dot. Example: 1.5 + 2 gives "3.500"
                                             ' in every culture.
-                                            GeneratedAnswer &= CDbl(Val1 + Val2).ToString(Fmt).Replace(",", ".")
+                                            GeneratedAnswer &= (Val1 + Val2).ToString(Fmt).Replace(",", ".")
                                         Case "-"
-                                            GeneratedAnswer &= CDbl(Val1 - Val2).ToString(Fmt).Replace(",", ".")
+                                            GeneratedAnswer &= (Val1 - Val2).ToString(Fmt).Replace(",", ".")
                                         Case "*"
-                                            GeneratedAnswer &= CDbl(Val1 * Val2).ToString(Fmt).Replace(",", ".")
+                                            GeneratedAnswer &= (Val1 * Val2).ToString(Fmt).Replace(",", ".")
                                         Case "/"
                                             ' Double division by zero does not throw. The
                                             ' culture's infinity or NaN text is appended instead.
-                                            GeneratedAnswer &= CDbl(Val1 / Val2).ToString(Fmt).Replace(",", ".")
+                                            GeneratedAnswer &= (Val1 / Val2).ToString(Fmt).Replace(",", ".")
                                         Case Else
                                             Return ""
                                     End Select

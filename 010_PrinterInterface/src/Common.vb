@@ -274,8 +274,7 @@ Public Module Common
 
 #Region "APPLICATION METHODS"
     Public Function AppPath() As String
-        Dim _tmp As String = Application.ExecutablePath
-        Return System.IO.Path.GetDirectoryName(_tmp) & "\"
+        Return System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\"
     End Function
 #End Region
 

@@ -2249,8 +2249,7 @@ Public Class ClassActivity
             'per poi splittare la stringa e riempire l'ItemListView
             If ClassSettings.DeserializeConfig(SettingsFileName).UseScript Then
 
-                Dim temp As String = OutputScript(_bufferMultiline)
-                _bufferMultiline = temp
+                _bufferMultiline = OutputScript(_bufferMultiline)
 
             End If
 
