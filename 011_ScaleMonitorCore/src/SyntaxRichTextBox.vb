@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-Namespace SyntaxHighlighter
+Namespace Global.SyntaxHighlighter
 
     ''' <summary>
     ''' What the script editor colours: keywords, comments (from Comment to the end of the line),

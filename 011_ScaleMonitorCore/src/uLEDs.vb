@@ -1,4 +1,4 @@
-Namespace CustomControls
+Namespace Global.CustomControls
 
     ''' <summary>
     ''' Seven-segment display of FormScale: shows Value right-aligned on ArrayCount digits, lit
