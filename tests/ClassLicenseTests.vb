@@ -53,7 +53,7 @@ Public Class ClassLicenseTests
     <Fact>
     Public Sub RegisterTakesACodeAndReportsTheServersRefusal()
         ' The licence pages go through the system proxy (http_proxy under Mono): a proxy on loopback answers
-        ' in the server's place, so the first commit's host is never called.
+        ' in the server's place, so the licence host that the code names is never called.
         Dim port As Integer = LiveUpdateTests.FreePort()
         Dim listener As New Sockets.TcpListener(IPAddress.Loopback, port)
         listener.Start()
