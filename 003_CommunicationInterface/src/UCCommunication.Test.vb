@@ -266,8 +266,8 @@ Partial Public Class UCCommunication
             End If
 
 
-            ' Settings change only when an address is set.
-            If CDbl(TextBox485.Text) <> -1 Then
+            ' Settings change only when a numeric address other than -1 is set.
+            If IsNumeric(TextBox485.Text) AndAlso CDbl(TextBox485.Text) <> -1 Then
                 Try
                     If Data.StartsWith(TextBox485.Text) Then
                         ' With address "01", the line "01+0012.5" becomes "+0012.5", giving a
