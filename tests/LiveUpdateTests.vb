@@ -129,6 +129,8 @@ Public Class LiveUpdateTests
         Assert.Null(Text("old.txt"))
         Assert.True(Updater.CheckLastUpdateResult())
         Assert.Equal("same", Check(url))
+        ' An update asked for with the latest version installed does nothing.
+        Call New LiveUpdater(url, "WeiMonitor", App).DoLiveUpdate()
     End Sub
 
     <Fact>

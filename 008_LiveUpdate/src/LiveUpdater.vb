@@ -203,6 +203,7 @@ Public Class LiveUpdater
     Public Sub DoLiveUpdate()
         If Not b_checked Then CheckVersion()    'in case of a not previous version check, check version now
         ResetFlags()    'resetting member flags (status flag excluded)
+        If m_SoftwareVersion.Version >= m_LastVersion.Version Then Exit Sub    'no new version: the check raised NoVersionAvailable and cleaned the update files
 
         '------
 
@@ -270,6 +271,7 @@ Public Class LiveUpdater
     Public Sub DoLiveUpdateAsync()
         If Not b_checked Then CheckVersion()    'in case of a not previous version check, check version now
         ResetFlags()    'resetting member flags (status flag excluded)
+        If m_SoftwareVersion.Version >= m_LastVersion.Version Then Exit Sub    'no new version: the check raised NoVersionAvailable and cleaned the update files
 
         '------
 
@@ -544,10 +546,12 @@ Public Class LiveUpdater
     ''' Clean update files directory and deletes the temp update files.
     ''' </summary>
     Private Sub Clean()
-        While Directory.Exists(Join(AppPath, "UpdateFiles"))
+        Dim Tries As Integer = 0    'a file that stays locked leaves the folder after about 3 s of tries; the next check writes over it
+        While Directory.Exists(Join(AppPath, "UpdateFiles")) AndAlso Tries < 300
             Try
                 Directory.Delete(Join(AppPath, "UpdateFiles"), True)
             Catch ex As Exception
+                Tries += 1
                 Threading.Thread.Sleep(10)
             End Try
         End While
