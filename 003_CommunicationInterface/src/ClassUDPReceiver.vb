@@ -101,15 +101,20 @@ Public Class ClassUDPReceiver
                 If (_StopReceiveFlag) Then Exit Do ' User request to terminate thread
                 ' Receive is called only when bytes are queued, so it does not block.
                 If (_Listener.Client.Available > 0) Then
-                    Dim _Data As Byte() = _Listener.Receive(_ReceiveEP)
-                    For Each _Client As ClassUDPCommunication In Clients
-                        ' Only the sender address is matched. The sender port is ignored.
-                        If (_Client.RemoteIP = _ReceiveEP.Address.ToString) Then
-                            SyncLock _SyncObj
-                                _Client.ReceivedData(_Data)
-                            End SyncLock
-                        End If
-                    Next
+                    Try
+                        Dim _Data As Byte() = _Listener.Receive(_ReceiveEP)
+                        For Each _Client As ClassUDPCommunication In Clients
+                            ' Only the sender address is matched. The sender port is ignored.
+                            If (_Client.RemoteIP = _ReceiveEP.Address.ToString) Then
+                                SyncLock _SyncObj
+                                    _Client.ReceivedData(_Data)
+                                End SyncLock
+                            End If
+                        Next
+                    Catch Ex As System.Exception
+                        ' A failed receive or client (a reset from an unreachable port, a client
+                        ' removed meanwhile) loses this datagram only; the listener goes on.
+                    End Try
                 End If
             Loop
 
