@@ -232,7 +232,8 @@ Public Class CommunicationTests
                 Dim noise As Byte() = Text.Encoding.ASCII.GetBytes(New String("X"c, 300))
                 client.GetStream().Write(noise, 0, noise.Length)
                 Threading.Thread.Sleep(300)
-                Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("ZERO" & vbCrLf)
+                ' Two commands in one chunk both reach the scale.
+                Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes("ZERO" & vbCrLf & "TARE" & vbCrLf)
                 client.GetStream().Write(bytes, 0, bytes.Length)
                 Dim answer As String = ""
                 Assert.True(WaitFor(Function()
@@ -240,6 +241,7 @@ Public Class CommunicationTests
                                         Return answer <> ""
                                     End Function, 10))
                 Assert.Equal("OK", answer)
+                Assert.True(WaitFor(Function() server.Received.Contains("TARE"), 5))
             End Using
             scale.StopListen()
             Assert.Throws(Of SocketException)(Sub() Call New TcpClient("127.0.0.1", port).Close())

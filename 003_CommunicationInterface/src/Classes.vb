@@ -385,17 +385,17 @@ Public Class ClassTCPListener
 
                 State.ReceivedStringBuffer &= Encoding.ASCII.GetString(State.Buffer, 0, read)
 
-                If _ReceivingSuffix IsNot Nothing AndAlso State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix) <> -1 Then
+                Do While _ReceivingSuffix <> "" AndAlso State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix) <> -1
                     dtTime = Now
-                    ' Only the first command is taken from each received chunk, and the text
-                    ' after the suffix stays buffered. With suffix "#" and buffer "W1#W2", the
-                    ' command is "W1" and "W2" is kept for the next receive.
+                    ' Every complete command of the chunk is raised in turn, and the text after
+                    ' the last suffix stays buffered. With suffix "#" and buffer "W1#W2#W3", the
+                    ' commands are "W1" and "W2", and "W3" is kept for the next receive.
                     Command = State.ReceivedStringBuffer.Substring(0, State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix))
                     State.ReceivedStringBuffer = State.ReceivedStringBuffer.Substring(State.ReceivedStringBuffer.IndexOf(_ReceivingSuffix) + _ReceivingSuffix.Length)
 
                     RaiseEvent GotCommand(Client, Command)
 
-                End If
+                Loop
                 ' Receiving continues only while the listener accepts. After StopListen, the
                 ' next chunk from this client disconnects it.
                 If _Accept = True Then
