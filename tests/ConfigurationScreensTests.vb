@@ -117,6 +117,12 @@ Public Class ConfigurationScreensTests
             ClickOn(uc, "CheckBox1")
             Assert.False(uc.UseProxy)
             Assert.False(Part(Of Control)(uc, "TextBoxProxyPort").Enabled)
+            ' ticked as a stored scale ticks it, the proxy still needs its address and port
+            Part(Of TextBox)(uc, "TextBoxAddress").Text = "127.0.0.1"
+            Part(Of TextBox)(uc, "TextBoxPort").Text = "5601"
+            Part(Of CheckBox)(uc, "CheckBox1").Checked = True
+            Assert.False(uc.CheckSettings())
+            Part(Of CheckBox)(uc, "CheckBox1").Checked = False
 
             Assert.False(Part(Of Control)(uc, "ComboBoxAddressList").Enabled)
             ClickOn(uc, "CheckBoxEnableSocketServer")
@@ -212,6 +218,8 @@ Public Class ConfigurationScreensTests
             Assert.Equal(1.5D, scale.Capacities(0).Capacity)
             Assert.Equal(0.5D, scale.Capacities(0).Division)
 
+            ' stored as the wizard stores it, with no command timeout: the settings after that box still show
+            IO.File.WriteAllText(file, Text.RegularExpressions.Regex.Replace(IO.File.ReadAllText(file), "<CommunicationCommandTimeout>\d+</CommunicationCommandTimeout>", "<CommunicationCommandTimeout />").Replace("<OnlyListen>false<", "<OnlyListen>true<"))
             ' configured again: the dialog shows what was saved; switched to TCP, the rest is kept
             Dim shown As String = ""
             WithDialogs(Sub() scales.Perform_ConfigureClick(scale, False),
@@ -231,6 +239,7 @@ Public Class ConfigurationScreensTests
             Assert.Equal("5601", again.Socket_TCPPort)
             Assert.Equal(vbCr, again.ReceivingSuffix)
             Assert.Equal(250, again.TimerScaleInterval)
+            Assert.True(again.OnlyListen)
 
             WithDialogs(Sub() scales.Perform_DeleteClick(again),
                         Function(top) Click(top.Controls.OfType(Of Button).Single(Function(b) b.Text = "Yes")))

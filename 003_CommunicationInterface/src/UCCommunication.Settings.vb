@@ -178,7 +178,7 @@ Partial Public Class UCCommunication
                     TextBoxProxyAddress.Text = _Scale.Socket_ProxyAddress
                     TextBoxProxyPort.Text = _Scale.Socket_ProxyPort
             End Select
-            NumericUpDownTimer.Value = _Scale.TimerScaleInterval
+            NumericUpDownTimer.Text = _Scale.TimerScaleInterval
             If _Scale.Address485 = "" Then
                 TextBox485.Text = "-1"
             Else
@@ -245,12 +245,12 @@ Partial Public Class UCCommunication
                 Case Else
                     ComboBoxRPrefix.Text = ""
             End Select
-            NumericUpDownCommunicationCommandTimeout.Value = _Scale.CommunicationCommandTimeout
-            NumericUpDownConnectionTimeout.Value = _Scale.ConnectionTimeout
+            NumericUpDownCommunicationCommandTimeout.Text = _Scale.CommunicationCommandTimeout
+            NumericUpDownConnectionTimeout.Text = _Scale.ConnectionTimeout
             '
             ComboBoxAddressList.Text = _Scale.ListenerIPAddress
-            NumericUpDown1.Value = _Scale.ListenerTCPPort
-            NumericUpDownConnections.Value = _Scale.ListenerPendingConnectionQueueLenght
+            NumericUpDown1.Text = _Scale.ListenerTCPPort
+            NumericUpDownConnections.Text = _Scale.ListenerPendingConnectionQueueLenght
             CheckBoxEnableSocketServer.Checked = _Scale.ListenerUseListener
             CheckBoxlistenMode.Checked = _Scale.OnlyListen
             chkKeepAliveCommand.Checked = _Scale.UseKeepAliveCommand
@@ -330,9 +330,9 @@ Partial Public Class UCCommunication
                         Return False
                     End If
                 Next
-                ' The proxy fields are checked only when UseProxy is True, and they follow the
-                ' same port and address rules as above.
-                If UseProxy = True Then
+                ' The proxy fields are checked only when the proxy box is ticked, and they
+                ' follow the same port and address rules as above.
+                If CheckBox1.Checked = True Then
                     If TextBoxProxyPort.Text.Length = 0 Then
                         Return False
                     End If
@@ -549,6 +549,8 @@ Partial Public Class UCCommunication
         ' into the same combo box.
         _MyScale.CommandTerminator = SendingSuffix
         _MyScale.ReceivingSuffix = ReceivingSuffix
+        _MyScale.CommandPrefix = SendingPrefix
+        _MyScale.ReceivingPrefix = ReceivingPrefix
         _MyScale.TimerScaleInterval = TimerInterval
         _MyScale.ConnectionTimeout = ConnectionTimeout
         _MyScale.ExpertMode = ExpertMode
