@@ -136,6 +136,7 @@ Public Class SelraVioTests
             frm.Show()
             uc.AddField("Name", "Nome", UcRicerca.enFieldType.TextType, "")
             uc.AddField("Qty", "Quantita", UcRicerca.enFieldType.NumberType, "T.Qty")
+            uc.AddField("Day", "Giorno", UcRicerca.enFieldType.DateType, "")
             Dim raised As Integer = 0
             AddHandler uc.SearchChanged, Sub(s As Object, e As EventArgs) raised += 1
             Dim field As SYComboBox = CType(Member(uc, "CmbField"), SYComboBox)
@@ -159,6 +160,18 @@ Public Class SelraVioTests
             Assert.Equal("", uc.TestoRicerca.Text)
             Assert.Equal(" AND  ( T.Qty > 5 ) ", uc.strFiltro)
             Assert.Equal(0, raised)
+
+            ' A date field compares with a date; a date still being typed is kept as it is.
+            field.SelectedIndex = 2
+            uc.TestoRicerca.Text = "2026-"
+            Assert.Equal("2026-", uc.TestoRicerca.Text)
+            uc.TestoRicerca.Text = "2026-12-17"
+            Assert.Equal(" AND  ( Day > '2026-12-17' ) ", uc.strFiltro)
+            Dim days As New DataTable()
+            days.Columns.Add("Day", GetType(Date))
+            days.Rows.Add(#12/16/2026#)
+            days.Rows.Add(#12/18/2026#)
+            Assert.Equal(1, New DataView(days, "1 = 1" & uc.strFiltro, "", DataViewRowState.CurrentRows).Count)
         End Using
     End Sub
 

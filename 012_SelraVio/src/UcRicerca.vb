@@ -145,6 +145,15 @@ Public Class UcRicerca
         If Not IsNothing(CType(CmbField.SelectedItem, cField).AliasName) Then AliasName = CType(CmbField.SelectedItem, cField).AliasName.ToString()
         If AliasName <> "" Then Name = AliasName
         If Name <> "" And Not IsNothing(CmbFilter.SelectedValue) Then
+            Dim Keyword As String = txtKeyword.Text.Replace("'", "''")
+            Dim IsValue As Boolean = IsNumeric(txtKeyword.Text)
+            If CType(CmbField.SelectedItem, cField).FieldType = enFieldType.DateType AndAlso txtKeyword.Text <> "" Then
+                ' A date is never numeric: a date field compares with the date in quotes
+                ' ("2026-12-17"), and text that is no date yet (still being typed) changes nothing.
+                If Not IsDate(txtKeyword.Text) Then Exit Sub
+                Keyword = "'" & CDate(txtKeyword.Text).ToString("yyyy-MM-dd") & "'"
+                IsValue = True
+            End If
             Select Case CmbFilter.SelectedValue
                 Case "starts with"
                     strFiltro = " AND  ( " & Name & " LIKE '" & txtKeyword.Text.Replace("'", "''") & "%' ) "
@@ -153,22 +162,22 @@ Public Class UcRicerca
                 Case "contains"
                     strFiltro = " AND  ( " & Name & " LIKE '%" & txtKeyword.Text.Replace("'", "''") & "%' ) "
                 Case ">"
-                    If Not IsNumeric(txtKeyword.Text) Then
+                    If Not IsValue Then
                         CmbKey = True
                     Else
-                        strFiltro = " AND  ( " & Name & " > " & txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & Name & " > " & Keyword & " ) "
                     End If
                 Case "<"
-                    If Not IsNumeric(txtKeyword.Text) Then
+                    If Not IsValue Then
                         CmbKey = True
                     Else
-                        strFiltro = " AND  ( " & Name & " < " & txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & Name & " < " & Keyword & " ) "
                     End If
                 Case "="
-                    If Not IsNumeric(txtKeyword.Text) Then
+                    If Not IsValue Then
                         CmbKey = True
                     Else
-                        strFiltro = " AND  ( " & Name & " = " & txtKeyword.Text.Replace("'", "''") & " ) "
+                        strFiltro = " AND  ( " & Name & " = " & Keyword & " ) "
                     End If
                 Case Else
                     strFiltro = " AND  (1=1) "
