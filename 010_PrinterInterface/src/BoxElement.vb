@@ -316,8 +316,10 @@ Public Class BoxElement
     ''' <returns></returns>
     ''' <remarks></remarks>
     Function Clone() As BoxElement
-        'copia campo a campo
-        Return CType(Me.MemberwiseClone, BoxElement)
+        'copia campo a campo; the clone gets a pen of its own, as the border colour is set in the pen
+        Dim Copy As BoxElement = CType(Me.MemberwiseClone, BoxElement)
+        If _pen IsNot Nothing Then Copy._pen = CType(_pen.Clone, Pen)
+        Return Copy
     End Function
 
 End Class
