@@ -256,6 +256,13 @@ Public Class WeighingTests
         a.WriteNewLine("D")
         Assert.EndsWith(vbTab & "C" & vbTab, File.ReadAllLines(daily & "-00001.txt").Single())
         Assert.EndsWith(vbTab & "D" & vbTab, File.ReadAllLines(daily & "-00002.txt").Single())
+        ' The empty type is saved as CSV, under a daily .csv name.
+        Dim plain As ClassActivity = NewActivity(3, "")
+        plain.daBilancia = True
+        plain.AbilitaSalvataggioFile = True
+        plain.SalvataggioFileAutomatico = True
+        plain.WriteNewLine("E")
+        Assert.EndsWith(";E;", File.ReadAllLines(daily & ".csv").Last())
     End Sub
 
     ' The label printed for a weighing takes its macros from the row: scale, date, time, DATAnn.
@@ -352,6 +359,11 @@ Public Class WeighingTests
         a.SalvataggioDb = False
         a.WriteNewLine("L1;40")
         Assert.Equal(4, File.ReadAllLines(a.NomeSalvataggioFile).Length)
+        ' A checked field that the rows do not have finds no duplicate.
+        a.ControlloPesateDoppie = True
+        a.CampoPesateDoppie = "DATA03"
+        a.WriteNewLine("L1;50")
+        Assert.Equal(5, File.ReadAllLines(a.NomeSalvataggioFile).Length)
         Assert.Empty(_Errors)
     End Sub
 

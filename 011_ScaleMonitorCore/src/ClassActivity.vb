@@ -1380,7 +1380,7 @@ Public Class ClassActivity
             If _EmulazioneTrasparente Then
 
                 Entra = _LastValue
-                If Entra.EndsWith(_Scale.Scale.CommandTerminator) Then Entra &= _Scale.Scale.CommandTerminator
+                If Not Entra.EndsWith(_Scale.Scale.CommandTerminator) Then Entra &= _Scale.Scale.CommandTerminator
 
             Else
                 'Emula le colonne della lista
@@ -1529,10 +1529,10 @@ Public Class ClassActivity
                         Dim parts() As String = line.Split(separator)
 
                         ' File lines start with date and time, so field n of the incoming row
-                        ' is at position n+2 of a stored line. Any exception in this loop
-                        ' skips the file write completely. That includes a short line and
-                        ' index -1 when no digits were found.
-                        If parts(index + 2) IsNot Nothing AndAlso parts(index + 2).Trim = arriveValues(index).Trim Then
+                        ' is at position n+2 of a stored line. A line too short for the field,
+                        ' or a field the row does not have (index -1 when no digits were
+                        ' found), is no duplicate, as in the database check below.
+                        If index >= 0 AndAlso index <= arriveValues.Length - 1 AndAlso parts.Length > index + 2 AndAlso parts(index + 2).Trim = arriveValues(index).Trim Then
                             Esiste = True
                             Exit For
                         End If
@@ -1774,7 +1774,7 @@ Public Class ClassActivity
     ''' <summary>
     ''' The name becomes "&lt;folder&gt;\&lt;Description&gt;_yyyy-MM-dd.&lt;ext&gt;", with month
     ''' and day padded to two digits. The extension is the first three letters of the type,
-    ''' lower-cased, so "CSV file" gives "csv". A type shorter than three characters throws.
+    ''' lower-cased, so "CSV file" gives "csv"; the empty type, saved as CSV, gives "csv" too.
     ''' </summary>
     Private Sub NomeFileAutomatico()
         Dim datenow As String = Now.Year & "-" & Now.Month.ToString.PadLeft(2, "0"c) & "-" & Now.Day.ToString.PadLeft(2, "0"c)
@@ -1793,7 +1793,7 @@ Public Class ClassActivity
             End If
 
             'Aggiorno il nome del file da salvare con quella per la data giornaliera.
-            NomeSalvataggioFile = newNameFile & "." & _TipoSalvataggioFile.Substring(0, 3).ToLower
+            NomeSalvataggioFile = newNameFile & "." & If(_TipoSalvataggioFile = "", "CSV", _TipoSalvataggioFile).Substring(0, 3).ToLower
 
         End If
 
