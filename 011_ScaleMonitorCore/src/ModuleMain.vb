@@ -23,11 +23,11 @@ Public Module ModuleMain
                                               As Boolean
     Public Declare Auto Function GetWindowLong Lib "user32.dll" (ByVal hWnd As IntPtr, _
                                                          ByVal nIndex As Integer) _
-                                                   As Long
+                                                   As Integer
     Public Declare Auto Function SetWindowLong Lib "user32.dll" (ByVal hWnd As IntPtr, _
                                                                 ByVal nIndex As Integer, _
-                                                                ByVal dwNewLong As Long) _
-                                                        As Long
+                                                                ByVal dwNewLong As Integer) _
+                                                        As Integer
 
 #Region "Main"
     Sub Main()
