@@ -979,15 +979,18 @@ Public Class FormKeyboard
                 allowStartTimer = False
 
                 ' The new mode is chosen from the Caps Lock state before it is toggled: locked
-                ' gives lowercase, then the synthetic Caps Lock press turns it off.
+                ' gives lowercase, then a virtual press's synthetic Caps Lock turns it off. A
+                ' physical Shift only shifts, so it sends none.
                 If Control.IsKeyLocked(Keys.Capital) Then
                     Me.m_KeybMode = eKeybMode.LETTERS_LOWERCASE
                 Else
                     Me.m_KeybMode = eKeybMode.LETTERS_UPPERCASE
                 End If
 
-                PressKey(Keys.CapsLock)
-                ReleaseKey(Keys.CapsLock)
+                If virtualPress Then
+                    PressKey(Keys.CapsLock)
+                    ReleaseKey(Keys.CapsLock)
+                End If
 
             Case "@[BLOC_MAIUSC]"
                 allowStartTimer = False
