@@ -57,10 +57,14 @@ Friend Class TestScale
             If Push Then
                 Dim pusher As New Threading.Thread(Sub()
                                                        Dim record As Byte() = Text.Encoding.ASCII.GetBytes("ST,    20.000kg,    20.000kg,     0.000kg" & vbCrLf)
-                                                       Do While client.Connected
-                                                           client.GetStream().Write(record, 0, record.Length)
-                                                           Threading.Thread.Sleep(100)
-                                                       Loop
+                                                       ' The write fails once the test has closed the client; the pusher then ends.
+                                                       Try
+                                                           Do While client.Connected
+                                                               client.GetStream().Write(record, 0, record.Length)
+                                                               Threading.Thread.Sleep(100)
+                                                           Loop
+                                                       Catch ex As Exception
+                                                       End Try
                                                    End Sub) With {.IsBackground = True}
                 pusher.Start()
             End If
